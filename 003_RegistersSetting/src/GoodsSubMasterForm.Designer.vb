@@ -1,0 +1,395 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class GoodsSubMasterForm
+    Inherits BaseFButtonForm1
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(GoodsSubMasterForm))
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
+        Me.ButtonLabel5 = New ButtonLabel
+        Me.ButtonLabel4 = New ButtonLabel
+        Me.ButtonLabel3 = New ButtonLabel
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.CampaignPriceBox = New DigitTextBox
+        Me.ButtonLabel2 = New ButtonLabel
+        Me.ButtonLabel1 = New ButtonLabel
+        Me.DigitTextBox12 = New DigitTextBox
+        Me.DigitTextBox11 = New DigitTextBox
+        Me.ListBox1 = New System.Windows.Forms.ListBox
+        Me.TextBoxC2 = New System.Windows.Forms.TextBox
+        Me.DigitTextBoxC1 = New DigitTextBox
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.CampaignCasePriceBox = New DigitTextBox
+        Me.ButtonLabel6 = New ButtonLabel
+        Me.CasePointCheckBox = New System.Windows.Forms.CheckBox
+        Me.PointCheckBox = New System.Windows.Forms.CheckBox
+        Me.PrintCancelButtonLabel = New ButtonLabel
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.SuspendLayout()
+        '
+        'TitleLabel
+        '
+        Me.TitleLabel.Text = "サブ商品登録画面"
+        '
+        'OpenFileDialog1
+        '
+        Me.OpenFileDialog1.FileName = "OpenFileDialog1"
+        '
+        'ButtonLabel5
+        '
+        Me.ButtonLabel5.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel5.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel5.Location = New System.Drawing.Point(957, 276)
+        Me.ButtonLabel5.LText = "追"
+        Me.ButtonLabel5.LTextFontSize = 16.0!
+        Me.ButtonLabel5.Margin = New System.Windows.Forms.Padding(72, 48, 72, 48)
+        Me.ButtonLabel5.Name = "ButtonLabel5"
+        Me.ButtonLabel5.RText = ""
+        Me.ButtonLabel5.Size = New System.Drawing.Size(37, 30)
+        Me.ButtonLabel5.TabIndex = 133
+        Me.ButtonLabel5.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'ButtonLabel4
+        '
+        Me.ButtonLabel4.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel4.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel4.Location = New System.Drawing.Point(747, 245)
+        Me.ButtonLabel4.LText = "変"
+        Me.ButtonLabel4.LTextFontSize = 16.0!
+        Me.ButtonLabel4.Margin = New System.Windows.Forms.Padding(33, 24, 33, 24)
+        Me.ButtonLabel4.Name = "ButtonLabel4"
+        Me.ButtonLabel4.RText = ""
+        Me.ButtonLabel4.Size = New System.Drawing.Size(37, 30)
+        Me.ButtonLabel4.TabIndex = 9
+        Me.ButtonLabel4.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'ButtonLabel3
+        '
+        Me.ButtonLabel3.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel3.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel3.Location = New System.Drawing.Point(958, 565)
+        Me.ButtonLabel3.LText = "消"
+        Me.ButtonLabel3.LTextFontSize = 16.0!
+        Me.ButtonLabel3.Margin = New System.Windows.Forms.Padding(33, 24, 33, 24)
+        Me.ButtonLabel3.Name = "ButtonLabel3"
+        Me.ButtonLabel3.RText = ""
+        Me.ButtonLabel3.Size = New System.Drawing.Size(37, 30)
+        Me.ButtonLabel3.TabIndex = 131
+        Me.ButtonLabel3.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'TextBox3
+        '
+        Me.TextBox3.Enabled = False
+        Me.TextBox3.Font = New System.Drawing.Font("MS UI Gothic", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.TextBox3.ImeMode = System.Windows.Forms.ImeMode.Hiragana
+        Me.TextBox3.Location = New System.Drawing.Point(136, 276)
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(340, 31)
+        Me.TextBox3.TabIndex = 7
+        '
+        'CampaignPriceBox
+        '
+        Me.CampaignPriceBox.AllowString = "0123456789"
+        Me.CampaignPriceBox.Figure = "8"
+        Me.CampaignPriceBox.Format = " 0"
+        Me.CampaignPriceBox.Location = New System.Drawing.Point(653, 276)
+        Me.CampaignPriceBox.Margin = New System.Windows.Forms.Padding(156, 96, 156, 96)
+        Me.CampaignPriceBox.Name = "CampaignPriceBox"
+        Me.CampaignPriceBox.SelectionLength = 0
+        Me.CampaignPriceBox.Size = New System.Drawing.Size(131, 31)
+        Me.CampaignPriceBox.TabIndex = 9
+        Me.CampaignPriceBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.CampaignPriceBox.TextFontSize = 18.0!
+        Me.CampaignPriceBox.ToolTipCaption = ""
+        Me.CampaignPriceBox.Value = ""
+        '
+        'ButtonLabel2
+        '
+        Me.ButtonLabel2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel2.Location = New System.Drawing.Point(924, 565)
+        Me.ButtonLabel2.LText = "↓"
+        Me.ButtonLabel2.LTextFontSize = 16.0!
+        Me.ButtonLabel2.Margin = New System.Windows.Forms.Padding(15, 12, 15, 12)
+        Me.ButtonLabel2.Name = "ButtonLabel2"
+        Me.ButtonLabel2.RText = ""
+        Me.ButtonLabel2.Size = New System.Drawing.Size(34, 30)
+        Me.ButtonLabel2.TabIndex = 128
+        Me.ButtonLabel2.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'ButtonLabel1
+        '
+        Me.ButtonLabel1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel1.Location = New System.Drawing.Point(890, 565)
+        Me.ButtonLabel1.LText = "↑"
+        Me.ButtonLabel1.LTextFontSize = 16.0!
+        Me.ButtonLabel1.Margin = New System.Windows.Forms.Padding(7, 6, 7, 6)
+        Me.ButtonLabel1.Name = "ButtonLabel1"
+        Me.ButtonLabel1.RText = ""
+        Me.ButtonLabel1.Size = New System.Drawing.Size(34, 30)
+        Me.ButtonLabel1.TabIndex = 127
+        Me.ButtonLabel1.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'DigitTextBox12
+        '
+        Me.DigitTextBox12.AllowString = "0123456789"
+        Me.DigitTextBox12.Enabled = False
+        Me.DigitTextBox12.Figure = "8"
+        Me.DigitTextBox12.Format = "0"
+        Me.DigitTextBox12.Location = New System.Drawing.Point(477, 276)
+        Me.DigitTextBox12.Margin = New System.Windows.Forms.Padding(72, 48, 72, 48)
+        Me.DigitTextBox12.Name = "DigitTextBox12"
+        Me.DigitTextBox12.Size = New System.Drawing.Size(175, 31)
+        Me.DigitTextBox12.TabIndex = 8
+        Me.DigitTextBox12.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.DigitTextBox12.TextFontSize = 18.0!
+        Me.DigitTextBox12.ToolTipCaption = ""
+        Me.DigitTextBox12.Value = "0"
+        '
+        'DigitTextBox11
+        '
+        Me.DigitTextBox11.AllowString = "0123456789"
+        Me.DigitTextBox11.Enabled = False
+        Me.DigitTextBox11.Figure = "8"
+        Me.DigitTextBox11.Format = " 0"
+        Me.DigitTextBox11.Location = New System.Drawing.Point(16, 276)
+        Me.DigitTextBox11.Margin = New System.Windows.Forms.Padding(33, 24, 33, 24)
+        Me.DigitTextBox11.Name = "DigitTextBox11"
+        Me.DigitTextBox11.SelectionLength = 0
+        Me.DigitTextBox11.Size = New System.Drawing.Size(119, 31)
+        Me.DigitTextBox11.TabIndex = 6
+        Me.DigitTextBox11.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.DigitTextBox11.TextFontSize = 18.0!
+        Me.DigitTextBox11.ToolTipCaption = ""
+        Me.DigitTextBox11.Value = ""
+        '
+        'ListBox1
+        '
+        Me.ListBox1.Font = New System.Drawing.Font("ＭＳ ゴシック", 16.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.ListBox1.FormattingEnabled = True
+        Me.ListBox1.ItemHeight = 21
+        Me.ListBox1.Location = New System.Drawing.Point(16, 308)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(979, 256)
+        Me.ListBox1.TabIndex = 11
+        '
+        'TextBoxC2
+        '
+        Me.TextBoxC2.Font = New System.Drawing.Font("MS UI Gothic", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.TextBoxC2.ImeMode = System.Windows.Forms.ImeMode.Hiragana
+        Me.TextBoxC2.Location = New System.Drawing.Point(214, 145)
+        Me.TextBoxC2.Name = "TextBoxC2"
+        Me.TextBoxC2.Size = New System.Drawing.Size(781, 31)
+        Me.TextBoxC2.TabIndex = 1
+        '
+        'DigitTextBoxC1
+        '
+        Me.DigitTextBoxC1.AllowString = "0123456789"
+        Me.DigitTextBoxC1.Figure = "8"
+        Me.DigitTextBoxC1.Format = " 0"
+        Me.DigitTextBoxC1.Location = New System.Drawing.Point(214, 113)
+        Me.DigitTextBoxC1.Margin = New System.Windows.Forms.Padding(15, 12, 15, 12)
+        Me.DigitTextBoxC1.Name = "DigitTextBoxC1"
+        Me.DigitTextBoxC1.SelectionLength = 0
+        Me.DigitTextBoxC1.Size = New System.Drawing.Size(150, 31)
+        Me.DigitTextBoxC1.TabIndex = 0
+        Me.DigitTextBoxC1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.DigitTextBoxC1.TextFontSize = 18.0!
+        Me.DigitTextBoxC1.ToolTipCaption = ""
+        Me.DigitTextBoxC1.Value = ""
+        '
+        'Label17
+        '
+        Me.Label17.Font = New System.Drawing.Font("ＭＳ ゴシック", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label17.Location = New System.Drawing.Point(12, 116)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(202, 24)
+        Me.Label17.TabIndex = 104
+        Me.Label17.Text = "サブ商品番号"
+        '
+        'CampaignCasePriceBox
+        '
+        Me.CampaignCasePriceBox.AllowString = "0123456789"
+        Me.CampaignCasePriceBox.Figure = "8"
+        Me.CampaignCasePriceBox.Format = " 0"
+        Me.CampaignCasePriceBox.Location = New System.Drawing.Point(785, 276)
+        Me.CampaignCasePriceBox.Margin = New System.Windows.Forms.Padding(156, 96, 156, 96)
+        Me.CampaignCasePriceBox.Name = "CampaignCasePriceBox"
+        Me.CampaignCasePriceBox.SelectionLength = 0
+        Me.CampaignCasePriceBox.Size = New System.Drawing.Size(131, 31)
+        Me.CampaignCasePriceBox.TabIndex = 10
+        Me.CampaignCasePriceBox.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        Me.CampaignCasePriceBox.TextFontSize = 18.0!
+        Me.CampaignCasePriceBox.ToolTipCaption = ""
+        Me.CampaignCasePriceBox.Value = ""
+        '
+        'ButtonLabel6
+        '
+        Me.ButtonLabel6.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ButtonLabel6.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.ButtonLabel6.Location = New System.Drawing.Point(879, 245)
+        Me.ButtonLabel6.LText = "変"
+        Me.ButtonLabel6.LTextFontSize = 16.0!
+        Me.ButtonLabel6.Margin = New System.Windows.Forms.Padding(33, 24, 33, 24)
+        Me.ButtonLabel6.Name = "ButtonLabel6"
+        Me.ButtonLabel6.RText = ""
+        Me.ButtonLabel6.Size = New System.Drawing.Size(37, 30)
+        Me.ButtonLabel6.TabIndex = 10
+        Me.ButtonLabel6.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'CasePointCheckBox
+        '
+        Me.CasePointCheckBox.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.CasePointCheckBox.Location = New System.Drawing.Point(785, 251)
+        Me.CasePointCheckBox.Name = "CasePointCheckBox"
+        Me.CasePointCheckBox.Size = New System.Drawing.Size(99, 20)
+        Me.CasePointCheckBox.TabIndex = 136
+        Me.CasePointCheckBox.Text = "ﾎﾟｲﾝﾄ除外"
+        Me.CasePointCheckBox.UseVisualStyleBackColor = True
+        '
+        'PointCheckBox
+        '
+        Me.PointCheckBox.Font = New System.Drawing.Font("ＭＳ ゴシック", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.PointCheckBox.Location = New System.Drawing.Point(653, 251)
+        Me.PointCheckBox.Name = "PointCheckBox"
+        Me.PointCheckBox.Size = New System.Drawing.Size(99, 20)
+        Me.PointCheckBox.TabIndex = 137
+        Me.PointCheckBox.Text = "ﾎﾟｲﾝﾄ除外"
+        Me.PointCheckBox.UseVisualStyleBackColor = True
+        '
+        'PrintCancelButtonLabel
+        '
+        Me.PrintCancelButtonLabel.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.PrintCancelButtonLabel.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.PrintCancelButtonLabel.Location = New System.Drawing.Point(908, 94)
+        Me.PrintCancelButtonLabel.LText = "印刷クリア"
+        Me.PrintCancelButtonLabel.LTextFontSize = 10.0!
+        Me.PrintCancelButtonLabel.Margin = New System.Windows.Forms.Padding(72, 48, 72, 48)
+        Me.PrintCancelButtonLabel.Name = "PrintCancelButtonLabel"
+        Me.PrintCancelButtonLabel.RText = ""
+        Me.PrintCancelButtonLabel.Size = New System.Drawing.Size(88, 20)
+        Me.PrintCancelButtonLabel.TabIndex = 138
+        Me.PrintCancelButtonLabel.TabStop = False
+        Me.PrintCancelButtonLabel.TextForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
+        '
+        'Label16
+        '
+        Me.Label16.AutoSize = True
+        Me.Label16.Font = New System.Drawing.Font("MS UI Gothic", 18.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.Label16.Location = New System.Drawing.Point(365, 116)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(83, 24)
+        Me.Label16.TabIndex = 141
+        Me.Label16.Text = ".で検索"
+        '
+        'GoodsSubMasterForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1016, 733)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.PrintCancelButtonLabel)
+        Me.Controls.Add(Me.ButtonLabel6)
+        Me.Controls.Add(Me.ButtonLabel4)
+        Me.Controls.Add(Me.PointCheckBox)
+        Me.Controls.Add(Me.CasePointCheckBox)
+        Me.Controls.Add(Me.CampaignCasePriceBox)
+        Me.Controls.Add(Me.ButtonLabel5)
+        Me.Controls.Add(Me.ButtonLabel3)
+        Me.Controls.Add(Me.TextBox3)
+        Me.Controls.Add(Me.CampaignPriceBox)
+        Me.Controls.Add(Me.ButtonLabel2)
+        Me.Controls.Add(Me.ButtonLabel1)
+        Me.Controls.Add(Me.DigitTextBox12)
+        Me.Controls.Add(Me.DigitTextBox11)
+        Me.Controls.Add(Me.ListBox1)
+        Me.Controls.Add(Me.TextBoxC2)
+        Me.Controls.Add(Me.DigitTextBoxC1)
+        Me.Controls.Add(Me.Label17)
+        Me.F10Text = "登録"
+        Me.F11Text = "印刷"
+        Me.F12Text = "閉じる"
+        Me.F13Text = ""
+        Me.F14Text = ""
+        Me.F15Text = ""
+        Me.F1Text = "登録"
+        Me.F2Text = "リスト選択"
+        Me.F3Text = "商品追加"
+        Me.F4Text = "編集モード移行"
+        Me.F5Text = ""
+        Me.F6Text = ""
+        Me.F7Text = ""
+        Me.F8Text = ""
+        Me.F9Text = ""
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MinimumSize = New System.Drawing.Size(1024, 766)
+        Me.Name = "GoodsSubMasterForm"
+        Me.Text = "サブ商品登録画面"
+        Me.Title = "サブ商品登録画面"
+        Me.Controls.SetChildIndex(Me.TitleLabel, 0)
+        Me.Controls.SetChildIndex(Me.TerminalLabel, 0)
+        Me.Controls.SetChildIndex(Me.DateLabel, 0)
+        Me.Controls.SetChildIndex(Me.StoreLabel, 0)
+        Me.Controls.SetChildIndex(Me.Label17, 0)
+        Me.Controls.SetChildIndex(Me.DigitTextBoxC1, 0)
+        Me.Controls.SetChildIndex(Me.TextBoxC2, 0)
+        Me.Controls.SetChildIndex(Me.ListBox1, 0)
+        Me.Controls.SetChildIndex(Me.DigitTextBox11, 0)
+        Me.Controls.SetChildIndex(Me.DigitTextBox12, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel1, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel2, 0)
+        Me.Controls.SetChildIndex(Me.CampaignPriceBox, 0)
+        Me.Controls.SetChildIndex(Me.TextBox3, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel3, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel5, 0)
+        Me.Controls.SetChildIndex(Me.CampaignCasePriceBox, 0)
+        Me.Controls.SetChildIndex(Me.CasePointCheckBox, 0)
+        Me.Controls.SetChildIndex(Me.PointCheckBox, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel4, 0)
+        Me.Controls.SetChildIndex(Me.ButtonLabel6, 0)
+        Me.Controls.SetChildIndex(Me.PrintCancelButtonLabel, 0)
+        Me.Controls.SetChildIndex(Me.Label16, 0)
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ButtonLabel5 As ButtonLabel
+    Friend WithEvents ButtonLabel4 As ButtonLabel
+    Friend WithEvents ButtonLabel3 As ButtonLabel
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents CampaignPriceBox As DigitTextBox
+    Friend WithEvents ButtonLabel2 As ButtonLabel
+    Friend WithEvents ButtonLabel1 As ButtonLabel
+    Friend WithEvents DigitTextBox12 As DigitTextBox
+    Friend WithEvents DigitTextBox11 As DigitTextBox
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
+    Friend WithEvents TextBoxC2 As System.Windows.Forms.TextBox
+    Friend WithEvents DigitTextBoxC1 As DigitTextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents CampaignCasePriceBox As DigitTextBox
+    Friend WithEvents ButtonLabel6 As ButtonLabel
+    Friend WithEvents CasePointCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents PointCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents PrintCancelButtonLabel As ButtonLabel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+End Class

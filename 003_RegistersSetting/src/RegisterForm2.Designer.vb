@@ -1,0 +1,62 @@
+Partial Public Class RegisterForm2
+    Inherits BaseFButtonForm1
+
+    Friend WithEvents ReceiptNumberLabel As System.Windows.Forms.Label
+    Friend WithEvents RegisterGoodsTable1 As RegisterGoodsTable
+    Friend WithEvents TotalNameLabel As System.Windows.Forms.Label
+    Friend WithEvents TotalLabel As System.Windows.Forms.Label
+    Friend WithEvents ReceiptMoneyNameLabel As System.Windows.Forms.Label
+    Friend WithEvents ReceiptMoneyLabel As System.Windows.Forms.Label
+    Friend WithEvents ChangeNameLabel As System.Windows.Forms.Label
+    Friend WithEvents ChangeLabel As System.Windows.Forms.Label
+    Friend WithEvents InputTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents TotalSubLabel As System.Windows.Forms.Label
+    Friend WithEvents TotalSubLabel2 As MyLabel1
+    Private WithEvents MemberLabel1 As System.Windows.Forms.Label
+    Private WithEvents MemberButtonLabel As ButtonLabel
+    Friend WithEvents TotalSubLabel3 As System.Windows.Forms.Label
+    Friend WithEvents CaseLabel As MyLabel1
+    Friend WithEvents PauseLabel As System.Windows.Forms.Label
+    Friend WithEvents NonReceiptLabel As System.Windows.Forms.Label
+    Friend WithEvents TrainingLabel As System.Windows.Forms.Label
+    Friend WithEvents RegTimeLabel As System.Windows.Forms.Label
+    Friend WithEvents ButtonLabel41 As ButtonLabel
+    Friend WithEvents ButtonLabel46 As ButtonLabel
+    Friend WithEvents ButtonLabel45 As ButtonLabel
+    Friend WithEvents ButtonLabel44 As ButtonLabel
+    Friend WithEvents ButtonLabel43 As ButtonLabel
+    Friend WithEvents ButtonLabel42 As ButtonLabel
+    Friend WithEvents ButtonLabel31 As ButtonLabel
+    Friend WithEvents ButtonLabel36 As ButtonLabel
+    Friend WithEvents ButtonLabel35 As ButtonLabel
+    Friend WithEvents ButtonLabel34 As ButtonLabel
+    Friend WithEvents ButtonLabel33 As ButtonLabel
+    Friend WithEvents ButtonLabel32 As ButtonLabel
+    Friend WithEvents ButtonLabel21 As ButtonLabel
+    Friend WithEvents ButtonLabel26 As ButtonLabel
+    Friend WithEvents ButtonLabel25 As ButtonLabel
+    Friend WithEvents ButtonLabel24 As ButtonLabel
+    Friend WithEvents ButtonLabel23 As ButtonLabel
+    Friend WithEvents ButtonLabel22 As ButtonLabel
+    Friend WithEvents ButtonLabel11 As ButtonLabel
+    Friend WithEvents ButtonLabel16 As ButtonLabel
+    Friend WithEvents ButtonLabel15 As ButtonLabel
+    Friend WithEvents ButtonLabel14 As ButtonLabel
+    Friend WithEvents ButtonLabel13 As ButtonLabel
+    Friend WithEvents ButtonLabel12 As ButtonLabel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ButtonLabelBtn12 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn11 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn10000 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn10 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn9 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn7 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn6 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn5 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn4 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn3 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn2 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn1 As ButtonLabel
+    Friend WithEvents ButtonLabelBtn8 As ButtonLabel
+
+End Class
