@@ -1,0 +1,28 @@
+#!/usr/bin/env bash
+# The start command: ./run.sh Register.exe | LiqPos.exe | MailSend.exe | Utility.exe [arguments]
+# Builds the programs if they are missing, lays out a new install in run/ the first time
+# (databases from the shipped schema scripts, placeholder images, empty folders; an existing
+# database is never touched), then starts the program from run/bin under Mono.
+set -euo pipefail
+root=$(cd "$(dirname "$0")" && pwd)
+run="$root/run"
+prog="${1:?usage: ./run.sh Program.exe [arguments]}"; shift
+
+[ -f "$run/bin/$prog" ] || dotnet build "$root/POS.sln" -v q -nologo
+
+mkdir -p "$run"/{data/db,img,log,backup,master,download,SubDisplayData}
+# one database a script: <part>/schema/<path in the run folder>.sql
+while IFS= read -r sql; do
+  db="$run/${sql#*/schema/}"; db="${db%.sql}"
+  if [ ! -e "$db" ]; then mkdir -p "$(dirname "$db")"; sqlite3 "$db" < "$root/$sql"; fi
+done < <(cd "$root" && find . -path './*/schema/*.sql' -printf '%P\n' | sort)
+# the images the code loads from ..\img: blank placeholders
+[ -e "$root/resources/blank.png" ] || base64 -d "$root/resources/blank.png.b64" > "$root/resources/blank.png"
+for img in splash.bmp; do
+  [ -e "$run/img/$img" ] || cp "$root/resources/blank.png" "$run/img/$img"
+done
+[ -x "$root/stubs/setup-printer.sh" ] && "$root/stubs/setup-printer.sh" >/dev/null 2>&1 || true
+
+cd "$run/bin"
+export MONO_IOMAP=all
+exec mono "$prog" "$@"
