@@ -20,6 +20,23 @@ Public Class ButtonLabel
 
     Private _initializedComponentFlag As Boolean
 
+    ''' <summary>ButtonTypeの値</summary>
+    Public Enum BUTTON_TYPE
+        White = 1
+    End Enum
+    Public Enum EnmButtonType
+        FlatStyle = 3
+    End Enum
+    ''' <summary>ButtonBorderStyleの値</summary>
+    Public Enum BORDER_STYLE
+        NONE = 0
+        SOLID = 1
+    End Enum
+    Public Enum ButtonBorderStyles
+        Raised = 0
+        Sunken = 1
+    End Enum
+
 
     <DefaultValue("Text")> _
     Public Property LText() As String

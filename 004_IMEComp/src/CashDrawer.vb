@@ -8,6 +8,34 @@ Public Class CashDrawer
     Dim message1 As String
     Dim message2 As String
     Private WithEvents oposDrawer As OPOSCashDrawerClass
+
+    ''' <summary>OpenCashDrawerの戻り値</summary>
+    Public Enum ERROR_TYPE
+        SUCCESS = 0
+        BUSY = 1
+    End Enum
+
+    ''' <summary>
+    ''' Opens, claims and enables the named drawer.
+    ''' </summary>
+    Public Sub New(ByVal deviceName As String)
+        oposDrawer = New OPOSCashDrawerClass
+        oposDrawer.Open(deviceName)
+        oposDrawer.ClaimDevice(1000)
+        oposDrawer.DeviceEnabled = True
+    End Sub
+
+    ''' <summary>
+    ''' ドロワーの解放
+    ''' </summary>
+    Public Sub Quit()
+        If oposDrawer IsNot Nothing Then
+            oposDrawer.DeviceEnabled = False
+            oposDrawer.ReleaseDevice()
+            oposDrawer.Close()
+            oposDrawer = Nothing
+        End If
+    End Sub
     ''' <summary>
     ''' Codes 0 and 1 set the drawer state, and 2001 to 2004 set the power state. Any other code
     ''' leaves both messages unchanged.

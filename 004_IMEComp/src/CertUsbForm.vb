@@ -1,4 +1,4 @@
-Imports Cert
+Imports IMEComp.Cert
 Imports System.Windows.Forms
 Imports System.Management
 

@@ -252,6 +252,7 @@ Public Class ClientCom
 
             ret = Receive(buffer, err, timeout)
             If ret = 0 Then
+                ReceiveString = 0
                 data = System.Text.Encoding.Unicode.GetString(buffer, 0, buffer.Length)
 
             Else

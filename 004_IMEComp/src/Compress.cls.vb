@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.IO.Compression
 
 Public Class Compress
-    Public Shared Function b(ByVal data As Byte()) As Byte()
+    Public Shared Function Compress(ByVal data As Byte()) As Byte()
         Dim compressed As Byte()
         Dim defs As DeflateStream
         Dim out As New MemoryStream()

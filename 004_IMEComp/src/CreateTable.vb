@@ -44,6 +44,13 @@ Public Class CreateTable
     End Sub
 
     ''' <summary>
+    ''' alter table (the upgrade steps of UtilityMenuForm)
+    ''' </summary>
+    Public Sub AlterTable(ByVal path As String, ByVal commandText As String)
+        c(path, commandText)
+    End Sub
+
+    ''' <summary>
     ''' Compacts sourceDB through a sibling file named sourceDB &amp; ".cmp". Returns 0 once the
     ''' copy-back succeeds and 2 on any exception, a missing source file included, so 1 and -1 are
     ''' never returned.

@@ -5,6 +5,33 @@ Public Class LineDisplay
     Private WithEvents oposDisplay As OPOSLineDisplayClass
     Private message2 As String
 
+    ''' <summary>WriteStringの戻り値</summary>
+    Public Enum ERROR_TYPE
+        SUCCESS = 0
+    End Enum
+
+    ''' <summary>
+    ''' Opens, claims and enables the named display.
+    ''' </summary>
+    Public Sub New(ByVal deviceName As String)
+        oposDisplay = New OPOSLineDisplayClass
+        oposDisplay.Open(deviceName)
+        oposDisplay.ClaimDevice(1000)
+        oposDisplay.DeviceEnabled = True
+    End Sub
+
+    ''' <summary>
+    ''' ディスプレイの解放
+    ''' </summary>
+    Public Sub Quit()
+        If oposDisplay IsNot Nothing Then
+            oposDisplay.DeviceEnabled = False
+            oposDisplay.ReleaseDevice()
+            oposDisplay.Close()
+            oposDisplay = Nothing
+        End If
+    End Sub
+
     Private Sub OPOSLineDisplay_StatusUpdateEvent(ByVal data As Integer)
         Dim msg As String
 

@@ -10,6 +10,35 @@ Public Class MyLog
         err = 2
         ope = 3
         com = 4
+        ' The names 003 logs under, each written to the file of its kind.
+        All = dbg
+        Debug = dbg
+        Info = dbg
+        Information = dbg
+        trace = dbg
+        NormalStatus = dbg
+        FormStartEnd = dbg
+        APPLICATION = dbg
+        KeisanAccess = ope
+        ComUp = com
+        [Error] = err
+        Error_ = err
+        ERROR_LEVEL = err
+        ERROR_LOG = err
+        ErrorType = err
+        EXCEPTION_TYPE = err
+        E = err
+        Fault = err
+        critical = err
+        Crit = err
+        SystemError = err
+        FUNC = err
+        ofile = err
+        Reg = err
+        Add = err
+        Warn = err
+        Warning = err
+        WairningStatus = err
     End Enum
 
     Private Shared _dbgLog As MyLogForm = Nothing

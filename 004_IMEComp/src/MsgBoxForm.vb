@@ -8,6 +8,16 @@ Public NotInheritable Class MsgBoxForm
         button1 = 1
         button2 = 2
         button3 = 3
+        Button12 = 12
+    End Enum
+    ''' <summary>ShowBoxの戻り値(押されたボタン)</summary>
+    Public Enum ButtonNo
+        No1 = 1
+        No2 = 2
+    End Enum
+    ''' <summary>ShowBoxのpicType</summary>
+    Public Enum Icons
+        Information = 1
     End Enum
 
     ''' <summary>

@@ -27,6 +27,40 @@ Public Class POSPrinter
     ''' </summary>
     Private Shared journalUseFlag As Boolean = False
 
+    ''' <summary>Write系メソッドの戻り値</summary>
+    Public Enum ERROR_TYPE
+        SUCCESS = 0
+    End Enum
+
+    ''' <summary>
+    ''' Opens, claims and enables the named printer. The logo at imagePath is stored as bitmap 1,
+    ''' which the receipts print with ESC|1B.
+    ''' </summary>
+    Public Sub New(ByVal deviceName As String, ByVal journal As Boolean, ByVal imagePath As String)
+        journalUseFlag = journal
+        oposPrinter = New OPOSPOSPrinter_CCO.OPOSPOSPrinterClass
+        With oposPrinter
+            .Open(deviceName)
+            .ClaimDevice(1000)
+            .DeviceEnabled = True
+            If Not imagePath Is Nothing AndAlso System.IO.File.Exists(imagePath) AndAlso .CapRecBitmap Then
+                .SetBitmap(1, OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, imagePath, CInt(.RecLineWidth * 2 / 3), OPOSPOSPrinter_CCO.OposPrinter.PTR_BM_CENTER)
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' プリンタの解放
+    ''' </summary>
+    Public Sub Quit()
+        If oposPrinter IsNot Nothing Then
+            oposPrinter.DeviceEnabled = False
+            oposPrinter.ReleaseDevice()
+            oposPrinter.Close()
+            oposPrinter = Nothing
+        End If
+    End Sub
+
 #Region "  ◆オープン・クローズのコールバック関数 ========="
 
     Private Sub OPOSPOSPrinter_ErrorEvent(ByVal ResultCode As Integer, ByVal ResultCodeExtended As Integer, ByVal ErrorLocus As Integer, ByRef pErrorResponse As Integer)

@@ -159,6 +159,25 @@ Public Class ScreenForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Closes the cover from any thread and raises the form that was active under it.
+    ''' </summary>
+    Public Shared Sub CloseScreen()
+        If _form Is Nothing Then Exit Sub
+        If _form.InvokeRequired Then
+            _form.Invoke(New MethodInvoker(AddressOf CloseScreen))
+        Else
+            For Each f As Form In Application.OpenForms()
+                RemoveHandler f.Activated, AddressOf _owner_Activated
+            Next
+            _finishFlag = True
+            _form.Close()
+            _form = Nothing
+            _opened = 0
+            SetActive(Nothing)
+        End If
+    End Sub
+
     Public Shared Function IsOpen() As Boolean
         If _opened = 0 Then
             Return False

@@ -263,6 +263,7 @@ Public Class Server
 
             ret = Receive(buffer, err, timeout)
             If ret = 0 Then
+                ReceiveString = 0
                 data = System.Text.Encoding.Unicode.GetString(buffer)
             Else
                 err = "文字列受信エラー:" & ret & "(" & err & ")"

@@ -94,6 +94,26 @@ Public Class SplashForm
 
 
     ''' <summary>
+    ''' Closes the splash from any thread; ShowSplash can then show a new one.
+    ''' </summary>
+    Public Shared Sub CloseSplash()
+        If _form Is Nothing Then Exit Sub
+        If _form.InvokeRequired = True Then
+            _form.Invoke(New MethodInvoker(AddressOf CloseSplash))
+        Else
+            RemoveOwner()
+            If _owner IsNot Nothing Then
+                RemoveHandler _owner.Activated, AddressOf _owner_Activated
+                _owner = Nothing
+            End If
+            RemoveHandler Application.Idle, AddressOf Application_Idle
+            _finishFlag = True
+            _form.Close()
+            _form = Nothing
+        End If
+    End Sub
+
+    ''' <summary>
     ''' 背景画像をセット
     ''' </summary>
     Private Sub SetPicture(ByVal filePath As String)

@@ -1,0 +1,90 @@
+Imports System.Reflection
+Imports System.Runtime.Serialization
+Imports System.Text
+
+''' <summary>The rules the jobs rest on: version checks, compression, encryption, settings file, byte padding.</summary>
+Public Class RulesTest
+
+    Private Shared Function Invoke(name As String, ParamArray args() As Object) As Object
+        Dim menu As Object = FormatterServices.GetUninitializedObject(GetType(UtilityMenuForm))
+        Return GetType(UtilityMenuForm).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(menu, args)
+    End Function
+
+    Private Shared Sub SetVersion(prefix As String, ParamArray parts() As Integer)
+        Dim names() As String = {"MajorVersion", "MinorVersion", "MajorRevision", "MinorRevision"}
+        For i As Integer = 0 To 3
+            GetType(UtilityMenuForm).GetField("_" & prefix & names(i), BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, parts(i))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Is2DigitTakesOneOrTwoDigitsOnly()
+        Assert.True(CBool(Invoke("Is2Digit", "07")))
+        Assert.True(CBool(Invoke("Is2Digit", "8")))
+        Assert.False(CBool(Invoke("Is2Digit", "100")))
+        Assert.False(CBool(Invoke("Is2Digit", "1a")))
+        Assert.False(CBool(Invoke("Is2Digit", "")))
+    End Sub
+
+    <Fact>
+    Public Sub CheckVRRunsAStepAbovePreAndWithinNewPartByPart()
+        SetVersion("pre", 0, 1, 0, 60)
+        SetVersion("new", 0, 1, 0, 75)
+        Assert.True(CBool(Invoke("CheckVR", 0, 1, 0, 62)))
+        Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 60)))
+        Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 76)))
+        ' each part of new is compared on its own, so 0.2.0.10 is below step 0.1.0.44
+        SetVersion("pre", 0, 0, 0, 0)
+        SetVersion("new", 0, 2, 0, 10)
+        Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 44)))
+    End Sub
+
+    <Fact>
+    Public Sub CompressRoundTripsAcrossTheReadBuffer()
+        For Each size As Integer In {0, 1024, 5000}
+            Dim data(size - 1) As Byte
+            For i As Integer = 0 To size - 1
+                data(i) = CByte((i * 7) Mod 251)
+            Next
+            Assert.Equal(data, Compress.Decompress(Compress.Compress(data)))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EncryptNeedsTheSamePassword()
+        Dim text As String = "店舗=12 " & New String("x"c, 2000)
+        Assert.Equal(text, Encrypt.DecryptString(Encrypt.EncryptString(text, "pw"), "pw"))
+        ' a key longer than 8 bytes is folded into the DES key
+        Assert.Equal(text, Encrypt.DecryptString(Encrypt.EncryptString(text, "a-much-longer-key"), "a-much-longer-key"))
+        Assert.NotEqual(Encrypt.EncryptString(text, "a-much-longer-key"), Encrypt.EncryptString(text, "a-much-longer-kez"))
+        Assert.ThrowsAny(Of Exception)(Function() Encrypt.DecryptString(Encrypt.EncryptString(text, "pw"), "px"))
+    End Sub
+
+    <Fact>
+    Public Sub ConfigFileKeepsSectionsAndWritesMissingKeys()
+        Dim file As String = Path.GetTempFileName()
+        FileIO.PutToIniFileBinFromString("[A]" & vbCrLf & "x=1" & vbCrLf & "[B]" & vbCrLf & "y=2", file, "pw")
+        Dim value As String = Nothing
+
+        Assert.Equal(1, ConfigFileIO.ReadBinIniFile("A", "y", "d", value, file, "pw"))
+        Assert.Equal("d", value)
+        Assert.Equal(0, ConfigFileIO.ReadWriteBinIniFile("A", "z", "3", value, file, "pw"))
+        ConfigFileIO.WriteBinIniFile("B", "y", 5, file, "pw")
+        Dim number As Integer
+        Assert.Equal(0, ConfigFileIO.ReadBinIniFile("B", "y", 0, number, file, "pw"))
+        Assert.Equal(5, number)
+        FileIO.GetFromBinIniFileToString(value, file, "pw")
+        Assert.Equal("[A]" & vbCrLf & "x=1" & vbCrLf & "z=3" & vbCrLf & "[B]" & vbCrLf & "y=5", value)
+    End Sub
+
+    <Fact>
+    Public Sub MyStringPadsByShiftJisBytes()
+        Dim sjis As Encoding = Encoding.GetEncoding("Shift_JIS")
+        Assert.Equal("ab   ", MyString.PadRight("ab", 5))
+        Assert.Equal("   ab", MyString.PadLeft("ab", 5))
+        Assert.Equal(" あい", MyString.PadLeft("あい", 5))
+        ' a cut through a double-byte character leaves a space, never half a character
+        Assert.Equal("あい ", MyString.PadRight("あいう", 5))
+        Assert.Equal(5, sjis.GetByteCount(MyString.PadRight2("あ", 5)))
+    End Sub
+End Class

@@ -1,0 +1,118 @@
+Imports System.Diagnostics
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>The jobs of Utility.exe (U1-U5) and the client/server exchange of the library.</summary>
+Public Class UtilityJobsTest
+
+    Private Shared Function Sqlite(db As String, sql As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("sqlite3", """" & db & """ """ & sql & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim out As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return out
+    End Function
+
+    <Fact>
+    Public Sub U1_UpgradeRunsTheStepsBetweenTheVersions()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "u1_" & Guid.NewGuid().ToString("N"))
+        Dim db As String = Path.Combine(root, "data", "db")
+        Directory.CreateDirectory(Path.Combine(root, "bin"))
+        Directory.CreateDirectory(db)
+        For Each name As String In {"receipt", "receiptSnd", "receiptRcv", "receiptSumChecked", "receiptSumUnchecked", "receiptUnchecked", "receiptT"}
+            Sqlite(Path.Combine(db, name & ".mdb"), "CREATE TABLE ReceiptSlipMaster (ReceiptCode TEXT); CREATE TABLE ReceiptSlipItemMaster (ReceiptIndex SMALLINT, GoodsCode INTEGER); INSERT INTO ReceiptSlipMaster VALUES ('1');")
+        Next
+        Sqlite(Path.Combine(db, "outstore.mdb"), "CREATE TABLE OutStoreSlipItemMaster (SlipIndex SMALLINT, GoodsCode INTEGER)")
+        Sqlite(Path.Combine(db, "supply.mdb"), "CREATE TABLE SupplySlipItemMaster (SlipIndex SMALLINT, GoodsCode INTEGER)")
+        Sqlite(Path.Combine(db, "registerService.mdb"), "CREATE TABLE RegisterServiceMaster (Code INTEGER)")
+
+        Dim programs As String = GetType(UtilityJobsTest).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyMetadataAttribute), False).Cast(Of Reflection.AssemblyMetadataAttribute)().Single().Value
+        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(programs, "Utility.exe") & """ 99 -preVR 0 1 0 60 -newVR 0 1 0 75") With {.UseShellExecute = False, .WorkingDirectory = Path.Combine(root, "bin")}
+        info.EnvironmentVariables("MONO_IOMAP") = "all"
+        Dim utility As Process = Process.Start(info)
+        ' the summary closes itself after 10 s, then the program ends
+        Assert.True(utility.WaitForExit(60000))
+        Assert.Equal(0, utility.ExitCode)
+
+        Assert.Contains("ReceiptIndex DOUBLE, GoodsCode DOUBLE", Sqlite(Path.Combine(db, "receiptUnchecked.mdb"), ".schema ReceiptSlipItemMaster"))
+        Assert.Contains("SlipIndex DOUBLE", Sqlite(Path.Combine(db, "supply.mdb"), ".schema"))
+        Assert.Contains("PtTreat", Sqlite(Path.Combine(db, "registerService.mdb"), ".schema"))
+        Assert.Equal("0", Sqlite(Path.Combine(db, "receiptReserve.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
+        Assert.Equal("1", Sqlite(Path.Combine(db, "receiptT.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
+    End Sub
+
+    <Fact>
+    Public Sub U2_EditorWritesAndReadsTheEncryptedFile()
+        Dim file As String = Path.GetTempFileName()
+        Dim editor As New ConfigEditorForm(file, "pass1")
+        editor.Show()
+        editor.Controls("DataText").Text = "[Store]" & vbCrLf & "StoreNo=12"
+        DirectCast(editor.Controls("WriteButton"), Button).PerformClick()
+
+        Assert.DoesNotContain("StoreNo", System.Text.Encoding.UTF8.GetString(IO.File.ReadAllBytes(file)))
+        Assert.Equal("[Store]" & vbCrLf & "StoreNo=12", New ConfigEditorForm(file, "pass1").Controls("DataText").Text)
+        Assert.NotEqual("[Store]" & vbCrLf & "StoreNo=12", New ConfigEditorForm(file, "other").Controls("DataText").Text)
+    End Sub
+
+    <Fact>
+    Public Sub U3_LicenceKeyToolFailsWithoutWmiAndWritesNoKey()
+        Dim failure As Exception = Nothing
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(sender, e) failure = e.Exception
+        AddHandler Application.ThreadException, handler
+        CertUsbForm.ShowForm()
+        RemoveHandler Application.ThreadException, handler
+
+        Assert.IsType(Of NotImplementedException)(failure)
+        Dim drives As ListBox = Application.OpenForms.OfType(Of CertUsbForm)().Single().Controls.OfType(Of ListBox)().Single()
+        Assert.DoesNotContain(drives.Items.Cast(Of String)(), Function(item) item.Contains("USB"))
+    End Sub
+
+    <Fact>
+    Public Sub U4_LogsShowOnlyOnceOpenedAndEach003TypeLandsInItsFile()
+        Dim base As String = Path.Combine(Path.GetTempPath(), "u4_" & Guid.NewGuid().ToString("N"), "bin") & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(base)
+        FileIO.PutToIniFileBinFromString("[Log]" & vbCrLf & "ErrFileName=err.log", base & "config.dat", "pw")
+        Assert.Equal(-1, MyLog.ShowLog(MyLog.LogType.err))
+
+        Assert.Equal(0, MyLog.OpenLogFile(base, "config.dat", "pw"))
+        MyLog.WriteLog("price lookup failed", MyLog.LogType.ErrorType)
+        Assert.Equal(0, MyLog.ShowLog(MyLog.LogType.err))
+        Assert.Contains("price lookup failed", IO.File.ReadAllText(base & "err.log", System.Text.Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
+    <Fact>
+    Public Sub U5_Menu6ReturnsAndMenu8OpensTmp1Form()
+        Dim menu As New UtilityMenuForm()
+        menu.Show()
+        DirectCast(menu.Controls("Button6"), Button).PerformClick()
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
+        DirectCast(menu.Controls("Button8"), Button).PerformClick()
+        Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
+    End Sub
+
+    ''' <summary>Answers every command with its text reversed, as a server program would.</summary>
+    Private Class ReverseServer
+        Inherits Server
+        Public Sub New(client As TcpClient, key As String)
+            MyBase.New(client, key)
+        End Sub
+        Protected Overrides Sub RcvCommand(rcv As String, ByRef snd As String)
+            snd = StrReverse(rcv)
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub ClientLogsOnToServerAndGetsAnswers()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim accept = Threading.Tasks.Task.Run(Sub() Call New ReverseServer(listener.AcceptTcpClient(), "comkey").Start())
+        Dim client As New ClientCom("127.0.0.1", DirectCast(listener.LocalEndpoint, IPEndPoint).Port, "comkey", "7", "pw", 5000)
+        Dim res As String = Nothing
+
+        Assert.True(client.IsOpen)
+        Assert.True(client.IsAlive(5000))
+        Assert.Equal(0, client.GetResponse("GET abc", res, 5000))
+        Assert.Equal("cba TEG", res)
+        client.ComExit()
+        listener.Stop()
+    End Sub
+End Class
