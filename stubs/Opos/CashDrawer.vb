@@ -4,32 +4,11 @@
 Namespace Global.OposCashDrawer_CCO
 
     Public Class OPOSCashDrawerClass
-        Public Property DeviceName As String = ""
+        Inherits Opos.OposDevice
         Public ReadOnly Property DrawerOpened As Boolean = False
-        Public ReadOnly Property ResultCode As Integer = 0
-        Public ReadOnly Property ResultCodeExtended As Integer = 0
-
-        Public Function Open(ByVal DeviceName As String) As Integer
-            Me.DeviceName = DeviceName
-            Return 0
-        End Function
-
-        Public Function ClaimDevice(ByVal Timeout As Integer) As Integer
-            Return 0
-        End Function
-
-        Public Property DeviceEnabled As Boolean
-
-        Public Function ReleaseDevice() As Integer
-            Return 0
-        End Function
-
-        Public Function Close() As Integer
-            Return 0
-        End Function
 
         Public Function OpenDrawer() As Integer
-            OPOSPOSPrinter_CCO.DeviceFile.Append("cashdrawer.txt", Now.ToString("yyyy/MM/dd HH:mm:ss") & " " & DeviceName & " OpenDrawer" & vbNewLine)
+            Append("cashdrawer.txt", Now.ToString("yyyy/MM/dd HH:mm:ss") & " " & DeviceName & " OpenDrawer" & vbNewLine)
             Return 0
         End Function
     End Class

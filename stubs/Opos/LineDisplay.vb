@@ -4,10 +4,9 @@
 Namespace Global.OposLineDisplay_CCO
 
     Public Class OPOSLineDisplayClass
+        Inherits Opos.OposDevice
         Private Const FileName As String = "linedisplay.txt"
 
-        Public Property DeviceName As String = ""
-        Public ReadOnly Property ResultCode As Integer = 0
         Public ReadOnly Property CapCustomGlyph As Boolean = False
         Public Property BinaryConversion As Integer
         Public Property InterCharacterWait As Integer
@@ -16,31 +15,12 @@ Namespace Global.OposLineDisplay_CCO
         Public Property MarqueeType As Integer
         Public Property MarqueeUnitWait As Integer
 
-        Public Function Open(ByVal DeviceName As String) As Integer
-            Me.DeviceName = DeviceName
-            Return 0
-        End Function
-
-        Public Function ClaimDevice(ByVal Timeout As Integer) As Integer
-            Return 0
-        End Function
-
-        Public Property DeviceEnabled As Boolean
-
-        Public Function ReleaseDevice() As Integer
-            Return 0
-        End Function
-
-        Public Function Close() As Integer
-            Return 0
-        End Function
-
         Public Function ClearText() As Integer
             Return 0
         End Function
 
         Public Function DisplayText(ByVal Data As String, ByVal Attribute As Integer) As Integer
-            OPOSPOSPrinter_CCO.DeviceFile.Append(FileName, Data & vbNewLine)
+            Append(FileName, Data & vbNewLine)
             Return 0
         End Function
 

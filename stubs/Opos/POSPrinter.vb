@@ -34,16 +34,8 @@ Namespace Global.OPOSPOSPrinter_CCO
         PTR_SUE_REC_PAPEROK = 26
     End Enum
 
-    ''' <summary>Appends what a device would print, open or show to its text file in ..\log.</summary>
-    Friend Module DeviceFile
-        Public Sub Append(ByVal fileName As String, ByVal text As String)
-            Dim dir As String = System.IO.Path.Combine("..", "log")
-            System.IO.Directory.CreateDirectory(dir)
-            System.IO.File.AppendAllText(System.IO.Path.Combine(dir, fileName), text)
-        End Sub
-    End Module
-
     Public Class OPOSPOSPrinterClass
+        Inherits Opos.OposDevice
         Private Const FileName As String = "posprinter.txt"
         Private ReadOnly pending As New System.Text.StringBuilder()
         Private inTransaction As Boolean
@@ -60,26 +52,6 @@ Namespace Global.OPOSPOSPrinter_CCO
         Public ReadOnly Property CapRecBarCode As Boolean = True
         Public ReadOnly Property CapRecRight90 As Boolean = True
         Public ReadOnly Property State As Integer = OposPrinter.PTR_S_IDLE
-        Public ReadOnly Property ResultCode As Integer = 0
-        Public ReadOnly Property ResultCodeExtended As Integer = 0
-
-        Public Function Open(ByVal DeviceName As String) As Integer
-            Return 0
-        End Function
-
-        Public Function ClaimDevice(ByVal Timeout As Integer) As Integer
-            Return 0
-        End Function
-
-        Public Property DeviceEnabled As Boolean
-
-        Public Function ReleaseDevice() As Integer
-            Return 0
-        End Function
-
-        Public Function Close() As Integer
-            Return 0
-        End Function
 
         ''' <summary>Inside a transaction the output is held until the transaction ends, as on the device.</summary>
         Public Function TransactionPrint(ByVal Station As Integer, ByVal Control As Integer) As Integer
@@ -123,7 +95,7 @@ Namespace Global.OPOSPOSPrinter_CCO
 
         Private Sub Flush()
             If pending.Length > 0 Then
-                DeviceFile.Append(FileName, pending.ToString())
+                Append(FileName, pending.ToString())
                 pending.Clear()
             End If
         End Sub
