@@ -25,4 +25,6 @@ done
 
 cd "$run/bin"
 export MONO_IOMAP=all
+# the Windows font names of the forms, mapped to the IPA fonts
+export FONTCONFIG_FILE="$root/stubs/Windows/fonts.conf"
 exec mono "$prog" "$@"

@@ -32,6 +32,18 @@ Partial Public Class BaseSmallForm2
     Protected Overridable Sub HidedForm()
     End Sub
 
+    ''' <summary>
+    ''' Hides the dialog instead of closing it, then calls HidedForm.
+    ''' </summary>
+    Protected Sub HideForm()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf HideForm))
+        Else
+            Me.Hide()
+            Call HidedForm()
+        End If
+    End Sub
+
     Protected Overridable Sub LoadedForm()
     End Sub
 

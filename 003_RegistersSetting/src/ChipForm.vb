@@ -156,6 +156,16 @@ Partial Public NotInheritable Class ChipForm
     End Sub
 
     ''' <summary>
+    ''' Hides the note and drops the owner's Activated handler that ShowPopup added.
+    ''' </summary>
+    Private Sub HideForm()
+        If Not Owner Is Nothing Then
+            RemoveHandler Owner.Activated, AddressOf _owner_Activated
+        End If
+        Hide()
+    End Sub
+
+    ''' <summary>
     ''' Nothing is shown when title and caption are both Nothing or empty. locType 0 treats location
     ''' as the note's bottom-right corner; any other value treats it as the top-left. A parent that
     ''' is not a Form makes the cast throw.

@@ -58,6 +58,8 @@ Public Class Config
 
         Dim orderUseFlag As Integer
 
+        Dim torrenia As Integer
+
         Dim receiptLast As String
 
         Dim journalUseFlag As String
@@ -679,6 +681,13 @@ Public Class Config
         _config.orderUseFlag = val
         ConfigFileIO.WriteBinIniFile("User", "OrderUse", _config.orderUseFlag, _basePath & _configPath, _configPassword)
     End Sub
+
+    ''' <summary>
+    ''' 1 turns on the store's own report layout (User/Torrenia, 0 by default).
+    ''' </summary>
+    Public Shared Function GetTorrenia() As Integer
+        Return _config.torrenia
+    End Function
 
     Public Shared Function GetReceiptLast() As String
         Return _config.receiptLast
@@ -2211,6 +2220,7 @@ Public Class Config
             ConfigFileIO.ReadWriteBinIniFile("User", "PosPrinter3Use", 0, _config.posPrinter3UseFlag, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("User", "PosPrinter23Name", "", _config.posPrinter23Name, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("User", "OrderUse", 0, _config.orderUseFlag, _basePath & _configPath, _configPassword)
+            ConfigFileIO.ReadWriteBinIniFile("User", "Torrenia", 0, _config.torrenia, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("User", "ConnectHost", "192.168.1.1", _config.connectAddress, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("User", "ConnectPort", 11012, _config.connectPort, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("User", "PointConnectHost", "192.168.1.1", _config.pointConnectAddress, _basePath & _configPath, _configPassword)

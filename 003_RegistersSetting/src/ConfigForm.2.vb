@@ -3,7 +3,7 @@ Imports Registers.Table
 Imports Registers.Database.Config
 
 Partial Public Class ConfigForm
-    Inherits Registers.Tool.BaseFButtonForm1
+    Inherits BaseFButtonForm1
 
     Private Shared ReadOnly versionType As Integer = -1
 
@@ -214,7 +214,7 @@ Partial Public Class ConfigForm
         Dim msgBoxResult As Integer
 
         '登録
-        msgBoxResult = Registers.Tool.MsgBoxForm.ShowBox(Me, "設定登録", "登録しますか？", "取消", "登録", 1, 0)
+        msgBoxResult = MsgBoxForm.ShowBox(Me, "設定登録", "登録しますか？", "取消", "登録", 1, 0)
 
         ' Buttons are numbered by position, matching F12 where 1 is the first button. Here 2 is
         ' the second button, 登録, so only that choice saves and any other result leaves the
@@ -240,7 +240,7 @@ Partial Public Class ConfigForm
 
         Dim msgBoxResult As Integer
 
-        msgBoxResult = Registers.Tool.MsgBoxForm.ShowBox(Me, "設定", "閉じますか？", "はい", "いいえ", 0, 0)
+        msgBoxResult = MsgBoxForm.ShowBox(Me, "設定", "閉じますか？", "はい", "いいえ", 0, 0)
 
         ' Only the first button, はい, closes the form, and every other result keeps it open.
         If msgBoxResult = 1 Then

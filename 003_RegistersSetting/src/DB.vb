@@ -561,4 +561,15 @@ Partial Public Class DB
     Public Shared ReadOnly COUPON_NAME As String = "金券            "
     Public Shared ReadOnly POINTCHANGE_NAME As String = "ポイント値引    "
 
+    ''' <summary>
+    ''' objFlg 0: the in-memory data sets may be read.
+    ''' </summary>
+    Public Enum DBObjType
+        Normal = 0
+    End Enum
+
+    Public Enum ObjectAccess
+        Enable = 0
+    End Enum
+
 End Class

@@ -160,23 +160,23 @@ Partial Public Class GoodsMasterForm
 
             ' 後始末  
             If (oSheetG IsNot Nothing) Then
-                Marshal.FinalReleaseComObject(oSheetG)
+                If Marshal.IsComObject(oSheetG) Then Marshal.FinalReleaseComObject(oSheetG)
             End If
             If (oSheets IsNot Nothing) Then
-                Marshal.FinalReleaseComObject(oSheets)
+                If Marshal.IsComObject(oSheets) Then Marshal.FinalReleaseComObject(oSheets)
             End If
 
             If (objBook IsNot Nothing) Then
                 objBook.Close(False)
-                Marshal.FinalReleaseComObject(objBook)
+                If Marshal.IsComObject(objBook) Then Marshal.FinalReleaseComObject(objBook)
             End If
             If (objBooks IsNot Nothing) Then
-                Marshal.FinalReleaseComObject(objBooks)
+                If Marshal.IsComObject(objBooks) Then Marshal.FinalReleaseComObject(objBooks)
             End If
 
             If (objApp IsNot Nothing) Then
                 objApp.Quit()
-                Marshal.FinalReleaseComObject(objApp)
+                If Marshal.IsComObject(objApp) Then Marshal.FinalReleaseComObject(objApp)
             End If
 
             If status = 0 Then

@@ -77,6 +77,28 @@ Partial Public Class InputUserForm0
         End If
     End Sub
 
+    ''' <summary>
+    ''' While the dialog is open, activating its owner brings the dialog back to the front.
+    ''' </summary>
+    Private Shared Sub _owner_Activated(ByVal sender As Object, ByVal e As EventArgs)
+        If _form IsNot Nothing Then
+            _form.Activate()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Closes the dialog past the FormClosing guard and frees the shared instance, so the next
+    ''' ShowBox opens a new one.
+    ''' </summary>
+    Private Sub CloseForm()
+        _finishFlag = True
+        If Owner IsNot Nothing Then
+            RemoveHandler Owner.Activated, AddressOf _owner_Activated
+        End If
+        Close()
+        _form = Nothing
+    End Sub
+
     Private Sub InputUserForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CurrentUserLabel.Text = "現係員　番号　" & User.GetCurrentUserId()
         CurrentUserNameLabel.Text = "名前　" & User.GetCurrentUserName()

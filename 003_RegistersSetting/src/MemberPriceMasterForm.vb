@@ -223,7 +223,7 @@ Partial Public Class MemberPriceMasterForm
         Dim TaxConfig1 As Integer = -2 '外税（内税）設定
 
         If SetOperationForm.ShowForm(Me, Operator1, Operand1, Round1, Figures1, TaxConfig1) = 0 Then
-            ChangeAll(Operator1, Operand1, Figures1, Round1, TaxConfig1)
+            ChangeAll(Operator1, Operand1, Round1, Figures1, TaxConfig1)
         End If
     End Sub
 

@@ -509,7 +509,7 @@ Public Class Printer2
     Public Shared Sub OutSlipPath1(ByVal path As String)
 
         If My.Computer.FileSystem.FileExists(path) Then
-            _bmp1 = System.Drawing.Image.FromFile(path)
+            _bmp1 = System.Drawing.Image.FromFile(IO.Path.GetFullPath(path))
         End If
 
     End Sub
@@ -517,7 +517,7 @@ Public Class Printer2
     Public Shared Sub OutSlipPath2(ByVal path As String)
 
         If My.Computer.FileSystem.FileExists(path) Then
-            _bmp2 = System.Drawing.Image.FromFile(path)
+            _bmp2 = System.Drawing.Image.FromFile(IO.Path.GetFullPath(path))
         End If
 
     End Sub
@@ -525,7 +525,7 @@ Public Class Printer2
     Public Shared Sub OutSlipPath3(ByVal path As String)
 
         If My.Computer.FileSystem.FileExists(path) Then
-            _bmp3 = System.Drawing.Image.FromFile(path)
+            _bmp3 = System.Drawing.Image.FromFile(IO.Path.GetFullPath(path))
         End If
 
     End Sub
@@ -533,7 +533,7 @@ Public Class Printer2
     Public Shared Sub OutSlipPath4(ByVal path As String)
 
         If My.Computer.FileSystem.FileExists(path) Then
-            _bmp4 = System.Drawing.Image.FromFile(path)
+            _bmp4 = System.Drawing.Image.FromFile(IO.Path.GetFullPath(path))
         End If
 
     End Sub

@@ -99,7 +99,7 @@ Public Class ReceiptCom
         ' マスタデータ取得
         DebugWrite("send")
         If (DB.GetPause() = False) Then
-            intRet = SendCom.Open(Config.GetConnectAddress, Config.GetConnectPort, "posuser", "99", "99")
+            intRet = SendCom.Open(Config.GetConnectAddress, Config.GetConnectPort, "YOUR_COM_PASSWORD", "99", "99")
             If intRet = 0 Then
                 Try
                     DebugWrite("send checked")

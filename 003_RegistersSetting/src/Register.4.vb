@@ -1,6 +1,6 @@
 Imports System.Drawing.Printing
 Imports DotNetBarcode
-Imports Interop.JRO
+Imports JRO
 Imports Microsoft.Office.Interop
 Imports System.Data.OleDb
 Imports Ionic.Zip

@@ -3,7 +3,7 @@ Imports System.Runtime.InteropServices
 Imports System.Environment
 Imports MyUtility
 Imports MyUtility.Math
-Imports MyUtility.DB
+Imports Registers.Setting.DB
 Imports MyUtility.InOut
 Imports MyUtility.Mail
 Imports MyUtility.File

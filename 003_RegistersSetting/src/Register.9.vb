@@ -1,5 +1,4 @@
 Partial Public Class Register
-    Inherits BaseForm1
 
     '　一時保留
 
@@ -748,4 +747,29 @@ Partial Public Class Register
         Public type As Integer
         Public index As Integer
     End Structure
+
+    ''' <summary>
+    ''' The kinds of tableItem rows, the type values 1 to 6 that DisplayOrderGoodsItemOne tests.
+    ''' </summary>
+    Public Enum DataType
+        goods = 1
+        mmt = 2
+        bottleReturn = 3
+        giftCard = 4
+        creditData = 5
+        couponPointChange = 6
+    End Enum
+
+    Public Enum tableItemType
+        TypeGoods = DataType.goods
+        TypeMmt = DataType.mmt
+    End Enum
+
+    ''' <summary>
+    ''' opeModeFlag values: 0 sale; 6 discard, which moves goods but no money.
+    ''' </summary>
+    Public Enum OpeModeType
+        Normal = 0
+        Moving = 6
+    End Enum
 End Class

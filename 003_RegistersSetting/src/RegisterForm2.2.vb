@@ -14,7 +14,7 @@ Partial Public Class RegisterForm2
     ''' VB array bounds are upper indexes, so this holds 24 labels (0 to 23) and pageLabel holds 10
     ''' (0 to 9). Being Shared, every instance of this form uses the same arrays.
     ''' </summary>
-    Private Shared buttonLabels(23) As ButtonLabel
+    Private Shared buttonLabel(23) As ButtonLabel
     Private Shared pageLabel(9) As ButtonLabel
 
 #Region " Windows フォーム デザイナで生成されたコード "

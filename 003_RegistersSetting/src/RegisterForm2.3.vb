@@ -353,10 +353,11 @@ Partial Public Class RegisterForm2
             r.SetActivateControl()
             Select Case tagname
                 Case "00"
-                    ' In SendKeys syntax, "{0 2}" repeats the 0 key twice.
-                    My.Computer.Keyboard.SendKeys("{0 2}", False)
+                    ' Digits have no special meaning to SendKeys, so they are sent bare; Mono's
+                    ' SendKeys refuses a single character or a repeat count in braces.
+                    My.Computer.Keyboard.SendKeys("00", False)
                 Case Else
-                    My.Computer.Keyboard.SendKeys("{" & tagname & "}", False)
+                    My.Computer.Keyboard.SendKeys(tagname, False)
             End Select
         End SyncLock
     End Sub
@@ -670,9 +671,33 @@ Partial Public Class RegisterForm2
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' Reloads the touch keys from touch.mdb and redraws them on every open touch register screen
+    ''' after a master change. A screen that is not open is left alone and reads them when it opens.
+    ''' </summary>
+    Public Shared Sub UpdateForm()
+        For Each f As RegisterForm2 In Application.OpenForms.OfType(Of RegisterForm2)().ToArray()
+            f.Invoke(New MethodInvoker(Sub()
+                                           If DB.GetTouchPanel(touchPanelDR) = 0 Then
+                                               f.UpdatePageButton()
+                                               f.UpdateButton()
+                                           End If
+                                       End Sub))
+        Next
+    End Sub
+
 #End Region
 
 #Region "レジボタン"
+
+    ''' <summary>
+    ''' Redraws the register buttons of every open touch register screen after their texts change.
+    ''' </summary>
+    Public Shared Sub UpdateFormRegButton()
+        For Each f As RegisterForm2 In Application.OpenForms.OfType(Of RegisterForm2)().ToArray()
+            f.Invoke(New MethodInvoker(AddressOf f.UpdateRegiButton))
+        Next
+    End Sub
 
     Private Sub UpdateRegiButton()
         ' Button n takes configured text n. The 13 buttons match Config indices 1 to 13.

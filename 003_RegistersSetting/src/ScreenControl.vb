@@ -6,6 +6,7 @@ Imports System.Threading
 ''' minutes. Zero or less disables it, and counting pauses while the lock screen is open.
 ''' </summary>
 Public Class ScreenControl
+	Public Const WM_MOUSEWHEEL As Integer = &H20A
 	Private Shared _finish As Boolean = False
 	Private Shared _nonTouchTime As Long = 0
 	Private Shared _owner As Form = Nothing

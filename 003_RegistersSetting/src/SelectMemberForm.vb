@@ -1,6 +1,9 @@
 Partial Public Class SelectMemberForm
     Inherits BaseSmallForm1
 
+    Public Const ERROR_NONE As Integer = 0
+    Public Const ERROR_CANCEL As Integer = 1
+
     Private Shared okFlag As Integer = 0
     Public Shared Function ShowForm(ByVal owner As Form, ByVal searchMemberCode As Double(), ByVal searchMemberName As String(), ByVal searchMemberPoint As Double(), ByVal searchMemberDisenabled As Boolean(), ByRef memberCode As Double, ByRef memberName As String, ByRef memberPoint As Double, ByRef memberDisenabled As Boolean) As Integer
         ' Stays ERROR_CANCEL unless OK was chosen, whichever way the dialog closed.

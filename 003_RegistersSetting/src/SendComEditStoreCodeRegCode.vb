@@ -17,7 +17,7 @@ Public Class SendComEditStoreCodeRegCode
         Dim client As ClientCom = Nothing
 
         Try
-            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "torito", "99", "99", 10000)
+            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 10000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -70,7 +70,7 @@ Public Class SendComEditStoreCodeRegCode
         Dim client As ClientCom = Nothing
 
         Try
-            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "torito", "99", "99", 10000)
+            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 10000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''

@@ -33,7 +33,7 @@ Public Class SendComMember
         Dim client As ClientCom = Nothing
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -120,7 +120,7 @@ Public Class SendComMember
             If Config.GetConnectAddress IsNot Nothing AndAlso Config.GetConnectAddress.Length > 0 AndAlso _
                     Config.GetOwnInfoSalesSearch() = 0 Then
 
-                client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "torito", "99", "99", 3000)
+                client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
                 ' Return inside Try still runs Finally, which skips ComExit because the connection
                 ' is not open.
                 If client Is Nothing OrElse client.IsOpen = False Then
@@ -185,7 +185,7 @@ Public Class SendComMember
 
         Try
             ' This goes to the host, not the point server.
-            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetConnectAddress(), Config.GetConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -243,7 +243,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -329,7 +329,7 @@ Public Class SendComMember
         Dim client As ClientCom = Nothing
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -401,7 +401,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -446,7 +446,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -523,7 +523,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -622,7 +622,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -719,7 +719,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -768,7 +768,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -821,7 +821,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''
@@ -881,7 +881,7 @@ Public Class SendComMember
 
 
         Try
-            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "torito", "99", "99", 3000)
+            client = New ClientCom(Config.GetPointConnectAddress(), Config.GetPointConnectPort(), "YOUR_COM_PASSWORD", "99", "99", 3000)
             If Not client Is Nothing AndAlso client.IsOpen = True Then
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''

@@ -641,6 +641,13 @@ Public NotInheritable Class SubDisplayForm
         End If
     End Sub
 
+    Private Sub SubDisplayForm_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        ' The press point is where a left-button drag in SubDisplayForm_MouseMove starts from.
+        If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
+            mousePoint = New Point(e.X, e.Y)
+        End If
+    End Sub
+
     Public Shared Sub PauseForm()
         Try
             _instance.HideForm()
@@ -679,7 +686,7 @@ Public NotInheritable Class SubDisplayForm
             _instance.Show()
             threadFlag = 1
             Dim th As New Threading.Thread(New Threading.ThreadStart( _
-                AddressOf SubDisplayForm.ThreadFunc))
+                AddressOf ThreadFunc))
             th.Name = "StartSubDisplayShow"
             th.IsBackground = True
             th.Start()

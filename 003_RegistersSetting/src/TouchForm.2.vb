@@ -19,7 +19,7 @@ Partial Public NotInheritable Class TouchForm
     Private Shared touchPanelDR() As DataRow = Nothing
     Private Shared touchDR As DataRow = Nothing
 
-    Private Shared buttonLabel(47) As ButtonLabel
+    Private Shared buttonLabels(47) As ButtonLabel
     Private Shared pageLabel(9) As ButtonLabel
 
     Private Shared showFlag As Integer = 0
@@ -221,54 +221,54 @@ Partial Public NotInheritable Class TouchForm
             .ButtonLabelRad12.RadioButtonState = False
             .page = 1
 
-            buttonLabel(0) = .ButtonLabel11
-            buttonLabel(1) = .ButtonLabel12
-            buttonLabel(2) = .ButtonLabel13
-            buttonLabel(3) = .ButtonLabel14
-            buttonLabel(4) = .ButtonLabel15
-            buttonLabel(5) = .ButtonLabel16
-            buttonLabel(6) = .ButtonLabel17
-            buttonLabel(7) = .ButtonLabel18
-            buttonLabel(8) = .ButtonLabel21
-            buttonLabel(9) = .ButtonLabel22
-            buttonLabel(10) = .ButtonLabel23
-            buttonLabel(11) = .ButtonLabel24
-            buttonLabel(12) = .ButtonLabel25
-            buttonLabel(13) = .ButtonLabel26
-            buttonLabel(14) = .ButtonLabel27
-            buttonLabel(15) = .ButtonLabel28
-            buttonLabel(16) = .ButtonLabel31
-            buttonLabel(17) = .ButtonLabel32
-            buttonLabel(18) = .ButtonLabel33
-            buttonLabel(19) = .ButtonLabel34
-            buttonLabel(20) = .ButtonLabel35
-            buttonLabel(21) = .ButtonLabel36
-            buttonLabel(22) = .ButtonLabel37
-            buttonLabel(23) = .ButtonLabel38
-            buttonLabel(24) = .ButtonLabel41
-            buttonLabel(25) = .ButtonLabel42
-            buttonLabel(26) = .ButtonLabel43
-            buttonLabel(27) = .ButtonLabel44
-            buttonLabel(28) = .ButtonLabel45
-            buttonLabel(29) = .ButtonLabel46
-            buttonLabel(30) = .ButtonLabel47
-            buttonLabel(31) = .ButtonLabel48
-            buttonLabel(32) = .ButtonLabel51
-            buttonLabel(33) = .ButtonLabel52
-            buttonLabel(34) = .ButtonLabel53
-            buttonLabel(35) = .ButtonLabel54
-            buttonLabel(36) = .ButtonLabel55
-            buttonLabel(37) = .ButtonLabel56
-            buttonLabel(38) = .ButtonLabel57
-            buttonLabel(39) = .ButtonLabel58
-            buttonLabel(40) = .ButtonLabel61
-            buttonLabel(41) = .ButtonLabel62
-            buttonLabel(42) = .ButtonLabel63
-            buttonLabel(43) = .ButtonLabel64
-            buttonLabel(44) = .ButtonLabel65
-            buttonLabel(45) = .ButtonLabel66
-            buttonLabel(46) = .ButtonLabel67
-            buttonLabel(47) = .ButtonLabel68
+            buttonLabels(0) = .ButtonLabel11
+            buttonLabels(1) = .ButtonLabel12
+            buttonLabels(2) = .ButtonLabel13
+            buttonLabels(3) = .ButtonLabel14
+            buttonLabels(4) = .ButtonLabel15
+            buttonLabels(5) = .ButtonLabel16
+            buttonLabels(6) = .ButtonLabel17
+            buttonLabels(7) = .ButtonLabel18
+            buttonLabels(8) = .ButtonLabel21
+            buttonLabels(9) = .ButtonLabel22
+            buttonLabels(10) = .ButtonLabel23
+            buttonLabels(11) = .ButtonLabel24
+            buttonLabels(12) = .ButtonLabel25
+            buttonLabels(13) = .ButtonLabel26
+            buttonLabels(14) = .ButtonLabel27
+            buttonLabels(15) = .ButtonLabel28
+            buttonLabels(16) = .ButtonLabel31
+            buttonLabels(17) = .ButtonLabel32
+            buttonLabels(18) = .ButtonLabel33
+            buttonLabels(19) = .ButtonLabel34
+            buttonLabels(20) = .ButtonLabel35
+            buttonLabels(21) = .ButtonLabel36
+            buttonLabels(22) = .ButtonLabel37
+            buttonLabels(23) = .ButtonLabel38
+            buttonLabels(24) = .ButtonLabel41
+            buttonLabels(25) = .ButtonLabel42
+            buttonLabels(26) = .ButtonLabel43
+            buttonLabels(27) = .ButtonLabel44
+            buttonLabels(28) = .ButtonLabel45
+            buttonLabels(29) = .ButtonLabel46
+            buttonLabels(30) = .ButtonLabel47
+            buttonLabels(31) = .ButtonLabel48
+            buttonLabels(32) = .ButtonLabel51
+            buttonLabels(33) = .ButtonLabel52
+            buttonLabels(34) = .ButtonLabel53
+            buttonLabels(35) = .ButtonLabel54
+            buttonLabels(36) = .ButtonLabel55
+            buttonLabels(37) = .ButtonLabel56
+            buttonLabels(38) = .ButtonLabel57
+            buttonLabels(39) = .ButtonLabel58
+            buttonLabels(40) = .ButtonLabel61
+            buttonLabels(41) = .ButtonLabel62
+            buttonLabels(42) = .ButtonLabel63
+            buttonLabels(43) = .ButtonLabel64
+            buttonLabels(44) = .ButtonLabel65
+            buttonLabels(45) = .ButtonLabel66
+            buttonLabels(46) = .ButtonLabel67
+            buttonLabels(47) = .ButtonLabel68
 
             pageLabel(0) = .ButtonLabelRad1
             pageLabel(1) = .ButtonLabelRad2
@@ -320,6 +320,36 @@ Partial Public NotInheritable Class TouchForm
 
         Return retc
     End Function
+
+    ''' <summary>
+    ''' Reloads the touch keys from touch.mdb and redraws the panel after a master change. Nothing
+    ''' is drawn until ShowForm(parent) has bound the key arrays.
+    ''' </summary>
+    Public Shared Sub UpdateForm()
+        If _instance.IsDisposed OrElse pageLabel(0) Is Nothing Then Return
+        If _instance.InvokeRequired Then
+            _instance.Invoke(New MethodInvoker(AddressOf UpdateForm))
+            Return
+        End If
+
+        If DB.GetTouchPanel(touchPanelDR) = 0 Then
+            _instance.UpdatePageButton()
+            _instance.UpdateButton()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Redraws the register buttons after their texts have been set again.
+    ''' </summary>
+    Public Shared Sub UpdateFormRegButton()
+        If _instance.IsDisposed Then Return
+        If _instance.InvokeRequired Then
+            _instance.Invoke(New MethodInvoker(AddressOf UpdateFormRegButton))
+            Return
+        End If
+
+        _instance.UpdateRegiButton()
+    End Sub
 
     Private Sub PutParentActivate()
         If _parent Is Nothing Then Return

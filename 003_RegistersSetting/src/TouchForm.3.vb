@@ -150,8 +150,8 @@ Partial Public NotInheritable Class TouchForm
         Else
             Select Case key
                 Case "00"
-                    ' SendKeys repeat syntax: "0" typed twice.
-                    My.Computer.Keyboard.SendKeys("{0 2}")
+                    ' "0" typed twice, bare: Mono's SendKeys refuses a repeat count in braces.
+                    My.Computer.Keyboard.SendKeys("00")
                 Case Else
                     My.Computer.Keyboard.SendKeys(key)
             End Select
@@ -276,13 +276,13 @@ Partial Public NotInheritable Class TouchForm
 
     ''' <summary>
     ''' Rows whose Page equals the current page fill the product buttons by Num; a Num outside 1 to
-    ''' buttonLabel.Length is skipped. A null or zero Color leaves the cleared colour 0.
+    ''' buttonLabels.Length is skipped. A null or zero Color leaves the cleared colour 0.
     ''' </summary>
     Private Sub UpdateButton()
 
-        For i As Integer = 1 To buttonLabel.Length
-            buttonLabel(i - 1).LText = ""
-            buttonLabel(i - 1).ButtonBackColor = 0
+        For i As Integer = 1 To buttonLabels.Length
+            buttonLabels(i - 1).LText = ""
+            buttonLabels(i - 1).ButtonBackColor = 0
         Next
         touchDR = Nothing
 
@@ -290,15 +290,15 @@ Partial Public NotInheritable Class TouchForm
             For Each dr As DataRow In touchPanelDR
                 If CType(dr("Page"), Integer) = page AndAlso _
                         CType(dr("Num"), Integer) >= 1 AndAlso _
-                        CType(dr("Num"), Integer) <= buttonLabel.Length Then
+                        CType(dr("Num"), Integer) <= buttonLabels.Length Then
 
                     ' ButtonLabelの文字をセット
                     If dr("Name") IsNot DBNull.Value Then
-                        buttonLabel(CType(dr("Num"), Integer) - 1).LText = dr("Name").ToString()
+                        buttonLabels(CType(dr("Num"), Integer) - 1).LText = dr("Name").ToString()
                     End If
 
                     If dr("Color") IsNot DBNull.Value AndAlso CType(dr("Color"), Integer) <> 0 Then
-                        buttonLabel(CType(dr("Num"), Integer) - 1).ButtonBackColor = CType(dr("Color"), Integer)
+                        buttonLabels(CType(dr("Num"), Integer) - 1).ButtonBackColor = CType(dr("Color"), Integer)
                     End If
 
                 End If
@@ -315,13 +315,13 @@ Partial Public NotInheritable Class TouchForm
         Dim pageSize As Integer = Me.pageLabel.Length
         If val <> page - (pageTab - 1) * pageSize Then
 
-            pageLabel((page - ((pageTab - 1) * pageSize)) - 1).ButtonBorderStyle = Global.ButtonLabel.ButtonBorderStyles.Raised
+            pageLabel((page - ((pageTab - 1) * pageSize)) - 1).ButtonBorderStyle = ButtonLabel.ButtonBorderStyles.Raised
             pageLabel((page - ((pageTab - 1) * pageSize)) - 1).RadioButtonState = False
 
             ' Absolute page from slot and tab, e.g. slot 4 on tab 2 with ten slots gives page 14.
             page = val + (pageTab - 1) * pageSize
 
-            pageLabel((page - ((pageTab - 1) * pageSize)) - 1).ButtonBorderStyle = Global.ButtonLabel.ButtonBorderStyles.Sunken
+            pageLabel((page - ((pageTab - 1) * pageSize)) - 1).ButtonBorderStyle = ButtonLabel.ButtonBorderStyles.Sunken
 
             UpdateButton()
             pageLabel((page - ((pageTab - 1) * pageSize)) - 1).RadioButtonState = True

@@ -91,7 +91,7 @@ Partial Public Class User
         Try
             userCount = 0
 
-            result = FileIO.GetFromBinIniFileToString(readData, fileName, password)
+            result = IMEComp.FileIO.GetFromBinIniFileToString(readData, fileName, password)
 
             Dim sr() As String = readData.Replace(vbCrLf, vbLf).Split(vbLf.ToCharArray)
             For idx = 0 To UBound(sr)

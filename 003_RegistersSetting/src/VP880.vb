@@ -427,7 +427,7 @@ Public Class VP880
     Private Shared _bmp0 As Image = Nothing
     Public Shared Sub OutSlipPath0(path As String)
         If My.Computer.FileSystem.FileExists(path) Then
-            _bmp0 = Image.FromFile(path)
+            _bmp0 = Image.FromFile(IO.Path.GetFullPath(path))
         End If
     End Sub
 

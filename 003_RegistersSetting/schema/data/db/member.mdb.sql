@@ -1,0 +1,26 @@
+-- member.mdb: the tables the code reads and writes (SQLite, opened by the Jet stand-in stubs/Jet).
+CREATE TABLE MemberMaster (
+  MemberCode DOUBLE,
+  MemberName TEXT,
+  Sex LONG,
+  Birthday DATETIME,
+  Post TEXT,
+  Address1 TEXT,
+  Address2 TEXT,
+  PhoneNumber TEXT,
+  PhoneNumber2 TEXT,
+  SearchPhoneNumber TEXT,
+  SearchPhoneNumber2 TEXT,
+  Email TEXT,
+  Memo1 TEXT,
+  Pro BIT,
+  Disenabled BIT,
+  MailNumber DOUBLE,
+  MailNumberDay DATETIME,
+  OldMemberCode DOUBLE,
+  OldCardMemberCode DOUBLE,
+  OldMemberPoint DOUBLE,
+  AcceptDateTime DATETIME,
+  ModifyDateTime DATETIME,
+  PRIMARY KEY (MemberCode)
+);

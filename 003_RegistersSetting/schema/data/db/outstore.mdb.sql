@@ -1,0 +1,48 @@
+-- outstore.mdb: the tables the code reads and writes (SQLite, opened by the Jet stand-in stubs/Jet).
+CREATE TABLE OutStoreSlipMaster (
+  StoreCode LONG,
+  RegiCode LONG,
+  OutStoreSlipCode LONG,
+  CustomerCode LONG,
+  SupplySlipCode LONG,
+  SlipDateTime DATETIME,
+  RegisterDateTime DATETIME,
+  SalesDateTime DATETIME,
+  Type LONG,
+  UserName TEXT,
+  SalesTotal DOUBLE,
+  ReprintTimes LONG,
+  Notes TEXT,
+  NotesPrint BIT,
+  PRIMARY KEY (StoreCode, RegiCode, OutStoreSlipCode)
+);
+
+CREATE TABLE OutStoreSlipItemMaster (
+  StoreCode LONG,
+  RegiCode LONG,
+  OutStoreSlipCode LONG,
+  SlipIndex DOUBLE,
+  GoodsCode DOUBLE,
+  GoodsName TEXT,
+  GoodsPrice DOUBLE,
+  GoodsQuantity LONG,
+  GoodsCaseQuantity LONG,
+  GoodsAmount DOUBLE,
+  CaseAmount LONG,
+  Capacity DOUBLE,
+  UnitAmount DOUBLE,
+  SectionCode LONG,
+  SectionName TEXT,
+  GoodsType LONG,
+  TaxConfig LONG,
+  Tax DOUBLE,
+  NetGoodsPrice DOUBLE,
+  NetCostPrice DOUBLE,
+  NetCostPrice2 DOUBLE,
+  NetCostPriceTaxConfig LONG,
+  NetCostPrice2TaxConfig LONG,
+  NonDiscount BIT,
+  NonPoint BIT,
+  Tegata TEXT,
+  PRIMARY KEY (StoreCode, RegiCode, OutStoreSlipCode, SlipIndex)
+);
