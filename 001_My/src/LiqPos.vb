@@ -11,7 +11,7 @@ Public Class LiqPos
         Try
             Dim SYNC_NAME As String = System.IO.Path.GetFullPath(Application.StartupPath + "\..").Replace(" ", "").Replace(":", "").Replace("\", "") + Application.ProductName + "M"
             mymutex = New System.Threading.Mutex(False, SYNC_NAME)
-            Dim EXE_PATH As String = My.Application.Info.DirectoryPath & "\"
+            Dim EXE_PATH As String = My.Application.Info.DirectoryPath & IO.Path.DirectorySeparatorChar
             If mymutex.WaitOne(0, False) Then
                 Application.EnableVisualStyles()
                 Application.SetCompatibleTextRenderingDefault(False)

@@ -34,7 +34,7 @@ Public Class POSMenuForm
                 Application.SetCompatibleTextRenderingDefault(False)
 
                 Dim mainForm As New POSMenuForm
-                mainForm.PutAppPath(My.Application.Info.DirectoryPath & "\")
+                mainForm.PutAppPath(My.Application.Info.DirectoryPath & IO.Path.DirectorySeparatorChar)
 
                 SplashForm.ShowSplash(mainForm, My.Computer.FileSystem.CombinePath(mainForm.AppPath, ".\..\img\splash.bmp"))
 
