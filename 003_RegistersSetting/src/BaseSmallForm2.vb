@@ -40,6 +40,8 @@ Partial Public Class BaseSmallForm2
             Me.Invoke(New MethodInvoker(AddressOf HideForm))
         Else
             Me.Hide()
+            ' Mono leaves the owner disabled when a modal dialog ends by hiding.
+            If Me.Owner IsNot Nothing Then Me.Owner.Enabled = True
             Call HidedForm()
         End If
     End Sub

@@ -151,7 +151,7 @@ Public Class ConfigMenuForm
     Protected Overrides Sub F6Button_Click()
         ' Only a result of 2 closes the menu.
         If UpdateAll.downloadUpdate(Me, AppPath) = 2 Then
-            Close()
+            CloseForm()
         End If
     End Sub
 
@@ -164,7 +164,7 @@ Public Class ConfigMenuForm
         Else
             MsgBox("失敗")
         End If
-        Close()
+        CloseForm()
     End Sub
 
     Protected Overrides Sub F8Button_Click()

@@ -8,7 +8,8 @@ Imports MailSend
 ''' <summary>
 ''' MailSend.exe (002) driven through Form1's own buttons, on a run folder beside the program whose
 ''' databases are made from the shipped schema scripts with the sqlite3 CLI. A timer answers each
-''' message box with the next queued reply and hands each other dialog to the next queued step;
+''' message box with the next queued reply and hands each other dialog to the next queued step
+''' (closing any dialog no step expects, so a broken job fails instead of hanging);
 ''' mails go to a small SMTP receiver on 127.0.0.1:2525 (App.config gives SmtpClient that port).
 ''' </summary>
 Public Class MailSendTests
@@ -66,6 +67,8 @@ Public Class MailSendTests
             f.DialogResult = If(replies.Count > 0, replies.Dequeue(), DialogResult.OK)
         ElseIf steps.Count > 0 Then
             f.BeginInvoke(steps.Dequeue(), f)
+        Else
+            f.Close()
         End If
     End Sub
 
@@ -160,9 +163,9 @@ Public Class MailSendTests
             Assert.Equal({"7様", "山田様", "鈴木様"}, smtp.Bodies.Select(Function(b) b.Substring(0, b.IndexOf(vbCrLf))).OrderBy(Function(s) s, StringComparer.Ordinal))
             Assert.All(smtp.Bodies, Sub(b) Assert.EndsWith("本日特売です", b.TrimEnd()))
             Assert.All(List.Items.Cast(Of String), Sub(s) Assert.StartsWith("済|", s))
-            Assert.Equal("1.0|お知らせ|本日特売です", Sql("mailSend/mailSend.mdb", "SELECT MailNumber, Subject, Body1 FROM MailSend;").Trim())
-            Assert.Equal("1.0|1.0|山田|yamada@example.com|済|1" & vbLf & "1.0|2.0|鈴木|suzuki@example.com|済|2" & vbLf & "1.0|7.0||guest@example.com|済|3",
-                         Sql("mailSend/mailSend.mdb", "SELECT MailNumber, MemberCode, MemberName, Email, CheckState, Idx FROM ToAddress ORDER BY Idx;").Trim())
+            Assert.Equal("1|お知らせ|本日特売です", Sql("mailSend/mailSend.mdb", "SELECT CAST(MailNumber AS INT), Subject, Body1 FROM MailSend;").Trim())
+            Assert.Equal("1|1|山田|yamada@example.com|済|1" & vbLf & "1|2|鈴木|suzuki@example.com|済|2" & vbLf & "1|7||guest@example.com|済|3",
+                         Sql("mailSend/mailSend.mdb", "SELECT CAST(MailNumber AS INT), CAST(MemberCode AS INT), MemberName, Email, CheckState, Idx FROM ToAddress ORDER BY Idx;").Trim())
         Finally
             smtp.Stop()
         End Try
@@ -177,14 +180,16 @@ Public Class MailSendTests
             List.SetSelected(0, True)
             Click(main, "Button5", DialogResult.Yes)
             Assert.Equal("SMTPサーバを設定してください", prompts.Last())
+            Dim shown As String = Nothing
             steps.Enqueue(Sub(f)
-                              Assert.Equal("shop@example.com", Ctl(Of TextBox)(f, "TextBox3").Text)
+                              shown = Ctl(Of TextBox)(f, "TextBox3").Text
                               Ctl(Of TextBox)(f, "TextBox2").Text = "127.0.0.1"
                               Ctl(Of TextBox)(f, "TextBox6").Text = "abc"
                               replies.Enqueue(DialogResult.Yes)
                               Ctl(Of Button)(f, "Button1").PerformClick()
                           End Sub)
             Click(main, "Button4")
+            Assert.Equal("shop@example.com", shown)
             Dim ini = File.ReadAllText(DataDir & "/mailSend.ini")
             Assert.Contains("SMTP=127.0.0.1", ini)
             Assert.Contains("Password=YWJj", ini)
@@ -226,9 +231,10 @@ Public Class MailSendTests
         Sql("mailSend/mailSend.mdb", "INSERT INTO MailSend (MailNumber, SendDateTime, Subject, Body1) VALUES (1, datetime('now', 'localtime'), 'お知らせ', '本文');" &
             "INSERT INTO ToAddress (MailNumber, MemberCode, MemberName, Email, CheckState, Idx) VALUES (1, 2, '鈴木', 'suzuki@example.com', '済', 1);")
         Open()
+        Dim history As String = Nothing, marked As String = Nothing
         steps.Enqueue(Sub(f)
                           Dim lb = Ctl(Of ListBox)(f, "ListBox1")
-                          Assert.StartsWith("00000001|", CStr(lb.Items(0)))
+                          history = CStr(lb.Items(0))
                           lb.SelectedIndex = 0
                           Ctl(Of Button)(f, "Button1").PerformClick()
                           f.Close()
@@ -238,10 +244,12 @@ Public Class MailSendTests
                           lb.SelectedIndex = 0
                           replies.Enqueue(DialogResult.Yes)
                           Raise(lb, "OnDoubleClick", EventArgs.Empty)
-                          Assert.StartsWith("EM|済|2", CStr(lb.Items(0)))
+                          marked = CStr(lb.Items(0))
                           f.Close()
                       End Sub)
         Click(main, "Button7")
+        Assert.StartsWith("00000001|", history)
+        Assert.StartsWith("EM|済|2", marked)
         Assert.Equal("EM", Sql("mailSend/mailSend.mdb", "SELECT ErrorMail FROM ToAddress;").Trim())
     End Sub
 

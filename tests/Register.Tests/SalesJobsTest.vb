@@ -1,0 +1,184 @@
+Imports System.Data
+Imports System.Reflection
+Imports System.Text
+Imports System.Windows.Forms
+
+''' <summary>
+''' The keyboard register of a new install (store and terminal 1, one goods row), driven by the keys
+''' a clerk types and read back from the receipt files and the printer and drawer output. A timer
+''' answers every message box with its first button.
+''' </summary>
+Public Class SalesJobsTest
+    Implements IDisposable
+
+    Private Const Jan As String = "4901234567894"
+    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
+    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly prompts As New List(Of String)
+    Private form As RegisterForm1
+
+    Public Sub New()
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        Dim bin As String = Path.Combine(run, "bin")
+        Directory.CreateDirectory(bin)
+        Directory.CreateDirectory(Path.Combine(run, "log"))
+        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
+        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
+            Dim db As String = Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", ""))
+            Directory.CreateDirectory(Path.GetDirectoryName(db))
+            Dim p = Process.Start(New ProcessStartInfo("sqlite3", db) With {.UseShellExecute = False, .RedirectStandardInput = True})
+            Dim bytes = Encoding.UTF8.GetBytes(File.ReadAllText(script))
+            p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
+            p.StandardInput.Close()
+            p.WaitForExit()
+        Next
+        Environment.CurrentDirectory = bin
+        DB.appPath = bin & "\"
+        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
+        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
+        Assert.Equal(0, DB.reopenDB())
+        Dim section As DataRow = Nothing
+        DB.GetSectionInfoNewDR(section)
+        section("SectionCode") = 3
+        section("SectionName") = "ビール"
+        DB.PutSectionInfo({section})
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Dim started As New Threading.ManualResetEvent(False)
+        AddHandler OposIF.Initialized, Sub(r) started.Set()
+        OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
+        Assert.True(started.WaitOne(10000))
+        AddHandler timer.Tick, AddressOf Answer
+        timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
+        Environment.CurrentDirectory = workingFolder
+        DB.appPath = ""
+        Directory.Delete(run, True)
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If f.Visible AndAlso TypeOf f Is IMEComp.MsgBoxForm Then
+                prompts.Add(DirectCast(f, IMEComp.MsgBoxForm).Message)
+                DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Sub Open(Optional training As Boolean = False)
+        form = New RegisterForm1()
+        form.ShowForm(Nothing, True, training)
+    End Sub
+
+    ''' <summary>Types the text into the input box, then presses the keys.</summary>
+    Private Sub Press(text As String, ParamArray pressed As Keys())
+        form.Controls.Find("InputTextBox", True)(0).Text = text
+        For Each k In pressed
+            ' Tab reaches the register only as a dialog key.
+            If k = Keys.Tab Then
+                GetType(RegisterForm1).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {k})
+            Else
+                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New KeyEventArgs(k)})
+            End If
+            Application.DoEvents()
+        Next
+    End Sub
+
+    Private Function Rows(file As String, sql As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("sqlite3", Path.Combine(run, "data", "db", file) & " """ & sql & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text.Trim()
+    End Function
+
+    Private Function Printed() As String
+        Dim file As String = Path.Combine(run, "log", "posprinter.txt")
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
+    End Function
+
+    <Fact>
+    Public Sub ScannedGoodsPaidInCashAreSavedPrintedAndOpenTheDrawer()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("1000", Keys.F10)
+        Assert.Equal("0|300.0|1000.0|700.0", Rows("receiptUnchecked.mdb", "select Type,SalesTotal,Accept,Charge from ReceiptSlipMaster"))
+        Assert.Equal("生ビール|1|300.0", Rows("receiptUnchecked.mdb", "select GoodsName,GoodsQuantity,GoodsAmount from ReceiptSlipItemMaster"))
+        Assert.Matches("お釣り +700円", Printed())
+        Assert.Contains("OpenDrawer", File.ReadAllText(Path.Combine(run, "log", "cashdrawer.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub TrainingSalesGoToTheTrainingFileOnly()
+        Open(True)
+        Press(Jan, Keys.Tab)
+        Press("500", Keys.F10)
+        Assert.Equal("300.0|200.0", Rows("receiptT.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
+        Assert.Equal("0", Rows("receiptUnchecked.mdb", "select count(*) from ReceiptSlipMaster"))
+        Assert.Contains("トレーニングモード", Printed())
+    End Sub
+
+    <Fact>
+    Public Sub ReturnsCashInAndCashOutAreSavedUnderTheirModeWithTheirSign()
+        Open()
+        ' F1 turns to returns, and Enter closes a slip in that mode; two more F1 give cash in.
+        Press("", Keys.F1)
+        Press(Jan, Keys.Tab, Keys.Enter)
+        Press("", Keys.F1, Keys.F1)
+        Press("5000", Keys.Enter, Keys.Enter)
+        Press("", Keys.F1, Keys.F1, Keys.F1)
+        Press("2000", Keys.Enter, Keys.Enter)
+        Assert.Equal("1|-300.0" & vbLf & "2|5000.0" & vbLf & "3|-2000.0", Rows("receiptUnchecked.mdb", "select Type,SalesTotal from ReceiptSlipMaster order by ReceiptSlipCode"))
+    End Sub
+
+    <Fact>
+    Public Sub SuspendedSaleIsRecalledWithItsLinesAndThenPaid()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("", Keys.P)
+        Press("", Keys.P)
+        Press("300", Keys.F10)
+        Assert.Equal({"保留しますか？", "呼出しますか？"}, prompts.Where(Function(m) m.EndsWith("か？")).ToArray())
+        Assert.Equal("300.0|0.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub CancelDropsTheOpenSaleAndASecondPressClosesTheRegister()
+        Open()
+        Press(Jan, Keys.Tab, Keys.F12)
+        Press("", Keys.F12)
+        Assert.Contains("閉じますか？", prompts)
+        Assert.True(form.IsDisposed OrElse Not form.Visible)
+        Assert.Equal("0", Rows("receiptUnchecked.mdb", "select count(*) from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub ReprintKeyPrintsTheLastReceiptAgainAndCountsIt()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("300", Keys.F10)
+        Press("", Keys.Q)
+        Assert.Contains("リプリント", Printed())
+        Assert.Equal("1", Rows("receiptUnchecked.mdb", "select ReprintTimes from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub NoReceiptKeySavesTheSaleWithoutPrintingAndTheChangeKeyOpensTheDrawer()
+        Open()
+        Press("", Keys.E)
+        Press(Jan, Keys.Tab)
+        Press("300", Keys.F10)
+        Assert.Equal("1", Rows("receiptUnchecked.mdb", "select count(*) from ReceiptSlipMaster"))
+        Assert.DoesNotContain("生ビール", Printed())
+        Press("", Keys.B)
+        Assert.Contains("OpenDrawer", File.ReadAllText(Path.Combine(run, "log", "cashdrawer.txt")))
+    End Sub
+
+End Class
