@@ -8,7 +8,7 @@ root=$(cd "$(dirname "$0")" && pwd)
 run="$root/run"
 prog="${1:?usage: ./run.sh Program.exe [arguments]}"; shift
 
-[ -f "$run/bin/$prog" ] || dotnet build "$root/POS.sln" -v q -nologo
+[ -f "$run/bin/$prog" ] && [ -f "$run/bin/NewInstall.exe" ] || dotnet build "$root/POS.sln" -v q -nologo
 
 mkdir -p "$run"/{data/db,img,log,backup,master,download,SubDisplayData}
 # one database a script: <part>/schema/<path in the run folder>.sql
@@ -21,6 +21,8 @@ done < <(cd "$root" && find . -path './*/schema/*.sql' -printf '%P\n' | sort)
 for img in splash.bmp; do
   [ -e "$run/img/$img" ] || cp "$root/resources/blank.png" "$run/img/$img"
 done
+# a new install's settings: the code's defaults, with the store, point and own servers on this machine
+[ -e "$run/data/config.dat" ] || (cd "$run/bin" && MONO_IOMAP=all mono NewInstall.exe)
 [ -x "$root/stubs/setup-printer.sh" ] && "$root/stubs/setup-printer.sh" >/dev/null 2>&1 || true
 
 cd "$run/bin"

@@ -33,15 +33,21 @@ Partial Public Class BaseSmallForm2
     End Sub
 
     ''' <summary>
-    ''' Hides the dialog instead of closing it, then calls HidedForm.
+    ''' Hides the dialog instead of closing it, then calls HidedForm. Hiding also ends ShowDialog.
     ''' </summary>
     Protected Sub HideForm()
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf HideForm))
         Else
+            Dim wasModal As Boolean = Me.Modal
             Me.Hide()
-            ' Mono leaves the owner disabled when a modal dialog ends by hiding.
-            If Me.Owner IsNot Nothing Then Me.Owner.Enabled = True
+            If wasModal Then
+                ' Mono, unlike .NET, leaves the owner and every other open form disabled when a
+                ' modal dialog ends by hiding.
+                For Each f As Form In Application.OpenForms
+                    If f IsNot Me Then f.Enabled = True
+                Next
+            End If
             Call HidedForm()
         End If
     End Sub

@@ -866,6 +866,8 @@ Public Class POSMenuForm
         ret = BackupForm.ShowForm(Me)
 
         If (ret = 0) Then
+            ' Mono leaves this form disabled after the nested dialogs and ignores Close on a disabled form.
+            Enabled = True
             CloseForm()
         End If
 

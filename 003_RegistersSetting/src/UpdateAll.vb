@@ -38,7 +38,7 @@ Public Class UpdateAll
                     Dim download As String = appPath & "..\download"
                     Dim checkdown As Integer = 0
                     Try
-                        My.Computer.Network.DownloadFile(dUri, path, "", "", True, 60000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                        My.Computer.Network.DownloadFile(dUri, path, "", "", False, 60000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
 
                     Catch ex As Exception
                         checkdown = 1
@@ -161,7 +161,7 @@ Public Class UpdateAll
                             End If
                             If msg = 2 Then
                                 Try
-                                    My.Computer.Network.DownloadFile(uri, data, "", "", True, 60000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                                    My.Computer.Network.DownloadFile(uri, data, "", "", False, 60000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                                 Catch ex As Exception
                                     checkdown = 5
                                     If parent IsNot Nothing Then
@@ -179,7 +179,7 @@ Public Class UpdateAll
                                     Try
                                         checkdown = 7
                                         Using zip As ZipFile = ZipFile.Read(data, readOptions)
-                                            Dim baseDir As String = System.IO.Path.GetFullPath(download).TrimEnd("\"c) & "\"
+                                            Dim baseDir As String = System.IO.Path.GetFullPath(download).TrimEnd(System.IO.Path.DirectorySeparatorChar) & System.IO.Path.DirectorySeparatorChar
                                             For Each entry As ZipEntry In zip
                                                 Dim target As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(baseDir, entry.FileName))
                                                 If Not target.StartsWith(baseDir, StringComparison.OrdinalIgnoreCase) Then

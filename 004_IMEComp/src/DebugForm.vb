@@ -115,11 +115,14 @@ Public Class DebugForm
 		Else
 			' Newest text goes on top; past 30000 characters, as many characters as were added are
 			' cut from the end.
+			' The window is seldom shown, so without a handle every thread gets here: one at a time.
+			SyncLock _instance
 			If _instance.TextBox1.Text.Length + text.Length > 30000 Then
 				_instance.TextBox1.Text = text + _instance.TextBox1.Text.Substring(0, _instance.TextBox1.Text.Length - text.Length)
 			Else
 				_instance.TextBox1.Text = text + _instance.TextBox1.Text
 			End If
+			End SyncLock
 		End If
 	End Sub
 
@@ -132,11 +135,14 @@ Public Class DebugForm
 			'9/8 画面制御の中で Invoke は排他制御を行っている関係上 X モードで DB 待ちの場合にデットロックする場合あり
 			_instance.TextBox1.Invoke(New EditTextInvoker(AddressOf AddTextLine), text)
 		Else
+			' The window is seldom shown, so without a handle every thread gets here: one at a time.
+			SyncLock _instance
 			If _instance.TextBox1.Text.Length + text.Length > 30000 Then
 				_instance.TextBox1.Text = text + vbCrLf + _instance.TextBox1.Text.Substring(0, _instance.TextBox1.Text.Length - text.Length)
 			Else
 				_instance.TextBox1.Text = text + vbCrLf + _instance.TextBox1.Text
 			End If
+			End SyncLock
 		End If
 	End Sub
 	Public Shared Sub ClearText()

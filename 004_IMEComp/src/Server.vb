@@ -165,8 +165,8 @@ Public Class Server
                 MyLog.WriteLog("通信読込処理:エラー" & "(ID:" & id & ", " & err & ", " & rcv & ")", MyLog.LogType.com)
             End If
         Catch ex As Exception
-            MyLog.WriteLog("通信読込処理:例外エラー2" & "(" + ex.Message + ")" & IIf(rcv IsNot Nothing, _
-                IIf(rcv.Length > 200, rcv.Substring(0, 200), rcv).ToString, "nothing").ToString, MyLog.LogType.com)
+            MyLog.WriteLog("通信読込処理:例外エラー2" & "(" + ex.Message + ")" & If(rcv IsNot Nothing, _
+                If(rcv.Length > 200, rcv.Substring(0, 200), rcv).ToString, "nothing").ToString, MyLog.LogType.com)
             ResponseCommand = 7
             SendString("", err, timeout)
         Finally

@@ -6,7 +6,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' The keyboard register of a new install (store and terminal 1, one goods row), driven by the keys
 ''' a clerk types and read back from the receipt files and the printer and drawer output. A timer
-''' answers every message box with its first button.
+''' answers every message box with its first button (the second where listed) and hands any other
+''' dialog to the queued step.
 ''' </summary>
 Public Class SalesJobsTest
     Implements IDisposable
@@ -16,6 +17,8 @@ Public Class SalesJobsTest
     Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
     Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
     Private ReadOnly prompts As New List(Of String)
+    Private ReadOnly secondButton As New List(Of String)
+    Private ReadOnly steps As New Queue(Of Action(Of Form))
     Private form As RegisterForm1
 
     Public Sub New()
@@ -66,9 +69,14 @@ Public Class SalesJobsTest
 
     Private Sub Answer(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If f.Visible AndAlso TypeOf f Is IMEComp.MsgBoxForm Then
-                prompts.Add(DirectCast(f, IMEComp.MsgBoxForm).Message)
-                DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick()
+            If Not f.Visible OrElse TypeOf f Is RegisterForm1 Then Continue For
+            If TypeOf f Is IMEComp.MsgBoxForm Then
+                Dim message As String = DirectCast(f, IMEComp.MsgBoxForm).Message
+                prompts.Add(message)
+                Dim second As Boolean = secondButton.Any(Function(m) message.StartsWith(m))
+                DirectCast(f.Controls.Find(If(second, "Button2", "Button1"), True)(0), Button).PerformClick()
+            ElseIf steps.Count > 0 Then
+                steps.Dequeue()(f)
             End If
         Next
     End Sub
@@ -92,6 +100,12 @@ Public Class SalesJobsTest
         Next
     End Sub
 
+    ''' <summary>Fills a dialog's number box and runs the box's Enter handler.</summary>
+    Private Shared Sub Enter(f As Form, box As String, value As String, handler As String)
+        CallByName(f.Controls.Find(box, True)(0), "Value", CallType.Let, value)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+    End Sub
+
     Private Function Rows(file As String, sql As String) As String
         Dim p = Process.Start(New ProcessStartInfo("sqlite3", Path.Combine(run, "data", "db", file) & " """ & sql & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim text As String = p.StandardOutput.ReadToEnd()
@@ -113,6 +127,80 @@ Public Class SalesJobsTest
         Assert.Equal("生ビール|1|300.0", Rows("receiptUnchecked.mdb", "select GoodsName,GoodsQuantity,GoodsAmount from ReceiptSlipItemMaster"))
         Assert.Matches("お釣り +700円", Printed())
         Assert.Contains("OpenDrawer", File.ReadAllText(Path.Combine(run, "log", "cashdrawer.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub UnknownCodeIsQuickRegisteredThroughManualEntry()
+        Open()
+        secondButton.AddRange({"価格がありません", "簡易登録しますか"})
+        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "800", "DigitTextBox1_PressEnter"))
+        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox2", "1", "DigitTextBox2_PressEnter"))
+        Press("4900000000017", Keys.Tab)
+        Assert.Equal("4900000000017|800.0|3", Rows("goodsE.mdb", "select JANCode1,Price,SectionCode from EasyRegGoodsCodeMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub ItemDiscountInPercentLowersTheLineAmount()
+        Open()
+        Press(Jan, Keys.Tab)
+        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "10", "DigitTextBox1_PressEnter"))
+        Press("", Keys.F6)
+        Press("300", Keys.F10)
+        Assert.Equal("10.0|1|270.0", Rows("receiptUnchecked.mdb", "select DiscountAmount,DiscountType,GoodsAmount from ReceiptSlipItemMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub CardPaymentIsRecordedBesideTheCash()
+        Open()
+        Press(Jan, Keys.Tab)
+        steps.Enqueue(Sub(d)
+                          DirectCast(d.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+                          Enter(d, "DigitTextBox1", "100", "DigitTextBox1_PressEnter")
+                      End Sub)
+        Press("", Keys.F7)
+        Press("200", Keys.F10)
+        Assert.Equal("300.0|200.0|100.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Accept,Credit1 from ReceiptSlipMaster"))
+        Assert.Contains("クレジットカード", Printed())
+    End Sub
+
+    <Fact>
+    Public Sub PriceCheckShowsTheGoodsAndItsPrice()
+        Open()
+        Dim shown As String = Nothing
+        steps.Enqueue(Sub(d)
+                          Enter(d, "InputTextBox", Jan, "InputTextBox_PressPeriodTab")
+                          shown = String.Concat(d.Controls.Find("Label1", True).Select(Function(l) l.Text))
+                          d.Close()
+                      End Sub)
+        Press("", Keys.U)
+        Assert.Contains("生ビール", shown)
+        Assert.Contains("300", shown)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyBottleRefundIsTakenOffTheSale()
+        Open()
+        steps.Enqueue(Sub(d) Enter(d, "InputTextBox", "50", "InputTextBox_PressEnter"))
+        Press("", Keys.F8)
+        Press(Jan, Keys.Tab)
+        Press("300", Keys.F10)
+        Assert.Equal("250.0|50.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
+        Assert.Contains("空瓶返却|-50.0", Rows("receiptUnchecked.mdb", "select GoodsName,GoodsAmount from ReceiptSlipItemMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub DailySettlementMovesTheSalesToTheReceiptFileAndPrintsTheTotals()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("300", Keys.F10)
+        steps.Enqueue(Sub(d)
+                          DirectCast(d.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = True
+                          DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(0), 1)
+        Assert.Equal("0", Rows("receiptUnchecked.mdb", "select count(*) from ReceiptSlipMaster"))
+        Assert.Equal("300.0", Rows("receipt.mdb", "select SalesTotal from ReceiptSlipMaster"))
+        Assert.Contains("精算", Printed())
     End Sub
 
     <Fact>
