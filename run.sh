@@ -10,7 +10,7 @@ prog="${1:?usage: ./run.sh Program.exe [arguments]}"; shift
 
 [ -f "$run/bin/$prog" ] && [ -f "$run/bin/NewInstall.exe" ] || dotnet build "$root/POS.sln" -v q -nologo
 
-mkdir -p "$run"/{data/db,img,log,backup,master,download,SubDisplayData}
+mkdir -p "$run"/{data/db,img,log,backup/db,master,download,order,mdb,SubDisplayData/{picture,video,default}}
 # one database a script: <part>/schema/<path in the run folder>.sql
 while IFS= read -r sql; do
   db="$run/${sql#*/schema/}"; db="${db%.sql}"
@@ -18,7 +18,7 @@ while IFS= read -r sql; do
 done < <(cd "$root" && find . -path './*/schema/*.sql' -printf '%P\n' | sort)
 # the images the code loads from ..\img: blank placeholders
 [ -e "$root/resources/blank.png" ] || base64 -d "$root/resources/blank.png.b64" > "$root/resources/blank.png"
-for img in splash.bmp; do
+for img in splash.bmp Screen.bmp logo.bmp subdisplay.bmp outslip0.bmp outslip1.bmp outslip2.bmp outslip3.bmp outslip4.bmp; do
   [ -e "$run/img/$img" ] || cp "$root/resources/blank.png" "$run/img/$img"
 done
 # a new install's settings: the code's defaults, with the store, point and own servers on this machine
