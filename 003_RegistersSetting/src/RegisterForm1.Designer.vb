@@ -105,7 +105,7 @@ Partial Class RegisterForm1
         Me.TotalLabel.Font = New System.Drawing.Font("ＭＳ ゴシック", 24.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.TotalLabel.Location = New System.Drawing.Point(701, 458)
         Me.TotalLabel.Name = "TotalLabel"
-        Me.TotalLabel.Size = New System.Drawing.Size(187, 33)
+        Me.TotalLabel.Size = New System.Drawing.Size(187, 35)
         Me.TotalLabel.TabIndex = 16
         Me.TotalLabel.Text = "12,345,678"
         Me.TotalLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -128,7 +128,7 @@ Partial Class RegisterForm1
         Me.ReceiptMoneyLabel.Font = New System.Drawing.Font("ＭＳ ゴシック", 24.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.ReceiptMoneyLabel.Location = New System.Drawing.Point(701, 494)
         Me.ReceiptMoneyLabel.Name = "ReceiptMoneyLabel"
-        Me.ReceiptMoneyLabel.Size = New System.Drawing.Size(187, 33)
+        Me.ReceiptMoneyLabel.Size = New System.Drawing.Size(187, 35)
         Me.ReceiptMoneyLabel.TabIndex = 18
         Me.ReceiptMoneyLabel.Text = "12,345,678"
         Me.ReceiptMoneyLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -153,7 +153,7 @@ Partial Class RegisterForm1
         Me.ChangeLabel.ForeColor = System.Drawing.Color.Red
         Me.ChangeLabel.Location = New System.Drawing.Point(669, 530)
         Me.ChangeLabel.Name = "ChangeLabel"
-        Me.ChangeLabel.Size = New System.Drawing.Size(219, 38)
+        Me.ChangeLabel.Size = New System.Drawing.Size(219, 40)
         Me.ChangeLabel.TabIndex = 20
         Me.ChangeLabel.Text = "12,345,678"
         Me.ChangeLabel.TextAlign = System.Drawing.ContentAlignment.TopRight

@@ -269,7 +269,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetGoodsMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetGoodsMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 1, the goods master, together with its price and cost price files. Returns
         ' 1 when there is no open shared connection, when the version reply is empty, or on an
@@ -663,7 +663,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetCampaignMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetCampaignMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 2, the campaign master, as a single file. Return rule as for the goods
         ' master: 0 for any non-empty version reply, 1 otherwise or on an exception.
@@ -843,7 +843,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetMmtMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetMmtMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 3, the points master, kept in DB.mmtPath(0), with the same steps and return
         ' rule as the campaign master.
@@ -1022,7 +1022,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetCustomerMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetCustomerMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 4, the customer master, kept in DB.customerPath(0), with the same steps and
         ' return rule as the campaign master.
@@ -1199,7 +1199,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetSupplierMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetSupplierMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 5, the supplier master, kept in DB.supplierPath(0), with the same steps and
         ' return rule as the campaign master.
@@ -1375,7 +1375,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetTouchMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetTouchMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 6, the touch panel settings, kept in DB.touchPath(0). After a successful
         ' download the register screens are refreshed.
@@ -1557,7 +1557,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetSectionUserTaxMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetSectionUserTaxMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 7, which includes staff and tax data, kept in DB.masterPath(0). After a
         ' successful download, User.SetUserInfo is called.
@@ -1737,7 +1737,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetMemberPriceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetMemberPriceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 8, the member price master, kept in DB.memberPath(4), with the same steps
         ' and return rule as the campaign master.
@@ -1911,7 +1911,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetRegisterServiceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetRegisterServiceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 9, the register settings, kept in DB.registerServicePath(0), with the same
         ' steps and return rule as the campaign master.
@@ -2086,7 +2086,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetGoodsSubMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetGoodsSubMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 10, kept in DB.goodsPath(4). It has its own version, separate from master
         ' 1, which uses goodsPath(0), so syncing one master does not sync the other.
@@ -2261,7 +2261,7 @@ Public Class SendCom
     ''' <param name="storeCode"></param>
     ''' <param name="regiCode"></param>
     ''' <returns></returns>
-    Public Shared Function GetChangePriceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COM_PASSWORD", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
+    Public Shared Function GetChangePriceMaster(Optional ByVal storeCode As Integer = 0, Optional ByVal regiCode As Integer = 0, Optional ByVal ip As String = "192.168.16.100", Optional ByVal port As Integer = 11012, Optional ByVal key As String = "YOUR_COMM_KEY", Optional ByVal id As String = "97", Optional ByVal pw As String = "97") As Integer
 
         ' Syncs master 12, the sale day master, kept in DB.changePricePath(0), with the same steps
         ' and return rule as the campaign master.
