@@ -10,7 +10,7 @@ prog="${1:?usage: ./run.sh Program.exe [arguments]}"; shift
 
 [ -f "$run/bin/$prog" ] && [ -f "$run/bin/NewInstall.exe" ] || dotnet build "$root/POS.sln" -v q -nologo
 
-mkdir -p "$run"/{data/db,img,log,backup/db,master,download,order,mdb,SubDisplayData/{picture,video,default}}
+mkdir -p "$run"/{data/db,img,log,backup/db,master,download,order,mdb,SubDisplayData/{picture,video,default}} "$run/bin/C:/pos/export"
 # one database a script: <part>/schema/<path in the run folder>.sql
 while IFS= read -r sql; do
   db="$run/${sql#*/schema/}"; db="${db%.sql}"

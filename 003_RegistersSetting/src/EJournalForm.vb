@@ -163,8 +163,8 @@ Public Class EJournalForm
 
         ''レシート番号
         receiptNoFrom = 1
-        ' The default upper bound is 2^31, above any Int32 receipt number.
-        receiptNoTo = 2147483648
+        ' The default upper bound is the largest Int32, the type of the receipt number column.
+        receiptNoTo = 2147483647
         If Me.DigitTextBox1.Value <> "" Then
             ' If TryParse fails it sets the bound to 0, not to the default.
             Double.TryParse(Me.DigitTextBox1.Value, receiptNoFrom)
@@ -179,8 +179,8 @@ Public Class EJournalForm
         ' Only the first picker has a checkbox, so it switches both ends of the date range on or
         ' off.
         If Me.DateTimePicker1.Checked = True Then ''日付FromTo設定あり
-            serchDateFrom = Me.DateTimePicker1.Value
-            serchDateTo = Me.DateTimePicker2.Value
+            serchDateFrom = Me.DateTimePicker1.Value.Date
+            serchDateTo = Me.DateTimePicker2.Value.Date
         End If
 
         ''金額

@@ -1,0 +1,169 @@
+Imports System.Data
+Imports System.Reflection
+Imports System.Text
+Imports System.Windows.Forms
+
+''' <summary>
+''' The reports of a new install (store and terminal 1, one goods row at 300) after one cash sale
+''' rung up on the keyboard register. The store server's collected files are filled from this
+''' register's own files, as the server does when the register uploads them.
+''' </summary>
+Public Class ReportJobsTest
+    Implements IDisposable
+
+    Private Const Jan As String = "4901234567894"
+    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
+    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly secondButton As New List(Of String)
+    Private ReadOnly steps As New Queue(Of Action(Of Form))
+    Private form As RegisterForm1
+
+    Public Sub New()
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        Dim bin As String = Path.Combine(run, "bin")
+        Directory.CreateDirectory(Path.Combine(bin, "C:", "pos", "export"))
+        Directory.CreateDirectory(Path.Combine(run, "log"))
+        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
+        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
+            Sqlite(Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", "")), File.ReadAllText(script))
+        Next
+        ' The monthly CSV opens its folder with the Explorer stand-in of the run folder.
+        For Each explorer As String In Directory.GetFiles(Path.Combine(root, "run", "bin"), "EXPLORER.*")
+            File.Copy(explorer, Path.Combine(bin, Path.GetFileName(explorer)))
+        Next
+        Environment.CurrentDirectory = bin
+        DB.appPath = bin & "\"
+        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
+        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
+        Assert.Equal(0, DB.reopenDB())
+        Dim section As DataRow = Nothing
+        DB.GetSectionInfoNewDR(section)
+        section("SectionCode") = 3
+        section("SectionName") = "ビール"
+        DB.PutSectionInfo({section})
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Dim started As New Threading.ManualResetEvent(False)
+        AddHandler OposIF.Initialized, Sub(r) started.Set()
+        OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
+        Assert.True(started.WaitOne(10000))
+        AddHandler timer.Tick, AddressOf Answer
+        timer.Start()
+        form = New RegisterForm1()
+        form.ShowForm(Nothing, True, False)
+        form.Controls.Find("InputTextBox", True)(0).Text = Jan
+        GetType(RegisterForm1).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {Keys.Tab})
+        form.Controls.Find("InputTextBox", True)(0).Text = "300"
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New KeyEventArgs(Keys.F10)})
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
+        Environment.CurrentDirectory = workingFolder
+        DB.appPath = ""
+        Directory.Delete(run, True)
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not f.Visible OrElse TypeOf f Is RegisterForm1 Then Continue For
+            If TypeOf f Is IMEComp.MsgBoxForm Then
+                Dim message As String = DirectCast(f, IMEComp.MsgBoxForm).Message
+                Dim second As Boolean = secondButton.Any(Function(m) message.StartsWith(m))
+                DirectCast(f.Controls.Find(If(second, "Button2", "Button1"), True)(0), Button).PerformClick()
+            ElseIf steps.Count > 0 AndAlso f.Modal Then
+                steps.Dequeue()(f)
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub Sqlite(file As String, sql As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Dim p = Process.Start(New ProcessStartInfo("sqlite3", file) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim bytes = Encoding.UTF8.GetBytes(sql)
+        p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
+        p.StandardInput.Close()
+        p.WaitForExit()
+    End Sub
+
+    ''' <summary>Hands this register's receipts to the store server's file, as an upload does.</summary>
+    Private Sub Upload(source As String, target As String)
+        Dim folder As String = Path.Combine(run, "data", "db")
+        Sqlite(Path.Combine(folder, target), "attach '" & Path.Combine(folder, source) & "' as s; insert into ReceiptSlipMaster select * from s.ReceiptSlipMaster; insert into ReceiptSlipItemMaster select * from s.ReceiptSlipItemMaster;")
+        Assert.Equal(0, DB.reopenDB())
+    End Sub
+
+    ''' <summary>Runs the daily settlement (精算) of today.</summary>
+    Private Sub Settle()
+        steps.Enqueue(Sub(d)
+                          DirectCast(d.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = True
+                          DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(0), 1)
+    End Sub
+
+    Private Function Printed() As String
+        Dim file As String = Path.Combine(run, "log", "posprinter.txt")
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
+    End Function
+
+    <Fact>
+    Public Sub StoreWideUnsettledSalesShowTheCollectedReceipts()
+        Upload("receiptUnchecked.mdb", "receiptSumUnchecked.mdb")
+        Dim shown As String = Nothing
+        steps.Enqueue(Sub(d)
+                          shown = d.Controls.Find("Label1", True)(0).Text
+                          d.Close()
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(4), 2)
+        Assert.Matches("売上 +300", shown)
+    End Sub
+
+    <Fact>
+    Public Sub SalesOfTheChosenDateArePrintedFromTheSettledReceipts()
+        Settle()
+        Dim before As Integer = Printed().Length
+        steps.Enqueue(Sub(d)
+                          DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
+                          d.Close()
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(3), 3)
+        Assert.Matches("売上 +300", Printed().Substring(before))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyReportCsvHoldsTheDayOfTheSettledSale()
+        Settle()
+        Upload("receipt.mdb", "receiptSumChecked.mdb")
+        Dim report As New Report4InputForm()
+        report.ShowForm(form)
+        DirectCast(report.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
+        secondButton.Add("csv出力しますか")
+        GetType(Report4InputForm).GetMethod("F9Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(report, Nothing)
+        report.Dispose()
+        Dim csv As String = Directory.GetFiles(run, "*月報.csv", SearchOption.AllDirectories).Single()
+        Assert.Contains(Today.ToString("yyyy/M/d") & ",300,1,1,", File.ReadAllText(csv, Encoding.GetEncoding("shift_jis")))
+    End Sub
+
+    <Fact>
+    Public Sub ElectronicJournalOfTodayFindsTheSettledReceipt()
+        Settle()
+        Upload("receipt.mdb", "receiptSumChecked.mdb")
+        ' The journal shows its progress box only while it lays out the receipts it found.
+        Dim found As Boolean = False
+        Dim progress = DirectCast(GetType(CalcForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        AddHandler progress.VisibleChanged, Sub() found = True
+        steps.Enqueue(Sub(d)
+                          GetType(EJournalForm).GetMethod("On_OK_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, Nothing)
+                          d.Close()
+                      End Sub)
+        EJournalForm.ShowForm(form)
+        Assert.True(found)
+    End Sub
+
+End Class
