@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Text
 Imports Registers.Setting
 
 ' DB keeps every table in Shared fields, so no two tests may load databases at the same time.
@@ -16,31 +15,13 @@ Public Class DbFilesTest
     Private run As String
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.CurrentDirectory = workingFolder
-        DB.appPath = ""
-        Directory.Delete(run, True)
+        Leave(run, workingFolder)
     End Sub
 
     ''' <summary>A run folder of its own: bin (the working folder) beside data\db.</summary>
     Private Sub NewRunFolder()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
-            root = Path.GetDirectoryName(root)
-        Loop
         run = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(run, "bin"))
-        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
-        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
-            Dim db As String = Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", ""))
-            Directory.CreateDirectory(Path.GetDirectoryName(db))
-            Dim p = Process.Start(New ProcessStartInfo("sqlite3", db) With {.UseShellExecute = False, .RedirectStandardInput = True})
-            Dim bytes = Encoding.UTF8.GetBytes(File.ReadAllText(script))
-            p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
-            p.StandardInput.Close()
-            p.WaitForExit()
-        Next
-        Environment.CurrentDirectory = Path.Combine(run, "bin")
-        DB.appPath = Path.Combine(run, "bin") & "\"
+        LayOut(run)
     End Sub
 
     <Fact>

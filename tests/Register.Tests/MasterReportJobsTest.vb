@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Text
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -15,36 +14,14 @@ Public Class MasterReportJobsTest
     Private ReadOnly steps As New Queue(Of Action(Of Form))
 
     Public Sub New()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
-            root = Path.GetDirectoryName(root)
-        Loop
-        Dim bin As String = Path.Combine(run, "bin")
-        Directory.CreateDirectory(bin)
-        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
-        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
-            Dim db As String = Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", ""))
-            Directory.CreateDirectory(Path.GetDirectoryName(db))
-            Dim p = Process.Start(New ProcessStartInfo("sqlite3", db) With {.UseShellExecute = False, .RedirectStandardInput = True})
-            Dim bytes = Encoding.UTF8.GetBytes(File.ReadAllText(script))
-            p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
-            p.StandardInput.Close()
-            p.WaitForExit()
-        Next
-        Environment.CurrentDirectory = bin
-        DB.appPath = bin & "\"
-        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
-        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
-        Assert.Equal(0, DB.reopenDB())
+        NewInstall.Open(run)
         AddHandler timer.Tick, AddressOf Answer
         timer.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()
-        Environment.CurrentDirectory = workingFolder
-        DB.appPath = ""
-        Directory.Delete(run, True)
+        Leave(run, workingFolder)
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)

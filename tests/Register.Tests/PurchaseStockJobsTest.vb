@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Text
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -16,32 +15,8 @@ Public Class PurchaseStockJobsTest
     Private ReadOnly prompts As New List(Of String)
 
     Public Sub New()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
-            root = Path.GetDirectoryName(root)
-        Loop
-        Dim bin As String = Path.Combine(run, "bin")
-        Directory.CreateDirectory(bin)
-        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
-        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
-            Dim db As String = Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", ""))
-            Directory.CreateDirectory(Path.GetDirectoryName(db))
-            Dim p = Process.Start(New ProcessStartInfo("sqlite3", db) With {.UseShellExecute = False, .RedirectStandardInput = True})
-            Dim bytes = Encoding.UTF8.GetBytes(File.ReadAllText(script))
-            p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
-            p.StandardInput.Close()
-            p.WaitForExit()
-        Next
-        Environment.CurrentDirectory = bin
-        DB.appPath = bin & "\"
-        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
-        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
-        Assert.Equal(0, DB.reopenDB())
-        Dim section As Data.DataRow = Nothing
-        DB.GetSectionInfoNewDR(section)
-        section("SectionCode") = 3
-        section("SectionName") = "ビール"
-        DB.PutSectionInfo({section})
+        NewInstall.Open(run)
+        AddBeerSection()
         Assert.Equal(0, DB.PutSupplierInfo(1, "酒問屋", "", "", "", "", "", "", "", "", 31, 0, 0, "", "", "", 1, 0, 0))
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
@@ -52,9 +27,7 @@ Public Class PurchaseStockJobsTest
 
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()
-        Environment.CurrentDirectory = workingFolder
-        DB.appPath = ""
-        Directory.Delete(run, True)
+        Leave(run, workingFolder)
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)

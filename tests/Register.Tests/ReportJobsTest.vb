@@ -20,37 +20,17 @@ Public Class ReportJobsTest
     Private form As RegisterForm1
 
     Public Sub New()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
-            root = Path.GetDirectoryName(root)
-        Loop
+        NewInstall.Open(run)
+        AddBeerSection()
         Dim bin As String = Path.Combine(run, "bin")
         Directory.CreateDirectory(Path.Combine(bin, "C:", "pos", "export"))
-        Directory.CreateDirectory(Path.Combine(run, "log"))
-        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
-        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
-            Sqlite(Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", "")), File.ReadAllText(script))
-        Next
         ' The monthly CSV opens its folder with the Explorer stand-in of the run folder.
-        For Each explorer As String In Directory.GetFiles(Path.Combine(root, "run", "bin"), "EXPLORER.*")
+        For Each explorer As String In Directory.GetFiles(Path.Combine(RepositoryRoot(), "run", "bin"), "EXPLORER.*")
             File.Copy(explorer, Path.Combine(bin, Path.GetFileName(explorer)))
         Next
-        Environment.CurrentDirectory = bin
-        DB.appPath = bin & "\"
-        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
-        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
-        Assert.Equal(0, DB.reopenDB())
-        Dim section As DataRow = Nothing
-        DB.GetSectionInfoNewDR(section)
-        section("SectionCode") = 3
-        section("SectionName") = "ビール"
-        DB.PutSectionInfo({section})
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
-        Dim started As New Threading.ManualResetEvent(False)
-        AddHandler OposIF.Initialized, Sub(r) started.Set()
-        OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
-        Assert.True(started.WaitOne(10000))
+        StartDevices()
         AddHandler timer.Tick, AddressOf Answer
         timer.Start()
         form = New RegisterForm1()
@@ -64,9 +44,7 @@ Public Class ReportJobsTest
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
-        Environment.CurrentDirectory = workingFolder
-        DB.appPath = ""
-        Directory.Delete(run, True)
+        Leave(run, workingFolder)
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)
@@ -80,15 +58,6 @@ Public Class ReportJobsTest
                 steps.Dequeue()(f)
             End If
         Next
-    End Sub
-
-    Private Shared Sub Sqlite(file As String, sql As String)
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        Dim p = Process.Start(New ProcessStartInfo("sqlite3", file) With {.UseShellExecute = False, .RedirectStandardInput = True})
-        Dim bytes = Encoding.UTF8.GetBytes(sql)
-        p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
-        p.StandardInput.Close()
-        p.WaitForExit()
     End Sub
 
     ''' <summary>Hands this register's receipts to the store server's file, as an upload does.</summary>

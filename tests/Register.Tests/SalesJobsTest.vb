@@ -1,6 +1,5 @@
 Imports System.Data
 Imports System.Reflection
-Imports System.Text
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -22,39 +21,11 @@ Public Class SalesJobsTest
     Private form As RegisterForm1
 
     Public Sub New()
-        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
-            root = Path.GetDirectoryName(root)
-        Loop
-        Dim bin As String = Path.Combine(run, "bin")
-        Directory.CreateDirectory(bin)
-        Directory.CreateDirectory(Path.Combine(run, "log"))
-        Dim schema As String = Path.Combine(root, "003_RegistersSetting", "schema")
-        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
-            Dim db As String = Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", ""))
-            Directory.CreateDirectory(Path.GetDirectoryName(db))
-            Dim p = Process.Start(New ProcessStartInfo("sqlite3", db) With {.UseShellExecute = False, .RedirectStandardInput = True})
-            Dim bytes = Encoding.UTF8.GetBytes(File.ReadAllText(script))
-            p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
-            p.StandardInput.Close()
-            p.WaitForExit()
-        Next
-        Environment.CurrentDirectory = bin
-        DB.appPath = bin & "\"
-        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
-        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
-        Assert.Equal(0, DB.reopenDB())
-        Dim section As DataRow = Nothing
-        DB.GetSectionInfoNewDR(section)
-        section("SectionCode") = 3
-        section("SectionName") = "ビール"
-        DB.PutSectionInfo({section})
+        NewInstall.Open(run)
+        AddBeerSection()
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
-        Dim started As New Threading.ManualResetEvent(False)
-        AddHandler OposIF.Initialized, Sub(r) started.Set()
-        OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
-        Assert.True(started.WaitOne(10000))
+        StartDevices()
         AddHandler timer.Tick, AddressOf Answer
         timer.Start()
     End Sub
@@ -62,9 +33,7 @@ Public Class SalesJobsTest
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Stop()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
-        Environment.CurrentDirectory = workingFolder
-        DB.appPath = ""
-        Directory.Delete(run, True)
+        Leave(run, workingFolder)
     End Sub
 
     Private Sub Answer(sender As Object, e As EventArgs)

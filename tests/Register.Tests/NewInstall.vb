@@ -1,0 +1,71 @@
+Imports System.Data
+Imports System.Text
+
+''' <summary>
+''' A new install in a temporary run folder, as the program finds it: bin (the working folder) beside
+''' log and data\db, every database made from the shipped schema scripts.
+''' </summary>
+Friend Module NewInstall
+
+    Friend Function RepositoryRoot() As String
+        Dim root As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "003_RegistersSetting"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        Return root
+    End Function
+
+    ''' <summary>Lays out the run folder; its bin becomes the working folder and DB's program folder.</summary>
+    Friend Sub LayOut(run As String)
+        Dim bin As String = Path.Combine(run, "bin")
+        Directory.CreateDirectory(bin)
+        Directory.CreateDirectory(Path.Combine(run, "log"))
+        Dim schema As String = Path.Combine(RepositoryRoot(), "003_RegistersSetting", "schema")
+        For Each script As String In Directory.GetFiles(schema, "*.mdb.sql", SearchOption.AllDirectories)
+            Sqlite(Path.Combine(run, script.Substring(schema.Length + 1).Replace(".sql", "")), File.ReadAllText(script))
+        Next
+        Environment.CurrentDirectory = bin
+        DB.appPath = bin & "\"
+    End Sub
+
+    ''' <summary>LayOut, then the settings read through Config with store and terminal 1, and the databases opened.</summary>
+    Friend Sub Open(run As String)
+        LayOut(run)
+        Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
+        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
+        Assert.Equal(0, DB.reopenDB())
+    End Sub
+
+    ''' <summary>Section 3 ビール, which the goods rows of the tests belong to.</summary>
+    Friend Sub AddBeerSection()
+        Dim section As DataRow = Nothing
+        DB.GetSectionInfoNewDR(section)
+        section("SectionCode") = 3
+        section("SectionName") = "ビール"
+        DB.PutSectionInfo({section})
+    End Sub
+
+    ''' <summary>The receipt printer, line display and drawer, opened as the register opens them.</summary>
+    Friend Sub StartDevices()
+        Dim started As New Threading.ManualResetEvent(False)
+        AddHandler OposIF.Initialized, Sub(r) started.Set()
+        OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
+        Assert.True(started.WaitOne(10000))
+    End Sub
+
+    Friend Sub Sqlite(file As String, sql As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Dim p = Process.Start(New ProcessStartInfo("sqlite3", file) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim bytes = Encoding.UTF8.GetBytes(sql)
+        p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
+        p.StandardInput.Close()
+        p.WaitForExit()
+    End Sub
+
+    ''' <summary>Back to the test's own working folder; the run folder is deleted.</summary>
+    Friend Sub Leave(run As String, workingFolder As String)
+        Environment.CurrentDirectory = workingFolder
+        DB.appPath = ""
+        Directory.Delete(run, True)
+    End Sub
+End Module
