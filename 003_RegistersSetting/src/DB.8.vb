@@ -30,9 +30,6 @@ Partial Public Class DB
             SearchGoodsInfoByGoodsName = -1
             dataRow = Nothing
             Dim sql As String = ""
-            ' Single quotes are doubled because the name is placed inside a quoted literal of a
-            ' DataTable filter. A lone quote would end the literal and break the expression.
-            goodsName = Replace(goodsName, "'", "''")
 
             If objFlg = 0 Then
                 If Not _goodsDataSet Is Nothing Then
