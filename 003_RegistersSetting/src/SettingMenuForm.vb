@@ -57,6 +57,60 @@ Public Class SettingMenuForm
         PageNumLabel.Text = "ページ番号：" + page.ToString()
         ButtonNumLabel.Text = "ボタン番号：" + btnNo.ToString()
 
+        buttonLabels(0) = ButtonLabel11
+        buttonLabels(1) = ButtonLabel12
+        buttonLabels(2) = ButtonLabel13
+        buttonLabels(3) = ButtonLabel14
+        buttonLabels(4) = ButtonLabel15
+        buttonLabels(5) = ButtonLabel16
+        buttonLabels(6) = ButtonLabel17
+        buttonLabels(7) = ButtonLabel18
+
+        buttonLabels(8) = ButtonLabel21
+        buttonLabels(9) = ButtonLabel22
+        buttonLabels(10) = ButtonLabel23
+        buttonLabels(11) = ButtonLabel24
+        buttonLabels(12) = ButtonLabel25
+        buttonLabels(13) = ButtonLabel26
+        buttonLabels(14) = ButtonLabel27
+        buttonLabels(15) = ButtonLabel28
+
+        buttonLabels(16) = ButtonLabel31
+        buttonLabels(17) = ButtonLabel32
+        buttonLabels(18) = ButtonLabel33
+        buttonLabels(19) = ButtonLabel34
+        buttonLabels(20) = ButtonLabel35
+        buttonLabels(21) = ButtonLabel36
+        buttonLabels(22) = ButtonLabel37
+        buttonLabels(23) = ButtonLabel38
+
+        buttonLabels(24) = ButtonLabel41
+        buttonLabels(25) = ButtonLabel42
+        buttonLabels(26) = ButtonLabel43
+        buttonLabels(27) = ButtonLabel44
+        buttonLabels(28) = ButtonLabel45
+        buttonLabels(29) = ButtonLabel46
+        buttonLabels(30) = ButtonLabel47
+        buttonLabels(31) = ButtonLabel48
+
+        buttonLabels(32) = ButtonLabel51
+        buttonLabels(33) = ButtonLabel52
+        buttonLabels(34) = ButtonLabel53
+        buttonLabels(35) = ButtonLabel54
+        buttonLabels(36) = ButtonLabel55
+        buttonLabels(37) = ButtonLabel56
+        buttonLabels(38) = ButtonLabel57
+        buttonLabels(39) = ButtonLabel58
+
+        buttonLabels(40) = ButtonLabel61
+        buttonLabels(41) = ButtonLabel62
+        buttonLabels(42) = ButtonLabel63
+        buttonLabels(43) = ButtonLabel64
+        buttonLabels(44) = ButtonLabel65
+        buttonLabels(45) = ButtonLabel66
+        buttonLabels(46) = ButtonLabel67
+        buttonLabels(47) = ButtonLabel68
+
         pageLabel(0) = ButtonLabelRad1
         pageLabel(1) = ButtonLabelRad2
         pageLabel(2) = ButtonLabelRad3
@@ -614,7 +668,7 @@ Public Class SettingMenuForm
 
     End Sub
 
-    Private Sub ButtonLabelRad1112_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonLabelRad1112_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLabelRad11.Click, ButtonLabelRad12.Click
         If DirectCast(sender, ButtonLabel).Name = "ButtonLabelRad11" Then
             If pageTab <> 1 Then
                 pageTab = 1
@@ -741,7 +795,15 @@ Public Class SettingMenuForm
         ButtonTextBox.Text() = buttonLabels(btnNo - 1).LText
     End Sub
 
-    Private Sub ButtonLabelRad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonLabelRad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        ButtonLabelRad1.Click, _
+        ButtonLabelRad2.Click, _
+        ButtonLabelRad3.Click, _
+        ButtonLabelRad4.Click, _
+        ButtonLabelRad5.Click, _
+        ButtonLabelRad6.Click, _
+        ButtonLabelRad7.Click, _
+        ButtonLabelRad8.Click
 
         Dim rad As Integer
 
@@ -894,7 +956,55 @@ Public Class SettingMenuForm
     ''' (row - 1) * 8 + column, so "ButtonLabel35" gives 21. Only single-digit rows and columns fit
     ''' this parse.
     ''' </summary>
-    Private Sub ButtonLabel1168_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonLabel1168_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
+        ButtonLabel11.Click, _
+        ButtonLabel12.Click, _
+        ButtonLabel13.Click, _
+        ButtonLabel14.Click, _
+        ButtonLabel15.Click, _
+        ButtonLabel16.Click, _
+        ButtonLabel17.Click, _
+        ButtonLabel18.Click, _
+        ButtonLabel21.Click, _
+        ButtonLabel22.Click, _
+        ButtonLabel23.Click, _
+        ButtonLabel24.Click, _
+        ButtonLabel25.Click, _
+        ButtonLabel26.Click, _
+        ButtonLabel27.Click, _
+        ButtonLabel28.Click, _
+        ButtonLabel31.Click, _
+        ButtonLabel32.Click, _
+        ButtonLabel33.Click, _
+        ButtonLabel34.Click, _
+        ButtonLabel35.Click, _
+        ButtonLabel36.Click, _
+        ButtonLabel37.Click, _
+        ButtonLabel38.Click, _
+        ButtonLabel41.Click, _
+        ButtonLabel42.Click, _
+        ButtonLabel43.Click, _
+        ButtonLabel44.Click, _
+        ButtonLabel45.Click, _
+        ButtonLabel46.Click, _
+        ButtonLabel47.Click, _
+        ButtonLabel48.Click, _
+        ButtonLabel51.Click, _
+        ButtonLabel52.Click, _
+        ButtonLabel53.Click, _
+        ButtonLabel54.Click, _
+        ButtonLabel55.Click, _
+        ButtonLabel56.Click, _
+        ButtonLabel57.Click, _
+        ButtonLabel58.Click, _
+        ButtonLabel61.Click, _
+        ButtonLabel62.Click, _
+        ButtonLabel63.Click, _
+        ButtonLabel64.Click, _
+        ButtonLabel65.Click, _
+        ButtonLabel66.Click, _
+        ButtonLabel67.Click, _
+        ButtonLabel68.Click
         Dim rad As Integer
         Dim rad1 As String = DirectCast(sender, Control).Name.Substring(11, 1)
         Dim rad2 As String = DirectCast(sender, Control).Name.Substring(12, 1)
