@@ -2381,9 +2381,7 @@ Public Class SendCom
 
                             If Not client Is Nothing AndAlso client.IsOpen Then
 
-                                ' This command name is sent exactly as written. It differs from
-                                ' the GET command name above by more than the GET/PUT prefix.
-                                sendString = "PUT_NEW_CHANGEPRICENMASTER" & vbTab & putDatas
+                                sendString = "PUT_NEW_CHANGEPRICEMASTER" & vbTab & putDatas
 
                                 response = Nothing
                                 client.GetResponse(sendString, response, 180000)
