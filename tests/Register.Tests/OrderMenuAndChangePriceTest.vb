@@ -1,0 +1,116 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' A new install (store and terminal 1) whose edit locks and sync go to this program's own server
+''' on this machine: the order-menu master's keys (J53) and a terminal's change-price master
+''' uploaded to the store server (J55). A timer answers each message box with its first button and
+''' hands the goods search the next code to pick.
+''' </summary>
+Public Class OrderMenuAndChangePriceTest
+    Implements IDisposable
+
+    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
+    Private ReadOnly runFolder As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly goodsToPick As New Queue(Of String)
+
+    Public Sub New()
+        NewInstall.Open(runFolder)
+        AddHandler timer.Tick, AddressOf Answer
+        timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        Leave(runFolder, workingFolder)
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not f.Visible Then Continue For
+            If TypeOf f Is IMEComp.MsgBoxForm Then
+                DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick()
+            ElseIf TypeOf f Is SearchGoodsForm AndAlso goodsToPick.Count > 0 Then
+                CallByName(f.Controls.Find("GoodsCodeBox", True)(0), "Value", CallType.Let, goodsToPick.Dequeue())
+                Run(f, "GoodsCodeBox_PressTab")
+                DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
+                Run(f, "F1Button_Click")
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub Run(target As Object, method As String)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
+    End Sub
+
+    Private Shared Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub GoodsPutOnTwoOrderMenuKeysAreSavedWithTheirKeys()
+        Dim server As New ServerStart("127.0.0.1", 11191, "YOUR_COM_PASSWORD")
+        Config.SetConnectAddressPort("127.0.0.1", 11191, "127.0.0.1", 11191)
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1001, "beer a", "", 200, 0, 0, 0, 0, 0, 1001, 0, 0, 3, 1, 1, 0, 0, 350, 24, 5.5, 150, 0, 3600, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
+        Assert.Equal(0, DB.AddGoodsInfo(1002, "wine b", "", 1500, 0, 0, 0, 0, 0, 1002, 0, 0, 3, 1, 1, 0, 0, 750, 12, 12.5, 900, 0, 9000, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
+
+        Dim form As New SettingMenuForm()
+        form.ShowForm(Nothing)
+        ' Key 1 is selected on opening; the second goods goes on the key clicked next.
+        goodsToPick.Enqueue("1001")
+        Run(form, "F3Button_Click")
+        Click(form.Controls("ButtonLabel12"))
+        goodsToPick.Enqueue("1002")
+        Run(form, "F3Button_Click")
+        ' Page 2 and back to page 1 shows the keys again from the rows being edited.
+        Click(form.Controls("ButtonLabelRad2"))
+        Click(form.Controls("ButtonLabelRad1"))
+        Assert.Equal("wine b", CallByName(form.Controls("ButtonLabel12"), "LText", CallType.Get))
+        Run(form, "F10Button_Click")
+        form.Dispose()
+
+        Assert.Equal(0, DB.reopenDB())
+        Dim keys As Data.DataRow() = Nothing
+        Assert.Equal(0, DB.GetTouchPanel(keys))
+        Assert.Equal({"1-1 1001", "1-2 1002"}, keys.Select(Function(k) $"{k("Page")}-{k("Num")} {k("Code")}").OrderBy(Function(k) k).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The store server is this program in a second application domain on the same install, so it
+    ''' holds its own masters and versions in memory as a second register does.
+    ''' </summary>
+    <Fact>
+    Public Sub NewerChangePriceMasterOfATerminalReachesTheStoreServer()
+        Dim store As AppDomain = AppDomain.CreateDomain("store", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        store.SetData("bin", DB.appPath)
+        store.DoCallBack(AddressOf StartStoreServer)
+
+        ' The terminal saves a scheduled price change as its change-price master does, then its
+        ' sync thread (ReceiptCom) makes its next pass.
+        Assert.Equal(0, DB.AddChangePriceInfo(7, 1, Now.AddDays(1), "spring", {1001.0}, {180.0}, {0.0}, {0}, {0}, {2}, {False}))
+        Assert.Equal(0, DB.PutVersion(12, CDbl(Now.ToString("yyyyMMddHHmmss"))))
+        Assert.Equal(0, SendCom.Open("127.0.0.1", 11192))
+        SendCom.GetChangePriceMaster(1, 1, "127.0.0.1", 11192, "posuser", "97", "97")
+        SendCom.Close()
+
+        store.DoCallBack(AddressOf ReadStorePrice)
+        Assert.Equal(180.0, store.GetData("price"))
+    End Sub
+
+    Private Shared storeServer As ServerStart
+
+    Private Shared Sub StartStoreServer()
+        DB.appPath = CStr(AppDomain.CurrentDomain.GetData("bin"))
+        Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER")
+        DB.reopenDB()
+        storeServer = New ServerStart("127.0.0.1", 11192, "YOUR_COM_PASSWORD")
+    End Sub
+
+    Private Shared Sub ReadStorePrice()
+        Dim plan As Data.DataRow = Nothing, items As Data.DataRow() = Nothing
+        If DB.GetChangePriceInfo(7, plan, items) = 0 Then AppDomain.CurrentDomain.SetData("price", items(0)("Price"))
+    End Sub
+
+End Class
