@@ -1,4 +1,4 @@
-Imports IMEComp.Cert
+Imports Cert
 Imports System.Windows.Forms
 Imports System.Management
 
