@@ -53,6 +53,12 @@ Friend Module NewInstall
         Assert.True(started.WaitOne(10000))
     End Sub
 
+    ''' <summary>What the receipt printer has printed so far, read from the run folder's log.</summary>
+    Friend Function Printed() As String
+        Dim file As String = Path.Combine("..", "log", "posprinter.txt")
+        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
+    End Function
+
     Friend Sub Sqlite(file As String, sql As String)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         Dim p = Process.Start(New ProcessStartInfo("sqlite3", file) With {.UseShellExecute = False, .RedirectStandardInput = True})

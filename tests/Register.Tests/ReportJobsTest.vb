@@ -14,9 +14,7 @@ Public Class ReportJobsTest
     Private Const Jan As String = "4901234567894"
     Private ReadOnly workingFolder As String = Environment.CurrentDirectory
     Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
-    Private ReadOnly secondButton As New List(Of String)
-    Private ReadOnly steps As New Queue(Of Action(Of Form))
+    Private ReadOnly answers As New DialogAnswers()
     Private form As RegisterForm1
 
     Public Sub New()
@@ -31,8 +29,6 @@ Public Class ReportJobsTest
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
         StartDevices()
-        AddHandler timer.Tick, AddressOf Answer
-        timer.Start()
         form = New RegisterForm1()
         form.ShowForm(Nothing, True, False)
         form.Controls.Find("InputTextBox", True)(0).Text = Jan
@@ -42,22 +38,9 @@ Public Class ReportJobsTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        timer.Stop()
+        answers.Dispose()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
         Leave(run, workingFolder)
-    End Sub
-
-    Private Sub Answer(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If Not f.Visible OrElse TypeOf f Is RegisterForm1 Then Continue For
-            If TypeOf f Is IMEComp.MsgBoxForm Then
-                Dim message As String = DirectCast(f, IMEComp.MsgBoxForm).Message
-                Dim second As Boolean = secondButton.Any(Function(m) message.StartsWith(m))
-                DirectCast(f.Controls.Find(If(second, "Button2", "Button1"), True)(0), Button).PerformClick()
-            ElseIf steps.Count > 0 AndAlso f.Modal Then
-                steps.Dequeue()(f)
-            End If
-        Next
     End Sub
 
     ''' <summary>Hands this register's receipts to the store server's file, as an upload does.</summary>
@@ -69,23 +52,18 @@ Public Class ReportJobsTest
 
     ''' <summary>Runs the daily settlement (精算) of today.</summary>
     Private Sub Settle()
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           DirectCast(d.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = True
                           DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
                       End Sub)
         CheckSalesForm.ShowForm(form, DB.receiptPath(0), 1)
     End Sub
 
-    Private Function Printed() As String
-        Dim file As String = Path.Combine(run, "log", "posprinter.txt")
-        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
-    End Function
-
     <Fact>
     Public Sub StoreWideUnsettledSalesShowTheCollectedReceipts()
         Upload("receiptUnchecked.mdb", "receiptSumUnchecked.mdb")
         Dim shown As String = Nothing
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           shown = d.Controls.Find("Label1", True)(0).Text
                           d.Close()
                       End Sub)
@@ -97,7 +75,7 @@ Public Class ReportJobsTest
     Public Sub SalesOfTheChosenDateArePrintedFromTheSettledReceipts()
         Settle()
         Dim before As Integer = Printed().Length
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
                           d.Close()
                       End Sub)
@@ -112,7 +90,7 @@ Public Class ReportJobsTest
         Dim report As New Report4InputForm()
         report.ShowForm(form)
         DirectCast(report.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
-        secondButton.Add("csv出力しますか")
+        answers.SecondButton.Add("csv出力しますか")
         GetType(Report4InputForm).GetMethod("F9Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(report, Nothing)
         report.Dispose()
         Dim csv As String = Directory.GetFiles(run, "*月報.csv", SearchOption.AllDirectories).Single()
@@ -120,19 +98,30 @@ Public Class ReportJobsTest
     End Sub
 
     <Fact>
-    Public Sub ElectronicJournalOfTodayFindsTheSettledReceipt()
+    Public Sub ElectronicJournalOfTodayPrintsTheSettledReceipt()
         Settle()
         Upload("receipt.mdb", "receiptSumChecked.mdb")
-        ' The journal shows its progress box only while it lays out the receipts it found.
-        Dim found As Boolean = False
-        Dim progress = DirectCast(GetType(CalcForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
-        AddHandler progress.VisibleChanged, Sub() found = True
-        steps.Enqueue(Sub(d)
-                          GetType(EJournalForm).GetMethod("On_OK_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, Nothing)
-                          d.Close()
-                      End Sub)
+        ' The journal goes to the slip printer, here the cups-pdf printer of stubs/setup-printer.sh.
+        Config.SetOutSaleSlipPrinter("2", "PDF")
+        Dim pdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+        Directory.CreateDirectory(pdfFolder)
+        Dim before As String() = Directory.GetFiles(pdfFolder)
+        Dim text As String = ""
+        Dim limit As DateTime = Now.AddSeconds(60)
+        Dim closeOncePrinted As Action(Of Form) = Nothing
+        closeOncePrinted = Sub(d)
+                               For Each pdf As String In Directory.GetFiles(pdfFolder, "*.pdf").Except(before)
+                                   Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout -enc UTF-8 """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                   text = p.StandardOutput.ReadToEnd()
+                                   p.WaitForExit()
+                               Next
+                               If text.Contains("-----") OrElse Now > limit Then d.Close() Else answers.Steps.Enqueue(closeOncePrinted)
+                           End Sub
+        answers.Steps.Enqueue(Sub(d) GetType(EJournalForm).GetMethod("On_OK_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, Nothing))
+        answers.Steps.Enqueue(closeOncePrinted)
         EJournalForm.ShowForm(form)
-        Assert.True(found)
+        Assert.Matches(Today.ToString("yyyy/MM/dd") & ".* 0000000001 +0001 -01", text)
+        Assert.Matches("-----\s+300", text)
     End Sub
 
 End Class

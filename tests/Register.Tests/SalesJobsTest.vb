@@ -4,9 +4,8 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' The keyboard register of a new install (store and terminal 1, one goods row), driven by the keys
-''' a clerk types and read back from the receipt files and the printer and drawer output. A timer
-''' answers every message box with its first button (the second where listed) and hands any other
-''' dialog to the queued step.
+''' a clerk types and read back from the receipt files and the printer and drawer output; the clerk's
+''' answers to its dialogs come from DialogAnswers.
 ''' </summary>
 Public Class SalesJobsTest
     Implements IDisposable
@@ -14,10 +13,7 @@ Public Class SalesJobsTest
     Private Const Jan As String = "4901234567894"
     Private ReadOnly workingFolder As String = Environment.CurrentDirectory
     Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
-    Private ReadOnly prompts As New List(Of String)
-    Private ReadOnly secondButton As New List(Of String)
-    Private ReadOnly steps As New Queue(Of Action(Of Form))
+    Private ReadOnly answers As New DialogAnswers()
     Private form As RegisterForm1
 
     Public Sub New()
@@ -26,28 +22,12 @@ Public Class SalesJobsTest
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
         StartDevices()
-        AddHandler timer.Tick, AddressOf Answer
-        timer.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        timer.Stop()
+        answers.Dispose()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
         Leave(run, workingFolder)
-    End Sub
-
-    Private Sub Answer(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If Not f.Visible OrElse TypeOf f Is RegisterForm1 Then Continue For
-            If TypeOf f Is IMEComp.MsgBoxForm Then
-                Dim message As String = DirectCast(f, IMEComp.MsgBoxForm).Message
-                prompts.Add(message)
-                Dim second As Boolean = secondButton.Any(Function(m) message.StartsWith(m))
-                DirectCast(f.Controls.Find(If(second, "Button2", "Button1"), True)(0), Button).PerformClick()
-            ElseIf steps.Count > 0 Then
-                steps.Dequeue()(f)
-            End If
-        Next
     End Sub
 
     Private Sub Open(Optional training As Boolean = False)
@@ -82,11 +62,6 @@ Public Class SalesJobsTest
         Return text.Trim()
     End Function
 
-    Private Function Printed() As String
-        Dim file As String = Path.Combine(run, "log", "posprinter.txt")
-        Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
-    End Function
-
     <Fact>
     Public Sub ScannedGoodsPaidInCashAreSavedPrintedAndOpenTheDrawer()
         Open()
@@ -101,9 +76,9 @@ Public Class SalesJobsTest
     <Fact>
     Public Sub UnknownCodeIsQuickRegisteredThroughManualEntry()
         Open()
-        secondButton.AddRange({"価格がありません", "簡易登録しますか"})
-        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "800", "DigitTextBox1_PressEnter"))
-        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox2", "1", "DigitTextBox2_PressEnter"))
+        answers.SecondButton.AddRange({"価格がありません", "簡易登録しますか"})
+        answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "800", "DigitTextBox1_PressEnter"))
+        answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox2", "1", "DigitTextBox2_PressEnter"))
         Press("4900000000017", Keys.Tab)
         Assert.Equal("4900000000017|800.0|3", Rows("goodsE.mdb", "select JANCode1,Price,SectionCode from EasyRegGoodsCodeMaster"))
     End Sub
@@ -112,7 +87,7 @@ Public Class SalesJobsTest
     Public Sub ItemDiscountInPercentLowersTheLineAmount()
         Open()
         Press(Jan, Keys.Tab)
-        steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "10", "DigitTextBox1_PressEnter"))
+        answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "10", "DigitTextBox1_PressEnter"))
         Press("", Keys.F6)
         Press("300", Keys.F10)
         Assert.Equal("10.0|1|270.0", Rows("receiptUnchecked.mdb", "select DiscountAmount,DiscountType,GoodsAmount from ReceiptSlipItemMaster"))
@@ -122,7 +97,7 @@ Public Class SalesJobsTest
     Public Sub CardPaymentIsRecordedBesideTheCash()
         Open()
         Press(Jan, Keys.Tab)
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           DirectCast(d.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
                           Enter(d, "DigitTextBox1", "100", "DigitTextBox1_PressEnter")
                       End Sub)
@@ -136,7 +111,7 @@ Public Class SalesJobsTest
     Public Sub PriceCheckShowsTheGoodsAndItsPrice()
         Open()
         Dim shown As String = Nothing
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           Enter(d, "InputTextBox", Jan, "InputTextBox_PressPeriodTab")
                           shown = String.Concat(d.Controls.Find("Label1", True).Select(Function(l) l.Text))
                           d.Close()
@@ -149,7 +124,7 @@ Public Class SalesJobsTest
     <Fact>
     Public Sub EmptyBottleRefundIsTakenOffTheSale()
         Open()
-        steps.Enqueue(Sub(d) Enter(d, "InputTextBox", "50", "InputTextBox_PressEnter"))
+        answers.Steps.Enqueue(Sub(d) Enter(d, "InputTextBox", "50", "InputTextBox_PressEnter"))
         Press("", Keys.F8)
         Press(Jan, Keys.Tab)
         Press("300", Keys.F10)
@@ -162,7 +137,7 @@ Public Class SalesJobsTest
         Open()
         Press(Jan, Keys.Tab)
         Press("300", Keys.F10)
-        steps.Enqueue(Sub(d)
+        answers.Steps.Enqueue(Sub(d)
                           DirectCast(d.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = True
                           DirectCast(d.Controls.Find("Button1", True)(0), Button).PerformClick()
                       End Sub)
@@ -202,18 +177,22 @@ Public Class SalesJobsTest
         Press("", Keys.P)
         Press("", Keys.P)
         Press("300", Keys.F10)
-        Assert.Equal({"保留しますか？", "呼出しますか？"}, prompts.Where(Function(m) m.EndsWith("か？")).ToArray())
+        Assert.Equal({"保留しますか？", "呼出しますか？"}, answers.Prompts.Where(Function(m) m.EndsWith("か？")).ToArray())
         Assert.Equal("300.0|0.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
     End Sub
 
     <Fact>
-    Public Sub CancelDropsTheOpenSaleAndASecondPressClosesTheRegister()
+    Public Sub CancelDropsTheOpenSaleAndAPressWithNoSaleClosesTheRegister()
         Open()
         Press(Jan, Keys.Tab, Keys.F12)
-        Press("", Keys.F12)
-        Assert.Contains("閉じますか？", prompts)
+        ' The next sale holds its own line only.
+        Press(Jan, Keys.Tab)
+        Press("300", Keys.F10)
+        Assert.Equal("300.0|1", Rows("receiptUnchecked.mdb", "select SalesTotal,(select count(*) from ReceiptSlipItemMaster) from ReceiptSlipMaster"))
+        ' The paid sale stays on screen until a press clears it; the next press asks to close.
+        Press("", Keys.F12, Keys.F12)
+        Assert.Contains("閉じますか？", answers.Prompts)
         Assert.True(form.IsDisposed OrElse Not form.Visible)
-        Assert.Equal("0", Rows("receiptUnchecked.mdb", "select count(*) from ReceiptSlipMaster"))
     End Sub
 
     <Fact>
