@@ -1,32 +1,64 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 
-''' <summary>The tax-rate and campaign masters of a new install, in MasterReportJobsTest's install and answering timer.</summary>
+''' <summary>The tax-rate and campaign masters of a new install, in MasterReportJobsTest's install and answers.</summary>
 Partial Public Class MasterReportJobsTest
 
     <Fact>
     Public Sub TaxRateTypedAndSavedIsStoredAsAFraction()
         Dim form As New TaxMasterForm()
-        CallByName(form.Controls.Find("DigitTextBox1", True)(0), "Value", CallType.Let, "10")
-        For Each method In {"DigitTextBox1_PressEnter", "F10Button_Click"}
-            GetType(TaxMasterForm).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, Nothing)
-        Next
+        SetValue(form, "DigitTextBox1", "10")
+        Invoke(form, "DigitTextBox1_PressEnter")
+        Invoke(form, "F10Button_Click")
         Dim rates As Data.DataRow() = Nothing
         Assert.Equal(0, DB.GetTaxinfo(rates))
         Assert.Equal(0.1, CDbl(rates.Single()("TaxPercent")))
         form.Dispose()
     End Sub
 
+    ''' <summary>A campaign screen with goods 1 (1,234 yen, a case 12,000) added as the clerk adds it: 商品追加, the code in the search, then its pick.</summary>
+    Private Function CampaignWithGoods() As CampaignMasterForm
+        AddBeerSection()
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "BEER", "", 1234, 12000, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Dim form As New CampaignMasterForm()
+        answers.Steps.Enqueue(Sub(search)
+                                  SetValue(search, "GoodsCodeBox", "1")
+                                  Invoke(search, "GoodsCodeBox_PressTab")
+                                  DirectCast(search.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
+                                  Invoke(search, "F1Button_Click")
+                              End Sub)
+        Invoke(form, "AddGoods")
+        Return form
+    End Function
+
     <Fact>
     Public Sub CampaignWithAGoodsLineIsSavedWithItsPrice()
-        Dim form As New CampaignMasterForm()
-        CallByName(form.Controls.Find("DigitTextBoxC1", True)(0), "Value", CallType.Let, "1")
+        Dim form As CampaignMasterForm = CampaignWithGoods()
+        SetValue(form, "DigitTextBoxC1", "1")
         DirectCast(form.Controls.Find("DateTimePickerC4", True)(0), DateTimePicker).Value = Now.AddYears(1)
-        DirectCast(form.Controls.Find("ListBox1", True)(0), ListBox).Items.Add("1".PadLeft(10) & "|" & "BEER".PadRight(30) & "|" & "4901234567894".PadLeft(15) & "|" & "\250".PadLeft(11) & "|" & "\0".PadLeft(11) & "|0|0")
-        GetType(CampaignMasterForm).GetMethod("F10Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, Nothing)
+        SetValue(form, "CampaignPriceBox", "250")
+        Invoke(form, "CampaignPriceBox_PressEnter")
+        Invoke(form, "F10Button_Click")
         Dim campaign As Data.DataRow = Nothing, goods As Data.DataRow() = Nothing
         Assert.Equal(0, DB.GetCampaignInfo(1, campaign, goods))
         Assert.Equal(250.0, CDbl(goods.Single()("Price")))
+        form.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CampaignBulkChangeAppliesTheChosenOperation()
+        Dim form As CampaignMasterForm = CampaignWithGoods()
+        ' × 1.1, rounded half up to the tens: 1,234 gives 1,357.4 and so 1,360.
+        answers.Steps.Enqueue(Sub(d)
+                                  DirectCast(d.Controls("OperatorBox"), ComboBox).SelectedIndex = 2
+                                  SetValue(d, "OperandBox", "1.1")
+                                  DirectCast(d.Controls("RoundBox"), ComboBox).SelectedIndex = 2
+                                  DirectCast(d.Controls("FigureBox"), ComboBox).SelectedIndex = 1
+                                  Invoke(d, "OKButton")
+                              End Sub)
+        Invoke(form, "F6Button_Click")
+        Assert.Equal("      1,360|     13,200|0|0", DirectCast(form.Controls("ListBox1"), ListBox).Items(0).ToString().Substring(58))
+        Assert.Contains("変更しました", answers.Prompts)
         form.Dispose()
     End Sub
 
