@@ -1,0 +1,46 @@
+Imports System.Data
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>The touch register screens of a new install, redrawn after a touch-master change.</summary>
+Public Class TouchScreensTest
+    Implements IDisposable
+
+    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
+    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        NewInstall.Open(run)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Leave(run, workingFolder)
+    End Sub
+
+    <Fact>
+    Public Sub BothTouchScreensRedrawTheirKeysAfterTheTouchMasterChanges()
+        Dim register As New RegisterForm2()
+        register.Show()
+        GetType(RegisterForm2).GetMethod("ShowFormSubTouch", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(register, Nothing)
+        TouchForm.ShowForm(Nothing)
+
+        ' Num 9 is the first key of the second row on both layouts; page row 0 names the page tabs.
+        Dim goods As DataRow = Nothing, page As DataRow = Nothing
+        Assert.Equal(0, DB.GetTouchPanelNewDR(goods))
+        goods("Page") = 1 : goods("Num") = 9 : goods("Name") = "生ビール" : goods("CodeType") = 1 : goods("Code") = 4901234567894
+        Assert.Equal(0, DB.GetTouchPanelNewDR(page))
+        page("Page") = 0 : page("Num") = 2 : page("Name") = "ビール"
+        Assert.Equal(0, DB.PutTouchPanel({goods, page}))
+
+        RegisterForm2.UpdateForm()
+        TouchForm.UpdateForm()
+        Dim touch = DirectCast(GetType(TouchForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        For Each f As Form In {register, touch}
+            Assert.Equal("生ビール", DirectCast(f.Controls.Find("ButtonLabel21", True)(0), IMEComp.ButtonLabel).LText)
+            Assert.Equal("", DirectCast(f.Controls.Find("ButtonLabel11", True)(0), IMEComp.ButtonLabel).LText)
+            Assert.Equal("ビール", DirectCast(f.Controls.Find("ButtonLabelRad2", True)(0), IMEComp.ButtonLabel).LText)
+        Next
+        register.Close()
+    End Sub
+
+End Class
