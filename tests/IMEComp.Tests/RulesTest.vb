@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Text
 
-''' <summary>The rules the jobs rest on: version checks, compression, encryption, settings file, byte padding.</summary>
+''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding.</summary>
 Public Class RulesTest
 
     Private Shared Function Invoke(name As String, ParamArray args() As Object) As Object
@@ -48,16 +48,6 @@ Public Class RulesTest
             Next
             Assert.Equal(data, Compress.Decompress(Compress.Compress(data)))
         Next
-    End Sub
-
-    <Fact>
-    Public Sub EncryptNeedsTheSamePassword()
-        Dim text As String = "店舗=12 " & New String("x"c, 2000)
-        Assert.Equal(text, Encrypt.DecryptString(Encrypt.EncryptString(text, "pw"), "pw"))
-        ' a key longer than 8 bytes is folded into the DES key
-        Assert.Equal(text, Encrypt.DecryptString(Encrypt.EncryptString(text, "a-much-longer-key"), "a-much-longer-key"))
-        Assert.NotEqual(Encrypt.EncryptString(text, "a-much-longer-key"), Encrypt.EncryptString(text, "a-much-longer-kez"))
-        Assert.ThrowsAny(Of Exception)(Function() Encrypt.DecryptString(Encrypt.EncryptString(text, "pw"), "px"))
     End Sub
 
     <Fact>

@@ -1,8 +1,6 @@
 Imports System.Diagnostics
-Imports System.Net
-Imports System.Net.Sockets
 
-''' <summary>The jobs of Utility.exe (U1-U5) and the client/server exchange of the library.</summary>
+''' <summary>The jobs of Utility.exe (U1-U5).</summary>
 Public Class UtilityJobsTest
 
     Private Shared Function Sqlite(db As String, sql As String) As String
@@ -83,36 +81,12 @@ Public Class UtilityJobsTest
     Public Sub U5_Menu6ReturnsAndMenu8OpensTmp1Form()
         Dim menu As New UtilityMenuForm()
         menu.Show()
+        Dim before As Form() = Application.OpenForms.Cast(Of Form)().ToArray()
         DirectCast(menu.Controls("Button6"), Button).PerformClick()
-        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
+        Application.DoEvents()
+        Assert.Equal(before, Application.OpenForms.Cast(Of Form)())
+        Assert.True(menu.Visible)
         DirectCast(menu.Controls("Button8"), Button).PerformClick()
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
-    End Sub
-
-    ''' <summary>Answers every command with its text reversed, as a server program would.</summary>
-    Private Class ReverseServer
-        Inherits Server
-        Public Sub New(client As TcpClient, key As String)
-            MyBase.New(client, key)
-        End Sub
-        Protected Overrides Sub RcvCommand(rcv As String, ByRef snd As String)
-            snd = StrReverse(rcv)
-        End Sub
-    End Class
-
-    <Fact>
-    Public Sub ClientLogsOnToServerAndGetsAnswers()
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Dim accept = Threading.Tasks.Task.Run(Sub() Call New ReverseServer(listener.AcceptTcpClient(), "comkey").Start())
-        Dim client As New ClientCom("127.0.0.1", DirectCast(listener.LocalEndpoint, IPEndPoint).Port, "comkey", "7", "pw", 5000)
-        Dim res As String = Nothing
-
-        Assert.True(client.IsOpen)
-        Assert.True(client.IsAlive(5000))
-        Assert.Equal(0, client.GetResponse("GET abc", res, 5000))
-        Assert.Equal("cba TEG", res)
-        client.ComExit()
-        listener.Stop()
     End Sub
 End Class

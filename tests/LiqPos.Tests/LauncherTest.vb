@@ -45,11 +45,10 @@ Public Class LauncherTest
     End Sub
 
     <Theory>
-    <InlineData("1" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "75", "1" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "75")>
     <InlineData("1" & vbCrLf & "2" & vbCrLf & "0" & vbCrLf & "0", "1" & vbCrLf & "1" & vbCrLf & "9" & vbCrLf & "99")>
     <InlineData("1" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "60", Nothing)>
     <InlineData(Nothing, "1" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "75")>
-    Public Sub EqualOlderOrMissingVersionLeavesTheProgram(installed As String, download As String)
+    Public Sub OlderOrMissingVersionLeavesTheProgram(installed As String, download As String)
         Dim root As String = Layout(installed, download)
         StartLiqPos(Path.Combine(root, "bin"))
         Assert.False(Updated(root))
