@@ -4,41 +4,34 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' A new install (store and terminal 1) whose edit locks and sync go to this program's own server
 ''' on this machine: the order-menu master's keys (J53) and a terminal's change-price master
-''' uploaded to the store server (J55). A timer answers each message box with its first button and
-''' hands the goods search the next code to pick.
+''' uploaded to the store server (J55). DialogAnswers answers each message box with its first button
+''' and hands the goods search the next code to pick.
 ''' </summary>
 Public Class OrderMenuAndChangePriceTest
     Implements IDisposable
 
     Private ReadOnly workingFolder As String = Environment.CurrentDirectory
     Private ReadOnly runFolder As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
-    Private ReadOnly goodsToPick As New Queue(Of String)
+    Private ReadOnly answers As New DialogAnswers()
 
     Public Sub New()
         NewInstall.Open(runFolder)
-        AddHandler timer.Tick, AddressOf Answer
-        timer.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        timer.Stop()
+        answers.Dispose()
         Leave(runFolder, workingFolder)
     End Sub
 
-    Private Sub Answer(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If Not f.Visible Then Continue For
-            If TypeOf f Is IMEComp.MsgBoxForm Then
-                DirectCast(f.Controls.Find("Button1", True)(0), Button).PerformClick()
-            ElseIf TypeOf f Is SearchGoodsForm AndAlso goodsToPick.Count > 0 Then
-                CallByName(f.Controls.Find("GoodsCodeBox", True)(0), "Value", CallType.Let, goodsToPick.Dequeue())
-                Run(f, "GoodsCodeBox_PressTab")
-                DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
-                Run(f, "F1Button_Click")
-            End If
-        Next
-    End Sub
+    ''' <summary>The goods search's step: the code typed, Tab, the first row picked with F1.</summary>
+    Private Shared Function PickGoods(code As String) As Action(Of Form)
+        Return Sub(f)
+                   CallByName(f.Controls.Find("GoodsCodeBox", True)(0), "Value", CallType.Let, code)
+                   Run(f, "GoodsCodeBox_PressTab")
+                   DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
+                   Run(f, "F1Button_Click")
+               End Sub
+    End Function
 
     Private Shared Sub Run(target As Object, method As String)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
@@ -59,10 +52,10 @@ Public Class OrderMenuAndChangePriceTest
         Dim form As New SettingMenuForm()
         form.ShowForm(Nothing)
         ' Key 1 is selected on opening; the second goods goes on the key clicked next.
-        goodsToPick.Enqueue("1001")
+        answers.Steps.Enqueue(PickGoods("1001"))
         Run(form, "F3Button_Click")
         Click(form.Controls("ButtonLabel12"))
-        goodsToPick.Enqueue("1002")
+        answers.Steps.Enqueue(PickGoods("1002"))
         Run(form, "F3Button_Click")
         ' Page 2 and back to page 1 shows the keys again from the rows being edited.
         Click(form.Controls("ButtonLabelRad2"))
