@@ -28,11 +28,11 @@ Friend Module NewInstall
         DB.appPath = bin & "\"
     End Sub
 
-    ''' <summary>LayOut, then the settings read through Config with store and terminal 1, and the databases opened.</summary>
+    ''' <summary>LayOut, then the settings read through Config and written as NewInstall.exe writes them, and the databases opened.</summary>
     Friend Sub Open(run As String)
         LayOut(run)
         Assert.Equal(0, Config.GetConfig(DB.appPath, "..\data\config.dat", "KEY_PLACEHOLDER"))
-        Config.SetStoreNameNoTerminalNameNo("店", "1", "レジ", "1")
+        Global.NewInstall.WriteSettings()
         Assert.Equal(0, DB.reopenDB())
     End Sub
 
@@ -51,6 +51,18 @@ Friend Module NewInstall
         AddHandler OposIF.Initialized, Sub(r) started.Set()
         OposIF.Init("prn", "", "ld", "drw", False, "", True, False, False, True, False, False)
         Assert.True(started.WaitOne(10000))
+    End Sub
+
+    ''' <summary>A screen's own non-public handler, called as its key or button calls it.</summary>
+    Friend Function Invoke(target As Object, name As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing,
+                                          args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(target, args)
+    End Function
+
+    ''' <summary>Types the value into a screen's text or digit box.</summary>
+    Friend Sub SetBox(f As Windows.Forms.Form, name As String, value As String)
+        Dim box = f.Controls.Find(name, True)(0)
+        CallByName(box, If(TypeOf box Is Windows.Forms.TextBox, "Text", "Value"), CallType.Let, value)
     End Sub
 
     Friend Sub Sqlite(file As String, sql As String)
