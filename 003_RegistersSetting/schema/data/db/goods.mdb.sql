@@ -65,3 +65,11 @@ CREATE TABLE GoodsSetMaster (
   ModifiedDay DATETIME,
   PRIMARY KEY (StoreCode, GoodsCode, Idx)
 );
+
+-- the payment kinds (GoodsType 8) that the customer receipt and supplier payment list (J26),
+-- with the codes, names and columns that DB.a20120202 writes
+INSERT INTO GoodsMaster (GoodsCode, GoodsName, GoodsType) VALUES
+  (999999990, '現金', 8), (900000001, 'ビール為替手形', 8), (900000002, '約束手形', 8),
+  (900000003, 'ギフト券', 8), (900000005, '引き落とし', 8), (900000008, '振り込み', 8),
+  (900000009, '振り込み手数料', 8), (900000200, '値引', 8), (900000300, '小切手', 8),
+  (900000400, '相殺', 8);
