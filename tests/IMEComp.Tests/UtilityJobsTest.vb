@@ -12,30 +12,47 @@ Public Class UtilityJobsTest
         Return out
     End Function
 
-    <Fact>
-    Public Sub U1_UpgradeRunsTheStepsBetweenTheVersions()
-        Dim root As String = Path.Combine(Path.GetTempPath(), "u1_" & Guid.NewGuid().ToString("N"))
-        Dim db As String = Path.Combine(root, "data", "db")
-        Directory.CreateDirectory(Path.Combine(root, "bin"))
-        Directory.CreateDirectory(db)
-        For Each name As String In {"receipt", "receiptSnd", "receiptRcv", "receiptSumChecked", "receiptSumUnchecked", "receiptUnchecked", "receiptT"}
-            Sqlite(Path.Combine(db, name & ".mdb"), "CREATE TABLE ReceiptSlipMaster (ReceiptCode TEXT); CREATE TABLE ReceiptSlipItemMaster (ReceiptIndex SMALLINT, GoodsCode INTEGER); INSERT INTO ReceiptSlipMaster VALUES ('1');")
-        Next
-        Sqlite(Path.Combine(db, "outstore.mdb"), "CREATE TABLE OutStoreSlipItemMaster (SlipIndex SMALLINT, GoodsCode INTEGER)")
-        Sqlite(Path.Combine(db, "supply.mdb"), "CREATE TABLE SupplySlipItemMaster (SlipIndex SMALLINT, GoodsCode INTEGER)")
-        Sqlite(Path.Combine(db, "registerService.mdb"), "CREATE TABLE RegisterServiceMaster (Code INTEGER)")
+    ''' <summary>The start script in root, as a user runs it: ./run.sh program arguments.</summary>
+    Private Shared Sub RunSh(root As String, arguments As String)
+        Dim script As Process = Process.Start(New ProcessStartInfo("bash", """" & Path.Combine(root, "run.sh") & """ " & arguments) With {.UseShellExecute = False})
+        ' the upgrade summary closes itself after 10 s, then the program ends
+        Assert.True(script.WaitForExit(120000))
+        Assert.Equal(0, script.ExitCode)
+    End Sub
 
+    <Fact>
+    Public Sub U1_UpgradeRunsTheStepsBetweenTheVersionsInAnInstallTheStartScriptLaidOut()
+        ' a copy of the repository's start script, schema scripts and placeholders, with the built programs in its run/bin
         Dim programs As String = GetType(UtilityJobsTest).Assembly.GetCustomAttributes(GetType(Reflection.AssemblyMetadataAttribute), False).Cast(Of Reflection.AssemblyMetadataAttribute)().Single().Value
-        Dim info As New ProcessStartInfo("mono", """" & Path.Combine(programs, "Utility.exe") & """ 99 -preVR 0 1 0 60 -newVR 0 1 0 75") With {.UseShellExecute = False, .WorkingDirectory = Path.Combine(root, "bin")}
-        info.EnvironmentVariables("MONO_IOMAP") = "all"
-        Dim utility As Process = Process.Start(info)
-        ' the summary closes itself after 10 s, then the program ends
-        Assert.True(utility.WaitForExit(60000))
-        Assert.Equal(0, utility.ExitCode)
+        Dim repository As String = Path.GetFullPath(Path.Combine(programs, "..", ".."))
+        Dim root As String = Path.Combine(Path.GetTempPath(), "u1_" & Guid.NewGuid().ToString("N"))
+        Dim schema As String = Path.Combine(repository, "003_RegistersSetting", "schema", "data", "db")
+        For Each file As String In Directory.GetFiles(schema).Concat(Directory.GetFiles(Path.Combine(repository, "resources"), "*.b64")) _
+                .Concat({Path.Combine(repository, "run.sh"), Path.Combine(repository, "stubs", "Windows", "fonts.conf")})
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(root, file.Substring(repository.Length + 1))))
+            IO.File.Copy(file, Path.Combine(root, file.Substring(repository.Length + 1)))
+        Next
+        Directory.CreateDirectory(Path.Combine(root, "run", "bin"))
+        For Each file As String In Directory.GetFiles(programs)
+            IO.File.Copy(file, Path.Combine(root, "run", "bin", Path.GetFileName(file)))
+        Next
+        RunSh(root, "NewInstall.exe")
+
+        ' the install as 0.1.0.60 left it: no receiptStop yet, short item indexes and goods codes, no PtTreat; one training receipt
+        Dim db As String = Path.Combine(root, "run", "data", "db")
+        IO.File.Delete(Path.Combine(db, "receiptStop.mdb"))
+        Sqlite(Path.Combine(db, "receiptUnchecked.mdb"), "DROP TABLE ReceiptSlipItemMaster; CREATE TABLE ReceiptSlipItemMaster (ReceiptIndex SMALLINT, GoodsCode INTEGER)")
+        Sqlite(Path.Combine(db, "supply.mdb"), "DROP TABLE SupplySlipItemMaster; CREATE TABLE SupplySlipItemMaster (SlipIndex SMALLINT, GoodsCode INTEGER)")
+        Sqlite(Path.Combine(db, "registerService.mdb"), "ALTER TABLE RegisterServiceMaster DROP COLUMN PtTreat")
+        Sqlite(Path.Combine(db, "receiptT.mdb"), "INSERT INTO ReceiptSlipMaster (StoreCode, RegiCode, ReceiptSlipCode) VALUES (1, 1, 1)")
+
+        ' the next start of the script runs the step as LiqPos starts it after an update from 0.1.0.60 to 0.1.0.75
+        RunSh(root, "Utility.exe 99 -preVR 0 1 0 60 -newVR 0 1 0 75")
 
         Assert.Contains("ReceiptIndex DOUBLE, GoodsCode DOUBLE", Sqlite(Path.Combine(db, "receiptUnchecked.mdb"), ".schema ReceiptSlipItemMaster"))
         Assert.Contains("SlipIndex DOUBLE", Sqlite(Path.Combine(db, "supply.mdb"), ".schema"))
         Assert.Contains("PtTreat", Sqlite(Path.Combine(db, "registerService.mdb"), ".schema"))
+        Assert.Equal("0", Sqlite(Path.Combine(db, "receiptStop.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
         Assert.Equal("0", Sqlite(Path.Combine(db, "receiptReserve.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
         Assert.Equal("1", Sqlite(Path.Combine(db, "receiptT.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
     End Sub

@@ -1,0 +1,133 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Jobs that rest on what a new install lays out and sets: store and terminal 1 (J1), the payment
+''' kinds of the goods master (J26) and the free tables of the order screen (J64). A timer answers
+''' every message box with its first button, the closing-day check with "登録続行", and picks
+''' 振り込み in the payment kind list.
+''' </summary>
+Public Class NewInstallJobsTest
+    Implements IDisposable
+
+    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
+    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly timer As New Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly prompts As New List(Of String)
+    Private paymentKinds As String() = Nothing
+
+    Public Sub New()
+        NewInstall.Open(run)
+        AddHandler timer.Tick, AddressOf Answer
+        timer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        Leave(run, workingFolder)
+    End Sub
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If Not f.Visible Then Continue For
+            If TypeOf f Is IMEComp.MsgBoxForm Then
+                prompts.Add(DirectCast(f, IMEComp.MsgBoxForm).Message)
+                Dim button As String = If(prompts.Last().StartsWith("締日"), "Button2", "Button1")
+                DirectCast(f.Controls.Find(button, True)(0), Button).PerformClick()
+            ElseIf TypeOf f Is SelectGoodsForm Then
+                Dim list As ListBox = DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox)
+                paymentKinds = list.Items.Cast(Of String).ToArray()
+                list.SelectedIndex = Array.FindIndex(paymentKinds, Function(kind) kind.StartsWith(" 900000008"))
+                If list.SelectedIndex < 0 Then f.Close() Else Invoke(f, "AddGoods")
+            End If
+        Next
+    End Sub
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until As Date = Now.AddSeconds(20)
+        Do Until condition() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub J1_FirstPassOfTheReceiptThreadSendsToTheStoreServerWithTheInstallsNumbers()
+        ' the user's own port for this register's listener and store server, saved as J60 saves it
+        Dim free As New TcpListener(IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = DirectCast(free.LocalEndpoint, IPEndPoint).Port
+        free.Stop()
+        Config.SetConnectAddressPort("127.0.0.1", port, Config.GetConnectAddress2(), Config.GetConnectPort2())
+        Dim server As New ServerStart("127.0.0.1", port, "YOUR_COM_PASSWORD")
+
+        Dim firstPass As MethodInfo = GetType(ReceiptCom).GetMethod("MainProc", BindingFlags.NonPublic Or BindingFlags.Static)
+        Assert.Null(Record.Exception(Sub() firstPass.Invoke(Nothing, Nothing)))
+    End Sub
+
+    <Fact>
+    Public Sub J26_CustomerReceiptPicksAPaymentKindAndLowersTheBalance()
+        AddBeerSection()
+        Assert.Equal(0, DB.PutCustomerInfo(1, 1, "酒販店", "", "", "", "", "", "", "", "", 31, 0, 0, "", "", "", 1, 0, 0))
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
+        Dim screen As New PartnerRegisterForm()
+        screen.ShowForm(1)
+        ' J24: an outside-sales slip of 10,000, then the receipt on a slip of its own
+        SetBox(screen, "PartnerCodeBox", "1")
+        Invoke(screen, "PartnerCodeBox_PressEnter")
+        SetBox(screen, "GoodsCodeBox", "1")
+        Invoke(screen, "InputBox_KeyPress", 3)
+        SetBox(screen, "QuantityBox", "50")
+        SetBox(screen, "PriceBox", "200")
+        Invoke(screen, "InputBox_KeyPress", 8)
+        Invoke(screen, "F10Button_Click")
+        SetBox(screen, "PartnerCodeBox", "1")
+        Invoke(screen, "PartnerCodeBox_PressEnter")
+        Invoke(screen, "F9Button_Click")
+        SetBox(screen, "QuantityBox", "1")
+        SetBox(screen, "PriceBox", "3000")
+        Invoke(screen, "InputBox_KeyPress", 8)
+        Invoke(screen, "F10Button_Click")
+        screen.Dispose()
+
+        Assert.Equal(10, paymentKinds.Length)
+        Assert.Contains(paymentKinds, Function(kind) kind.Contains("現金"))
+        Dim header As String() = Nothing
+        Dim items As String()() = Nothing
+        Assert.Equal(0, DB.GetOutStoreSlip(1, 1, 2, header, items))
+        Dim line As String() = items.Single()
+        Assert.Equal({"900000008", "振り込み", "-3000", "8"}, {line(0), line(2), line(6), line(17)})
+
+        ' J31: the billing list's close keeps 10,000 sold less 3,000 received
+        Dim list As New Report1InputForm()
+        list.ShowForm(New Form(), 1)
+        SetBox(list, "DigitTextBox11", "31")
+        SetBox(list, "DigitTextBox1", "1")
+        Invoke(list, "print", -1)
+        list.Dispose()
+        Dim pre As Data.DataRow() = Nothing
+        Assert.Equal(0, DB.GetCustomerPreReport(1, 1, pre))
+        Assert.Equal(7000.0, CDbl(pre.Single()("PreTotal")))
+    End Sub
+
+    <Fact>
+    Public Sub J64_TableMonitorShowsTheTablesFreeAndSeatingTakesOne()
+        Dim screen As New MainForm()
+        screen.Show()
+        Dim tile As Label = DirectCast(screen.Controls.Find("Table3", True)(0), Label)
+        WaitFor(Function() tile.Text.Contains("予約無し"))
+        Assert.Equal(screen.Controls.Find("ColorLabel0", True)(0).BackColor, tile.BackColor)
+
+        ' an order client's PUT_ORDERCUSTOMERINFO: a new party of three at table 3
+        Dim customer As String = "0"
+        Assert.Equal(0, DB.PutOrderCustomerInfo(customer, "2", "1", "0", "clerk", "0", {3}))
+        WaitFor(Function() tile.Text.Contains("[0000000001]"))
+        Assert.Contains("男2女1", tile.Text)
+        Assert.Equal(screen.Controls.Find("ColorLabel3", True)(0).BackColor, tile.BackColor)
+        screen.Close()
+    End Sub
+
+End Class
