@@ -55,6 +55,7 @@ Public Class UtilityJobsTest
         Assert.Equal("0", Sqlite(Path.Combine(db, "receiptStop.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
         Assert.Equal("0", Sqlite(Path.Combine(db, "receiptReserve.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
         Assert.Equal("1", Sqlite(Path.Combine(db, "receiptT.mdb"), "SELECT COUNT(*) FROM ReceiptSlipMaster").Trim())
+        Directory.Delete(root, True)
     End Sub
 
     <Fact>
