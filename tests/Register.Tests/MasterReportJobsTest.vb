@@ -6,24 +6,10 @@ Imports System.Windows.Forms
 ''' answers each confirmation with "登録" and runs the queued step on any other dialog.
 ''' </summary>
 Public Class MasterReportJobsTest
-    Implements IDisposable
-
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New DialogAnswers()
+    Inherits NewInstallTest
 
     Public Sub New()
-        NewInstall.Open(run)
         answers.SecondButton.AddRange({"残登録しますか", "登録しますか"})
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        answers.Dispose()
-        Leave(run, workingFolder)
-    End Sub
-
-    Private Shared Sub Invoke(target As Object, method As String)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
     End Sub
 
     Private Shared Sub SetValue(f As Form, box As String, value As String)

@@ -8,34 +8,17 @@ Imports System.Windows.Forms
 ''' and hands the goods search the next code to pick.
 ''' </summary>
 Public Class OrderMenuAndChangePriceTest
-    Implements IDisposable
-
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly runFolder As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New DialogAnswers()
-
-    Public Sub New()
-        NewInstall.Open(runFolder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        answers.Dispose()
-        Leave(runFolder, workingFolder)
-    End Sub
+    Inherits NewInstallTest
 
     ''' <summary>The goods search's step: the code typed, Tab, the first row picked with F1.</summary>
     Private Shared Function PickGoods(code As String) As Action(Of Form)
         Return Sub(f)
                    CallByName(f.Controls.Find("GoodsCodeBox", True)(0), "Value", CallType.Let, code)
-                   Run(f, "GoodsCodeBox_PressTab")
+                   Invoke(f, "GoodsCodeBox_PressTab")
                    DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
-                   Run(f, "F1Button_Click")
+                   Invoke(f, "F1Button_Click")
                End Sub
     End Function
-
-    Private Shared Sub Run(target As Object, method As String)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, Nothing)
-    End Sub
 
     Private Shared Sub Click(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
@@ -53,15 +36,15 @@ Public Class OrderMenuAndChangePriceTest
         form.ShowForm(Nothing)
         ' Key 1 is selected on opening; the second goods goes on the key clicked next.
         answers.Steps.Enqueue(PickGoods("1001"))
-        Run(form, "F3Button_Click")
+        Invoke(form, "F3Button_Click")
         Click(form.Controls("ButtonLabel12"))
         answers.Steps.Enqueue(PickGoods("1002"))
-        Run(form, "F3Button_Click")
+        Invoke(form, "F3Button_Click")
         ' Page 2 and back to page 1 shows the keys again from the rows being edited.
         Click(form.Controls("ButtonLabelRad2"))
         Click(form.Controls("ButtonLabelRad1"))
         Assert.Equal("wine b", CallByName(form.Controls("ButtonLabel12"), "LText", CallType.Get))
-        Run(form, "F10Button_Click")
+        Invoke(form, "F10Button_Click")
         form.Dispose()
 
         Assert.Equal(0, DB.reopenDB())

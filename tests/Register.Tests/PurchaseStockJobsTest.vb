@@ -6,33 +6,13 @@ Imports System.Windows.Forms
 ''' on the 31st, goods 1), each through its own screen and keys; DialogAnswers answers the dialogs.
 ''' </summary>
 Public Class PurchaseStockJobsTest
-    Implements IDisposable
-
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New DialogAnswers()
+    Inherits NewInstallTest
 
     Public Sub New()
-        NewInstall.Open(run)
         AddBeerSection()
         Assert.Equal(0, DB.PutSupplierInfo(1, "酒問屋", "", "", "", "", "", "", "", "", 31, 0, 0, "", "", "", 1, 0, 0))
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        answers.Dispose()
-        Leave(run, workingFolder)
-    End Sub
-
-    Private Shared Function Invoke(target As Object, name As String, ParamArray args As Object()) As Object
-        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing,
-                                          args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(target, args)
-    End Function
-
-    Private Shared Sub SetBox(f As Form, name As String, value As String)
-        Dim box = f.Controls.Find(name, True)(0)
-        CallByName(box, If(TypeOf box Is TextBox, "Text", "Value"), CallType.Let, value)
     End Sub
 
     ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200, typed and saved (F10) as the clerk does.</summary>

@@ -9,16 +9,12 @@ Imports System.Windows.Forms
 ''' register's own files, as the server does when the register uploads them.
 ''' </summary>
 Public Class ReportJobsTest
-    Implements IDisposable
+    Inherits NewInstallTest
 
     Private Const Jan As String = "4901234567894"
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New DialogAnswers()
     Private form As RegisterForm1
 
     Public Sub New()
-        NewInstall.Open(run)
         AddBeerSection()
         Dim bin As String = Path.Combine(run, "bin")
         Directory.CreateDirectory(Path.Combine(bin, "C:", "pos", "export"))
@@ -37,10 +33,9 @@ Public Class ReportJobsTest
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, {New KeyEventArgs(Keys.F10)})
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        answers.Dispose()
+    Public Overrides Sub Dispose()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
-        Leave(run, workingFolder)
+        MyBase.Dispose()
     End Sub
 
     ''' <summary>Hands this register's receipts to the store server's file, as an upload does.</summary>

@@ -8,26 +8,21 @@ Imports System.Windows.Forms
 ''' answers to its dialogs come from DialogAnswers.
 ''' </summary>
 Public Class SalesJobsTest
-    Implements IDisposable
+    Inherits NewInstallTest
 
     Private Const Jan As String = "4901234567894"
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly answers As New DialogAnswers()
     Private form As RegisterForm1
 
     Public Sub New()
-        NewInstall.Open(run)
         AddBeerSection()
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, CDbl(Jan), 0, 0, 3, 1, 2, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
         StartDevices()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        answers.Dispose()
+    Public Overrides Sub Dispose()
         If form IsNot Nothing AndAlso Not form.IsDisposed Then form.Dispose()
-        Leave(run, workingFolder)
+        MyBase.Dispose()
     End Sub
 
     Private Sub Open(Optional training As Boolean = False)

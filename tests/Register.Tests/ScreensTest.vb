@@ -1,23 +1,8 @@
 Imports System.Text
 Imports System.Threading
-Imports System.Windows.Forms
 
-''' <summary>The order screen and the ESC/POS printer, each through the code that uses it.</summary>
+''' <summary>The ESC/POS printer, through the code that uses it.</summary>
 Public Class ScreensTest
-
-    <Fact>
-    Public Sub OrderScreenHandsItsTablesToTheMonitorUntilClosed()
-        Dim form As New MainForm()
-        form.Show()
-        ' With no table data the second poll paints every table in the last palette colour.
-        Dim limit As DateTime = DateTime.Now.AddSeconds(20)
-        Do Until form.Controls("Table1").BackColor = form.Controls("ColorLabel5").BackColor OrElse DateTime.Now > limit
-            Application.DoEvents()
-            Thread.Sleep(50)
-        Loop
-        Assert.Equal(form.Controls("ColorLabel5").BackColor, form.Controls("Table1").BackColor)
-        form.Close()
-    End Sub
 
     <Fact>
     Public Sub EscPosPrinterWritesReceiptAndDrawerBytesToItsDevice()

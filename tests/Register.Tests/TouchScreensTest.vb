@@ -4,18 +4,7 @@ Imports System.Windows.Forms
 
 ''' <summary>The touch register screens of a new install, redrawn after a touch-master change.</summary>
 Public Class TouchScreensTest
-    Implements IDisposable
-
-    Private ReadOnly workingFolder As String = Environment.CurrentDirectory
-    Private ReadOnly run As String = Path.Combine(Path.GetTempPath(), "run" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        NewInstall.Open(run)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Leave(run, workingFolder)
-    End Sub
+    Inherits NewInstallTest
 
     <Fact>
     Public Sub BothTouchScreensRedrawTheirKeysAfterTheTouchMasterChanges()
