@@ -1708,7 +1708,7 @@ Partial Class TouchForm
         'TouchForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(1014, 564)
         Me.Controls.Add(Me.ButtonLabelRad12)
         Me.Controls.Add(Me.ButtonLabelRad11)
