@@ -12,14 +12,10 @@ Public Class MasterReportJobsTest
         answers.SecondButton.AddRange({"残登録しますか", "登録しますか"})
     End Sub
 
-    Private Shared Sub SetValue(f As Form, box As String, value As String)
-        CallByName(f.Controls.Find(box, True)(0), "Value", CallType.Let, value)
-    End Sub
-
     <Fact>
     Public Sub SupplierOpeningBalanceIsSaved()
         answers.Steps.Enqueue(Sub(f)
-                                  SetValue(f, "DigitTextBox1", "50000")
+                                  SetBox(f, "DigitTextBox1", "50000")
                                   ' Run outside the timer's tick, so the timer answers the confirmation.
                                   f.BeginInvoke(Sub()
                                                     Invoke(f, "AddButton")
@@ -36,16 +32,16 @@ Public Class MasterReportJobsTest
     <Fact>
     Public Sub RegisterServiceIsSavedAndShownAgainOnReopening()
         Dim form As New RegisterServiceMasterForm()
-        SetValue(form, "DigitTextBoxC1", "5")
+        SetBox(form, "DigitTextBoxC1", "5")
         Invoke(form, "DigitTextBoxC1_PressTab")
         form.Controls("TextBoxC2").Text = "3000円以上で粗品"
-        SetValue(form, "BaseAmountBox", "3000")
+        SetBox(form, "BaseAmountBox", "3000")
         Invoke(form, "F10Button_Click")
         Assert.Contains("登録完了", answers.Prompts)
         form.Dispose()
 
         Dim again As New RegisterServiceMasterForm()
-        SetValue(again, "DigitTextBoxC1", "5")
+        SetBox(again, "DigitTextBoxC1", "5")
         Invoke(again, "DigitTextBoxC1_PressTab")
         Assert.Equal("3000円以上で粗品", again.Controls("TextBoxC2").Text)
         Assert.Equal(3000.0, Double.Parse(CallByName(again.Controls("BaseAmountBox"), "Value", CallType.Get).ToString()))

@@ -13,7 +13,7 @@ Public Class OrderMenuAndChangePriceTest
     ''' <summary>The goods search's step: the code typed, Tab, the first row picked with F1.</summary>
     Private Shared Function PickGoods(code As String) As Action(Of Form)
         Return Sub(f)
-                   CallByName(f.Controls.Find("GoodsCodeBox", True)(0), "Value", CallType.Let, code)
+                   SetBox(f, "GoodsCodeBox", code)
                    Invoke(f, "GoodsCodeBox_PressTab")
                    DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
                    Invoke(f, "F1Button_Click")

@@ -6,7 +6,7 @@ Partial Public Class MasterReportJobsTest
     <Fact>
     Public Sub TaxRateTypedAndSavedIsStoredAsAFraction()
         Dim form As New TaxMasterForm()
-        SetValue(form, "DigitTextBox1", "10")
+        SetBox(form, "DigitTextBox1", "10")
         Invoke(form, "DigitTextBox1_PressEnter")
         Invoke(form, "F10Button_Click")
         Dim rates As Data.DataRow() = Nothing
@@ -22,7 +22,7 @@ Partial Public Class MasterReportJobsTest
         Assert.Equal(0, DB.AddGoodsInfo(1, "BEER", "", 1234, 12000, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
         Dim form As New CampaignMasterForm()
         answers.Steps.Enqueue(Sub(search)
-                                  SetValue(search, "GoodsCodeBox", "1")
+                                  SetBox(search, "GoodsCodeBox", "1")
                                   Invoke(search, "GoodsCodeBox_PressTab")
                                   DirectCast(search.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
                                   Invoke(search, "F1Button_Click")
@@ -34,9 +34,9 @@ Partial Public Class MasterReportJobsTest
     <Fact>
     Public Sub CampaignWithAGoodsLineIsSavedWithItsPrice()
         Dim form As CampaignMasterForm = CampaignWithGoods()
-        SetValue(form, "DigitTextBoxC1", "1")
+        SetBox(form, "DigitTextBoxC1", "1")
         DirectCast(form.Controls.Find("DateTimePickerC4", True)(0), DateTimePicker).Value = Now.AddYears(1)
-        SetValue(form, "CampaignPriceBox", "250")
+        SetBox(form, "CampaignPriceBox", "250")
         Invoke(form, "CampaignPriceBox_PressEnter")
         Invoke(form, "F10Button_Click")
         Dim campaign As Data.DataRow = Nothing, goods As Data.DataRow() = Nothing
@@ -51,7 +51,7 @@ Partial Public Class MasterReportJobsTest
         ' × 1.1, rounded half up to the tens: 1,234 gives 1,357.4 and so 1,360.
         answers.Steps.Enqueue(Sub(d)
                                   DirectCast(d.Controls("OperatorBox"), ComboBox).SelectedIndex = 2
-                                  SetValue(d, "OperandBox", "1.1")
+                                  SetBox(d, "OperandBox", "1.1")
                                   DirectCast(d.Controls("RoundBox"), ComboBox).SelectedIndex = 2
                                   DirectCast(d.Controls("FigureBox"), ComboBox).SelectedIndex = 1
                                   Invoke(d, "OKButton")

@@ -46,8 +46,8 @@ Public Class SalesJobsTest
 
     ''' <summary>Fills a dialog's number box and runs the box's Enter handler.</summary>
     Private Shared Sub Enter(f As Form, box As String, value As String, handler As String)
-        CallByName(f.Controls.Find(box, True)(0), "Value", CallType.Let, value)
-        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+        SetBox(f, box, value)
+        Invoke(f, handler)
     End Sub
 
     Private Function Rows(file As String, sql As String) As String
