@@ -290,9 +290,9 @@ Public NotInheritable Class MsgBoxForm
         w1 = f.Button1.Width
         w2 = f.Button2.Width
         w3 = f.Button3.Width
-        h1 = f.Button1.Height
-        h2 = f.Button2.Height
-        h3 = f.Button3.Height
+        h1 = f.Button1.PreferredSize.Height
+        h2 = f.Button2.PreferredSize.Height
+        h3 = f.Button3.PreferredSize.Height
         f.Button1.AutoSize = False
         f.Button2.AutoSize = False
         f.Button3.AutoSize = False

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Text
 
-''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding.</summary>
+''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes.</summary>
 Public Class RulesTest
 
     Private Shared Function Invoke(name As String, ParamArray args() As Object) As Object
@@ -76,5 +76,30 @@ Public Class RulesTest
         ' a cut through a double-byte character leaves a space, never half a character
         Assert.Equal("あい ", MyString.PadRight("あいう", 5))
         Assert.Equal(5, sjis.GetByteCount(MyString.PadRight2("あ", 5)))
+    End Sub
+
+    <Fact>
+    Public Sub MessageBoxesKeepTheirButtonHeightBoxAfterBox()
+        ' one- and two-button boxes in turn, each answered with its first button as it shows; the button heights are read then
+        Dim heights As New List(Of Integer)
+        Using answer As New Timer With {.Interval = 20}
+            AddHandler answer.Tick, Sub()
+                                        Dim box As MsgBoxForm = MsgBoxForm.Form
+                                        If box Is Nothing OrElse Not box.Visible Then Return
+                                        Dim shown = box.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.Name)
+                                        heights.AddRange(shown.Select(Function(b) b.Height))
+                                        shown.First().PerformClick()
+                                    End Sub
+            answer.Start()
+            For i As Integer = 1 To 30
+                If i Mod 2 = 1 Then
+                    Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "t", "message " & i, "OK"))
+                Else
+                    Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "t", "message " & i, "Yes", "No"))
+                End If
+            Next
+        End Using
+        Assert.Equal(45, heights.Count)
+        Assert.All(heights, Sub(h) Assert.Equal(heights(0), h))
     End Sub
 End Class
