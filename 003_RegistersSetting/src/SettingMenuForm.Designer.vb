@@ -286,12 +286,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel11.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel11.ButtonType = 3
-        Me.ButtonLabel11.Location = New System.Drawing.Point(12, 119)
+        Me.ButtonLabel11.Location = New System.Drawing.Point(664, 119)
         Me.ButtonLabel11.LText = ""
-        Me.ButtonLabel11.LTextFontSize = 10.0!
+        Me.ButtonLabel11.LTextFontSize = 9.0!
         Me.ButtonLabel11.Name = "ButtonLabel11"
         Me.ButtonLabel11.RText = "１"
-        Me.ButtonLabel11.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel11.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel11.TabIndex = 124
         '
         'ButtonLabel12
@@ -299,12 +299,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel12.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel12.ButtonType = 3
-        Me.ButtonLabel12.Location = New System.Drawing.Point(83, 119)
+        Me.ButtonLabel12.Location = New System.Drawing.Point(706, 119)
         Me.ButtonLabel12.LText = ""
-        Me.ButtonLabel12.LTextFontSize = 10.0!
+        Me.ButtonLabel12.LTextFontSize = 9.0!
         Me.ButtonLabel12.Name = "ButtonLabel12"
         Me.ButtonLabel12.RText = "2"
-        Me.ButtonLabel12.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel12.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel12.TabIndex = 108
         '
         'ButtonLabel13
@@ -312,12 +312,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel13.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel13.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel13.ButtonType = 3
-        Me.ButtonLabel13.Location = New System.Drawing.Point(154, 119)
+        Me.ButtonLabel13.Location = New System.Drawing.Point(748, 119)
         Me.ButtonLabel13.LText = ""
-        Me.ButtonLabel13.LTextFontSize = 10.0!
+        Me.ButtonLabel13.LTextFontSize = 9.0!
         Me.ButtonLabel13.Name = "ButtonLabel13"
         Me.ButtonLabel13.RText = "3"
-        Me.ButtonLabel13.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel13.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel13.TabIndex = 109
         '
         'ButtonLabel14
@@ -325,12 +325,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel14.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel14.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel14.ButtonType = 3
-        Me.ButtonLabel14.Location = New System.Drawing.Point(225, 119)
+        Me.ButtonLabel14.Location = New System.Drawing.Point(790, 119)
         Me.ButtonLabel14.LText = ""
-        Me.ButtonLabel14.LTextFontSize = 10.0!
+        Me.ButtonLabel14.LTextFontSize = 9.0!
         Me.ButtonLabel14.Name = "ButtonLabel14"
         Me.ButtonLabel14.RText = "4"
-        Me.ButtonLabel14.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel14.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel14.TabIndex = 110
         '
         'ButtonLabel15
@@ -338,12 +338,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel15.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel15.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel15.ButtonType = 3
-        Me.ButtonLabel15.Location = New System.Drawing.Point(296, 119)
+        Me.ButtonLabel15.Location = New System.Drawing.Point(832, 119)
         Me.ButtonLabel15.LText = ""
-        Me.ButtonLabel15.LTextFontSize = 10.0!
+        Me.ButtonLabel15.LTextFontSize = 9.0!
         Me.ButtonLabel15.Name = "ButtonLabel15"
         Me.ButtonLabel15.RText = "5"
-        Me.ButtonLabel15.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel15.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel15.TabIndex = 111
         '
         'ButtonLabel16
@@ -351,12 +351,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel16.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel16.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel16.ButtonType = 3
-        Me.ButtonLabel16.Location = New System.Drawing.Point(367, 119)
+        Me.ButtonLabel16.Location = New System.Drawing.Point(874, 119)
         Me.ButtonLabel16.LText = ""
-        Me.ButtonLabel16.LTextFontSize = 10.0!
+        Me.ButtonLabel16.LTextFontSize = 9.0!
         Me.ButtonLabel16.Name = "ButtonLabel16"
         Me.ButtonLabel16.RText = "6"
-        Me.ButtonLabel16.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel16.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel16.TabIndex = 112
         '
         'ButtonLabel17
@@ -364,12 +364,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel17.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel17.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel17.ButtonType = 3
-        Me.ButtonLabel17.Location = New System.Drawing.Point(438, 119)
+        Me.ButtonLabel17.Location = New System.Drawing.Point(916, 119)
         Me.ButtonLabel17.LText = ""
-        Me.ButtonLabel17.LTextFontSize = 10.0!
+        Me.ButtonLabel17.LTextFontSize = 9.0!
         Me.ButtonLabel17.Name = "ButtonLabel17"
         Me.ButtonLabel17.RText = "7"
-        Me.ButtonLabel17.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel17.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel17.TabIndex = 113
         '
         'ButtonLabel18
@@ -377,12 +377,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel18.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel18.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel18.ButtonType = 3
-        Me.ButtonLabel18.Location = New System.Drawing.Point(509, 119)
+        Me.ButtonLabel18.Location = New System.Drawing.Point(958, 119)
         Me.ButtonLabel18.LText = ""
-        Me.ButtonLabel18.LTextFontSize = 10.0!
+        Me.ButtonLabel18.LTextFontSize = 9.0!
         Me.ButtonLabel18.Name = "ButtonLabel18"
         Me.ButtonLabel18.RText = "8"
-        Me.ButtonLabel18.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel18.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel18.TabIndex = 106
         '
         'ButtonLabel21
@@ -390,12 +390,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel21.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel21.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel21.ButtonType = 3
-        Me.ButtonLabel21.Location = New System.Drawing.Point(12, 175)
+        Me.ButtonLabel21.Location = New System.Drawing.Point(664, 174)
         Me.ButtonLabel21.LText = ""
-        Me.ButtonLabel21.LTextFontSize = 10.0!
+        Me.ButtonLabel21.LTextFontSize = 9.0!
         Me.ButtonLabel21.Name = "ButtonLabel21"
         Me.ButtonLabel21.RText = "9"
-        Me.ButtonLabel21.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel21.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel21.TabIndex = 132
         '
         'ButtonLabel22
@@ -403,12 +403,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel22.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel22.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel22.ButtonType = 3
-        Me.ButtonLabel22.Location = New System.Drawing.Point(83, 175)
+        Me.ButtonLabel22.Location = New System.Drawing.Point(706, 174)
         Me.ButtonLabel22.LText = ""
-        Me.ButtonLabel22.LTextFontSize = 10.0!
+        Me.ButtonLabel22.LTextFontSize = 9.0!
         Me.ButtonLabel22.Name = "ButtonLabel22"
         Me.ButtonLabel22.RText = "10"
-        Me.ButtonLabel22.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel22.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel22.TabIndex = 126
         '
         'ButtonLabel23
@@ -416,12 +416,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel23.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel23.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel23.ButtonType = 3
-        Me.ButtonLabel23.Location = New System.Drawing.Point(154, 175)
+        Me.ButtonLabel23.Location = New System.Drawing.Point(748, 174)
         Me.ButtonLabel23.LText = ""
-        Me.ButtonLabel23.LTextFontSize = 10.0!
+        Me.ButtonLabel23.LTextFontSize = 9.0!
         Me.ButtonLabel23.Name = "ButtonLabel23"
         Me.ButtonLabel23.RText = "11"
-        Me.ButtonLabel23.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel23.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel23.TabIndex = 127
         '
         'ButtonLabel24
@@ -429,12 +429,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel24.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel24.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel24.ButtonType = 3
-        Me.ButtonLabel24.Location = New System.Drawing.Point(225, 175)
+        Me.ButtonLabel24.Location = New System.Drawing.Point(790, 174)
         Me.ButtonLabel24.LText = ""
-        Me.ButtonLabel24.LTextFontSize = 10.0!
+        Me.ButtonLabel24.LTextFontSize = 9.0!
         Me.ButtonLabel24.Name = "ButtonLabel24"
         Me.ButtonLabel24.RText = "12"
-        Me.ButtonLabel24.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel24.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel24.TabIndex = 128
         '
         'ButtonLabel25
@@ -442,12 +442,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel25.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel25.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel25.ButtonType = 3
-        Me.ButtonLabel25.Location = New System.Drawing.Point(296, 175)
+        Me.ButtonLabel25.Location = New System.Drawing.Point(832, 174)
         Me.ButtonLabel25.LText = ""
-        Me.ButtonLabel25.LTextFontSize = 10.0!
+        Me.ButtonLabel25.LTextFontSize = 9.0!
         Me.ButtonLabel25.Name = "ButtonLabel25"
         Me.ButtonLabel25.RText = "13"
-        Me.ButtonLabel25.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel25.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel25.TabIndex = 129
         '
         'ButtonLabel26
@@ -455,12 +455,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel26.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel26.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel26.ButtonType = 3
-        Me.ButtonLabel26.Location = New System.Drawing.Point(367, 175)
+        Me.ButtonLabel26.Location = New System.Drawing.Point(874, 174)
         Me.ButtonLabel26.LText = ""
-        Me.ButtonLabel26.LTextFontSize = 10.0!
+        Me.ButtonLabel26.LTextFontSize = 9.0!
         Me.ButtonLabel26.Name = "ButtonLabel26"
         Me.ButtonLabel26.RText = "14"
-        Me.ButtonLabel26.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel26.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel26.TabIndex = 130
         '
         'ButtonLabel27
@@ -468,12 +468,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel27.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel27.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel27.ButtonType = 3
-        Me.ButtonLabel27.Location = New System.Drawing.Point(438, 175)
+        Me.ButtonLabel27.Location = New System.Drawing.Point(916, 174)
         Me.ButtonLabel27.LText = ""
-        Me.ButtonLabel27.LTextFontSize = 10.0!
+        Me.ButtonLabel27.LTextFontSize = 9.0!
         Me.ButtonLabel27.Name = "ButtonLabel27"
         Me.ButtonLabel27.RText = "15"
-        Me.ButtonLabel27.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel27.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel27.TabIndex = 131
         '
         'ButtonLabel28
@@ -481,12 +481,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel28.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel28.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel28.ButtonType = 3
-        Me.ButtonLabel28.Location = New System.Drawing.Point(509, 175)
+        Me.ButtonLabel28.Location = New System.Drawing.Point(958, 174)
         Me.ButtonLabel28.LText = ""
-        Me.ButtonLabel28.LTextFontSize = 10.0!
+        Me.ButtonLabel28.LTextFontSize = 9.0!
         Me.ButtonLabel28.Name = "ButtonLabel28"
         Me.ButtonLabel28.RText = "16"
-        Me.ButtonLabel28.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel28.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel28.TabIndex = 125
         '
         'ButtonLabel31
@@ -494,12 +494,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel31.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel31.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel31.ButtonType = 3
-        Me.ButtonLabel31.Location = New System.Drawing.Point(12, 231)
+        Me.ButtonLabel31.Location = New System.Drawing.Point(664, 229)
         Me.ButtonLabel31.LText = ""
-        Me.ButtonLabel31.LTextFontSize = 10.0!
+        Me.ButtonLabel31.LTextFontSize = 9.0!
         Me.ButtonLabel31.Name = "ButtonLabel31"
         Me.ButtonLabel31.RText = "17"
-        Me.ButtonLabel31.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel31.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel31.TabIndex = 140
         '
         'ButtonLabel32
@@ -507,12 +507,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel32.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel32.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel32.ButtonType = 3
-        Me.ButtonLabel32.Location = New System.Drawing.Point(83, 231)
+        Me.ButtonLabel32.Location = New System.Drawing.Point(706, 229)
         Me.ButtonLabel32.LText = ""
-        Me.ButtonLabel32.LTextFontSize = 10.0!
+        Me.ButtonLabel32.LTextFontSize = 9.0!
         Me.ButtonLabel32.Name = "ButtonLabel32"
         Me.ButtonLabel32.RText = "18"
-        Me.ButtonLabel32.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel32.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel32.TabIndex = 134
         '
         'ButtonLabel33
@@ -520,12 +520,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel33.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel33.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel33.ButtonType = 3
-        Me.ButtonLabel33.Location = New System.Drawing.Point(154, 231)
+        Me.ButtonLabel33.Location = New System.Drawing.Point(748, 229)
         Me.ButtonLabel33.LText = ""
-        Me.ButtonLabel33.LTextFontSize = 10.0!
+        Me.ButtonLabel33.LTextFontSize = 9.0!
         Me.ButtonLabel33.Name = "ButtonLabel33"
         Me.ButtonLabel33.RText = "19"
-        Me.ButtonLabel33.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel33.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel33.TabIndex = 135
         '
         'ButtonLabel34
@@ -533,12 +533,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel34.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel34.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel34.ButtonType = 3
-        Me.ButtonLabel34.Location = New System.Drawing.Point(225, 231)
+        Me.ButtonLabel34.Location = New System.Drawing.Point(790, 229)
         Me.ButtonLabel34.LText = ""
-        Me.ButtonLabel34.LTextFontSize = 10.0!
+        Me.ButtonLabel34.LTextFontSize = 9.0!
         Me.ButtonLabel34.Name = "ButtonLabel34"
         Me.ButtonLabel34.RText = "20"
-        Me.ButtonLabel34.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel34.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel34.TabIndex = 136
         '
         'ButtonLabel35
@@ -546,12 +546,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel35.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel35.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel35.ButtonType = 3
-        Me.ButtonLabel35.Location = New System.Drawing.Point(296, 231)
+        Me.ButtonLabel35.Location = New System.Drawing.Point(832, 229)
         Me.ButtonLabel35.LText = ""
-        Me.ButtonLabel35.LTextFontSize = 10.0!
+        Me.ButtonLabel35.LTextFontSize = 9.0!
         Me.ButtonLabel35.Name = "ButtonLabel35"
         Me.ButtonLabel35.RText = "21"
-        Me.ButtonLabel35.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel35.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel35.TabIndex = 137
         '
         'ButtonLabel36
@@ -559,12 +559,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel36.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel36.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel36.ButtonType = 3
-        Me.ButtonLabel36.Location = New System.Drawing.Point(367, 231)
+        Me.ButtonLabel36.Location = New System.Drawing.Point(874, 229)
         Me.ButtonLabel36.LText = ""
-        Me.ButtonLabel36.LTextFontSize = 10.0!
+        Me.ButtonLabel36.LTextFontSize = 9.0!
         Me.ButtonLabel36.Name = "ButtonLabel36"
         Me.ButtonLabel36.RText = "22"
-        Me.ButtonLabel36.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel36.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel36.TabIndex = 138
         '
         'ButtonLabel37
@@ -572,12 +572,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel37.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel37.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel37.ButtonType = 3
-        Me.ButtonLabel37.Location = New System.Drawing.Point(438, 231)
+        Me.ButtonLabel37.Location = New System.Drawing.Point(916, 229)
         Me.ButtonLabel37.LText = ""
-        Me.ButtonLabel37.LTextFontSize = 10.0!
+        Me.ButtonLabel37.LTextFontSize = 9.0!
         Me.ButtonLabel37.Name = "ButtonLabel37"
         Me.ButtonLabel37.RText = "23"
-        Me.ButtonLabel37.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel37.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel37.TabIndex = 139
         '
         'ButtonLabel38
@@ -585,12 +585,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel38.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel38.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel38.ButtonType = 3
-        Me.ButtonLabel38.Location = New System.Drawing.Point(509, 231)
+        Me.ButtonLabel38.Location = New System.Drawing.Point(958, 229)
         Me.ButtonLabel38.LText = ""
-        Me.ButtonLabel38.LTextFontSize = 10.0!
+        Me.ButtonLabel38.LTextFontSize = 9.0!
         Me.ButtonLabel38.Name = "ButtonLabel38"
         Me.ButtonLabel38.RText = "24"
-        Me.ButtonLabel38.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel38.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel38.TabIndex = 133
         '
         'ButtonLabel41
@@ -598,12 +598,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel41.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel41.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel41.ButtonType = 3
-        Me.ButtonLabel41.Location = New System.Drawing.Point(12, 287)
+        Me.ButtonLabel41.Location = New System.Drawing.Point(664, 284)
         Me.ButtonLabel41.LText = ""
-        Me.ButtonLabel41.LTextFontSize = 10.0!
+        Me.ButtonLabel41.LTextFontSize = 9.0!
         Me.ButtonLabel41.Name = "ButtonLabel41"
         Me.ButtonLabel41.RText = "25"
-        Me.ButtonLabel41.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel41.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel41.TabIndex = 148
         '
         'ButtonLabel42
@@ -611,12 +611,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel42.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel42.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel42.ButtonType = 3
-        Me.ButtonLabel42.Location = New System.Drawing.Point(83, 287)
+        Me.ButtonLabel42.Location = New System.Drawing.Point(706, 284)
         Me.ButtonLabel42.LText = ""
-        Me.ButtonLabel42.LTextFontSize = 10.0!
+        Me.ButtonLabel42.LTextFontSize = 9.0!
         Me.ButtonLabel42.Name = "ButtonLabel42"
         Me.ButtonLabel42.RText = "26"
-        Me.ButtonLabel42.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel42.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel42.TabIndex = 142
         '
         'ButtonLabel43
@@ -624,12 +624,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel43.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel43.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel43.ButtonType = 3
-        Me.ButtonLabel43.Location = New System.Drawing.Point(154, 287)
+        Me.ButtonLabel43.Location = New System.Drawing.Point(748, 284)
         Me.ButtonLabel43.LText = ""
-        Me.ButtonLabel43.LTextFontSize = 10.0!
+        Me.ButtonLabel43.LTextFontSize = 9.0!
         Me.ButtonLabel43.Name = "ButtonLabel43"
         Me.ButtonLabel43.RText = "27"
-        Me.ButtonLabel43.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel43.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel43.TabIndex = 143
         '
         'ButtonLabel44
@@ -637,12 +637,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel44.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel44.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel44.ButtonType = 3
-        Me.ButtonLabel44.Location = New System.Drawing.Point(225, 287)
+        Me.ButtonLabel44.Location = New System.Drawing.Point(790, 284)
         Me.ButtonLabel44.LText = ""
-        Me.ButtonLabel44.LTextFontSize = 10.0!
+        Me.ButtonLabel44.LTextFontSize = 9.0!
         Me.ButtonLabel44.Name = "ButtonLabel44"
         Me.ButtonLabel44.RText = "28"
-        Me.ButtonLabel44.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel44.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel44.TabIndex = 144
         '
         'ButtonLabel45
@@ -650,12 +650,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel45.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel45.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel45.ButtonType = 3
-        Me.ButtonLabel45.Location = New System.Drawing.Point(296, 287)
+        Me.ButtonLabel45.Location = New System.Drawing.Point(832, 284)
         Me.ButtonLabel45.LText = ""
-        Me.ButtonLabel45.LTextFontSize = 10.0!
+        Me.ButtonLabel45.LTextFontSize = 9.0!
         Me.ButtonLabel45.Name = "ButtonLabel45"
         Me.ButtonLabel45.RText = "29"
-        Me.ButtonLabel45.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel45.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel45.TabIndex = 145
         '
         'ButtonLabel46
@@ -663,12 +663,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel46.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel46.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel46.ButtonType = 3
-        Me.ButtonLabel46.Location = New System.Drawing.Point(367, 287)
+        Me.ButtonLabel46.Location = New System.Drawing.Point(874, 284)
         Me.ButtonLabel46.LText = ""
-        Me.ButtonLabel46.LTextFontSize = 10.0!
+        Me.ButtonLabel46.LTextFontSize = 9.0!
         Me.ButtonLabel46.Name = "ButtonLabel46"
         Me.ButtonLabel46.RText = "30"
-        Me.ButtonLabel46.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel46.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel46.TabIndex = 146
         '
         'ButtonLabel47
@@ -676,12 +676,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel47.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel47.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel47.ButtonType = 3
-        Me.ButtonLabel47.Location = New System.Drawing.Point(438, 287)
+        Me.ButtonLabel47.Location = New System.Drawing.Point(916, 284)
         Me.ButtonLabel47.LText = ""
-        Me.ButtonLabel47.LTextFontSize = 10.0!
+        Me.ButtonLabel47.LTextFontSize = 9.0!
         Me.ButtonLabel47.Name = "ButtonLabel47"
         Me.ButtonLabel47.RText = "31"
-        Me.ButtonLabel47.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel47.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel47.TabIndex = 147
         '
         'ButtonLabel48
@@ -689,12 +689,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel48.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel48.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel48.ButtonType = 3
-        Me.ButtonLabel48.Location = New System.Drawing.Point(509, 287)
+        Me.ButtonLabel48.Location = New System.Drawing.Point(958, 284)
         Me.ButtonLabel48.LText = ""
-        Me.ButtonLabel48.LTextFontSize = 10.0!
+        Me.ButtonLabel48.LTextFontSize = 9.0!
         Me.ButtonLabel48.Name = "ButtonLabel48"
         Me.ButtonLabel48.RText = "32"
-        Me.ButtonLabel48.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel48.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel48.TabIndex = 141
         '
         'ButtonLabel51
@@ -702,12 +702,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel51.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel51.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel51.ButtonType = 3
-        Me.ButtonLabel51.Location = New System.Drawing.Point(12, 343)
+        Me.ButtonLabel51.Location = New System.Drawing.Point(664, 339)
         Me.ButtonLabel51.LText = ""
-        Me.ButtonLabel51.LTextFontSize = 10.0!
+        Me.ButtonLabel51.LTextFontSize = 9.0!
         Me.ButtonLabel51.Name = "ButtonLabel51"
         Me.ButtonLabel51.RText = "33"
-        Me.ButtonLabel51.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel51.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel51.TabIndex = 156
         '
         'ButtonLabel52
@@ -715,12 +715,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel52.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel52.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel52.ButtonType = 3
-        Me.ButtonLabel52.Location = New System.Drawing.Point(83, 343)
+        Me.ButtonLabel52.Location = New System.Drawing.Point(706, 339)
         Me.ButtonLabel52.LText = ""
-        Me.ButtonLabel52.LTextFontSize = 10.0!
+        Me.ButtonLabel52.LTextFontSize = 9.0!
         Me.ButtonLabel52.Name = "ButtonLabel52"
         Me.ButtonLabel52.RText = "34"
-        Me.ButtonLabel52.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel52.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel52.TabIndex = 150
         '
         'ButtonLabel53
@@ -728,12 +728,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel53.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel53.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel53.ButtonType = 3
-        Me.ButtonLabel53.Location = New System.Drawing.Point(154, 343)
+        Me.ButtonLabel53.Location = New System.Drawing.Point(748, 339)
         Me.ButtonLabel53.LText = ""
-        Me.ButtonLabel53.LTextFontSize = 10.0!
+        Me.ButtonLabel53.LTextFontSize = 9.0!
         Me.ButtonLabel53.Name = "ButtonLabel53"
         Me.ButtonLabel53.RText = "35"
-        Me.ButtonLabel53.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel53.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel53.TabIndex = 151
         '
         'ButtonLabel54
@@ -741,12 +741,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel54.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel54.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel54.ButtonType = 3
-        Me.ButtonLabel54.Location = New System.Drawing.Point(225, 343)
+        Me.ButtonLabel54.Location = New System.Drawing.Point(790, 339)
         Me.ButtonLabel54.LText = ""
-        Me.ButtonLabel54.LTextFontSize = 10.0!
+        Me.ButtonLabel54.LTextFontSize = 9.0!
         Me.ButtonLabel54.Name = "ButtonLabel54"
         Me.ButtonLabel54.RText = "36"
-        Me.ButtonLabel54.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel54.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel54.TabIndex = 152
         '
         'ButtonLabel55
@@ -754,12 +754,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel55.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel55.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel55.ButtonType = 3
-        Me.ButtonLabel55.Location = New System.Drawing.Point(296, 343)
+        Me.ButtonLabel55.Location = New System.Drawing.Point(832, 339)
         Me.ButtonLabel55.LText = ""
-        Me.ButtonLabel55.LTextFontSize = 10.0!
+        Me.ButtonLabel55.LTextFontSize = 9.0!
         Me.ButtonLabel55.Name = "ButtonLabel55"
         Me.ButtonLabel55.RText = "37"
-        Me.ButtonLabel55.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel55.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel55.TabIndex = 153
         '
         'ButtonLabel56
@@ -767,12 +767,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel56.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel56.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel56.ButtonType = 3
-        Me.ButtonLabel56.Location = New System.Drawing.Point(367, 343)
+        Me.ButtonLabel56.Location = New System.Drawing.Point(874, 339)
         Me.ButtonLabel56.LText = ""
-        Me.ButtonLabel56.LTextFontSize = 10.0!
+        Me.ButtonLabel56.LTextFontSize = 9.0!
         Me.ButtonLabel56.Name = "ButtonLabel56"
         Me.ButtonLabel56.RText = "38"
-        Me.ButtonLabel56.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel56.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel56.TabIndex = 154
         '
         'ButtonLabel57
@@ -780,12 +780,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel57.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel57.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel57.ButtonType = 3
-        Me.ButtonLabel57.Location = New System.Drawing.Point(438, 343)
+        Me.ButtonLabel57.Location = New System.Drawing.Point(916, 339)
         Me.ButtonLabel57.LText = ""
-        Me.ButtonLabel57.LTextFontSize = 10.0!
+        Me.ButtonLabel57.LTextFontSize = 9.0!
         Me.ButtonLabel57.Name = "ButtonLabel57"
         Me.ButtonLabel57.RText = "39"
-        Me.ButtonLabel57.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel57.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel57.TabIndex = 155
         '
         'ButtonLabel58
@@ -793,12 +793,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel58.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel58.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel58.ButtonType = 3
-        Me.ButtonLabel58.Location = New System.Drawing.Point(509, 343)
+        Me.ButtonLabel58.Location = New System.Drawing.Point(958, 339)
         Me.ButtonLabel58.LText = ""
-        Me.ButtonLabel58.LTextFontSize = 10.0!
+        Me.ButtonLabel58.LTextFontSize = 9.0!
         Me.ButtonLabel58.Name = "ButtonLabel58"
         Me.ButtonLabel58.RText = "40"
-        Me.ButtonLabel58.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel58.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel58.TabIndex = 149
         '
         'ButtonLabel61
@@ -806,12 +806,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel61.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel61.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel61.ButtonType = 3
-        Me.ButtonLabel61.Location = New System.Drawing.Point(12, 399)
+        Me.ButtonLabel61.Location = New System.Drawing.Point(664, 394)
         Me.ButtonLabel61.LText = ""
-        Me.ButtonLabel61.LTextFontSize = 10.0!
+        Me.ButtonLabel61.LTextFontSize = 9.0!
         Me.ButtonLabel61.Name = "ButtonLabel61"
         Me.ButtonLabel61.RText = "41"
-        Me.ButtonLabel61.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel61.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel61.TabIndex = 167
         '
         'ButtonLabel62
@@ -819,12 +819,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel62.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel62.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel62.ButtonType = 3
-        Me.ButtonLabel62.Location = New System.Drawing.Point(83, 399)
+        Me.ButtonLabel62.Location = New System.Drawing.Point(706, 394)
         Me.ButtonLabel62.LText = ""
-        Me.ButtonLabel62.LTextFontSize = 10.0!
+        Me.ButtonLabel62.LTextFontSize = 9.0!
         Me.ButtonLabel62.Name = "ButtonLabel62"
         Me.ButtonLabel62.RText = "42"
-        Me.ButtonLabel62.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel62.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel62.TabIndex = 170
         '
         'ButtonLabel63
@@ -832,12 +832,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel63.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel63.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel63.ButtonType = 3
-        Me.ButtonLabel63.Location = New System.Drawing.Point(154, 399)
+        Me.ButtonLabel63.Location = New System.Drawing.Point(748, 394)
         Me.ButtonLabel63.LText = ""
-        Me.ButtonLabel63.LTextFontSize = 10.0!
+        Me.ButtonLabel63.LTextFontSize = 9.0!
         Me.ButtonLabel63.Name = "ButtonLabel63"
         Me.ButtonLabel63.RText = "43"
-        Me.ButtonLabel63.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel63.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel63.TabIndex = 171
         '
         'ButtonLabel64
@@ -845,12 +845,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel64.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel64.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel64.ButtonType = 3
-        Me.ButtonLabel64.Location = New System.Drawing.Point(225, 399)
+        Me.ButtonLabel64.Location = New System.Drawing.Point(790, 394)
         Me.ButtonLabel64.LText = ""
-        Me.ButtonLabel64.LTextFontSize = 10.0!
+        Me.ButtonLabel64.LTextFontSize = 9.0!
         Me.ButtonLabel64.Name = "ButtonLabel64"
         Me.ButtonLabel64.RText = "44"
-        Me.ButtonLabel64.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel64.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel64.TabIndex = 172
         '
         'ButtonLabel65
@@ -858,12 +858,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel65.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel65.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel65.ButtonType = 3
-        Me.ButtonLabel65.Location = New System.Drawing.Point(296, 399)
+        Me.ButtonLabel65.Location = New System.Drawing.Point(832, 394)
         Me.ButtonLabel65.LText = ""
-        Me.ButtonLabel65.LTextFontSize = 10.0!
+        Me.ButtonLabel65.LTextFontSize = 9.0!
         Me.ButtonLabel65.Name = "ButtonLabel65"
         Me.ButtonLabel65.RText = "45"
-        Me.ButtonLabel65.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel65.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel65.TabIndex = 173
         '
         'ButtonLabel66
@@ -871,12 +871,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel66.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel66.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel66.ButtonType = 3
-        Me.ButtonLabel66.Location = New System.Drawing.Point(367, 399)
+        Me.ButtonLabel66.Location = New System.Drawing.Point(874, 394)
         Me.ButtonLabel66.LText = ""
-        Me.ButtonLabel66.LTextFontSize = 10.0!
+        Me.ButtonLabel66.LTextFontSize = 9.0!
         Me.ButtonLabel66.Name = "ButtonLabel66"
         Me.ButtonLabel66.RText = "46"
-        Me.ButtonLabel66.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel66.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel66.TabIndex = 174
         '
         'ButtonLabel67
@@ -884,12 +884,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel67.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel67.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel67.ButtonType = 3
-        Me.ButtonLabel67.Location = New System.Drawing.Point(438, 399)
+        Me.ButtonLabel67.Location = New System.Drawing.Point(916, 394)
         Me.ButtonLabel67.LText = ""
-        Me.ButtonLabel67.LTextFontSize = 10.0!
+        Me.ButtonLabel67.LTextFontSize = 9.0!
         Me.ButtonLabel67.Name = "ButtonLabel67"
         Me.ButtonLabel67.RText = "47"
-        Me.ButtonLabel67.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel67.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel67.TabIndex = 175
         '
         'ButtonLabel68
@@ -897,12 +897,12 @@ Partial Class SettingMenuForm
         Me.ButtonLabel68.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabel68.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabel68.ButtonType = 3
-        Me.ButtonLabel68.Location = New System.Drawing.Point(509, 399)
+        Me.ButtonLabel68.Location = New System.Drawing.Point(958, 394)
         Me.ButtonLabel68.LText = ""
-        Me.ButtonLabel68.LTextFontSize = 10.0!
+        Me.ButtonLabel68.LTextFontSize = 9.0!
         Me.ButtonLabel68.Name = "ButtonLabel68"
         Me.ButtonLabel68.RText = "48"
-        Me.ButtonLabel68.Size = New System.Drawing.Size(70, 52)
+        Me.ButtonLabel68.Size = New System.Drawing.Size(41, 52)
         Me.ButtonLabel68.TabIndex = 176
         '
         'ButtonLabelRad11
@@ -910,8 +910,8 @@ Partial Class SettingMenuForm
         Me.ButtonLabelRad11.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabelRad11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabelRad11.ButtonType = 3
-        Me.ButtonLabelRad11.Location = New System.Drawing.Point(587, 399)
-        Me.ButtonLabelRad11.LText = " 1 - 10"
+        Me.ButtonLabelRad11.Location = New System.Drawing.Point(858, 453)
+        Me.ButtonLabelRad11.LText = " 1 - 8"
         Me.ButtonLabelRad11.LTextFontSize = 12.0!
         Me.ButtonLabelRad11.Name = "ButtonLabelRad11"
         Me.ButtonLabelRad11.RText = ""
@@ -923,8 +923,8 @@ Partial Class SettingMenuForm
         Me.ButtonLabelRad12.BackColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(250, Byte), Integer))
         Me.ButtonLabelRad12.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ButtonLabelRad12.ButtonType = 3
-        Me.ButtonLabelRad12.Location = New System.Drawing.Point(658, 399)
-        Me.ButtonLabelRad12.LText = "11 - 20"
+        Me.ButtonLabelRad12.Location = New System.Drawing.Point(929, 453)
+        Me.ButtonLabelRad12.LText = " 9 - 16"
         Me.ButtonLabelRad12.LTextFontSize = 12.0!
         Me.ButtonLabelRad12.Name = "ButtonLabelRad12"
         Me.ButtonLabelRad12.RText = ""

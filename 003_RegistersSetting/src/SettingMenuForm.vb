@@ -187,6 +187,18 @@ Public Class SettingMenuForm
 
             End If
 
+            If DB.GetTouchPanel(touchPanelDR) <> 0 Then
+                WriteStatusBar("設定開始失敗", Color.Black, 1)
+                MsgBoxForm.ShowBox(Me, "設定", "設定開始に失敗しました" + vbNewLine + _
+                    "一度閉じて再度開いてください", "了解", 0, 0)
+                Exit Try
+            End If
+
+            UpdatePageButton()
+            UpdatePageSetting()
+            UpdateButton()
+            UpdateButtonSetting()
+
             'データグリッド初期化
             ListBox1.Items.Clear()
 
@@ -660,7 +672,7 @@ Public Class SettingMenuForm
         ElseIf type = 2 Then
             If ShiftKey = False Then
                 Dim setName As String = PageTextBox.Text
-                Dim setColor As Integer = pageLabel(page - (pageTab - 1) * 10 - 1).ButtonBackColor
+                Dim setColor As Integer = pageLabel(page - (pageTab - 1) * pageLabel.Length - 1).ButtonBackColor
                 SetPage(setName, setColor)
 
             End If
@@ -672,7 +684,7 @@ Public Class SettingMenuForm
         If DirectCast(sender, ButtonLabel).Name = "ButtonLabelRad11" Then
             If pageTab <> 1 Then
                 pageTab = 1
-                page -= 10
+                page -= pageLabel.Length
                 UpdatePageButton()
                 UpdatePageSetting()
                 UpdateButton()
@@ -681,7 +693,7 @@ Public Class SettingMenuForm
         ElseIf DirectCast(sender, ButtonLabel).Name = "ButtonLabelRad12" Then
             If pageTab <> 2 Then
                 pageTab = 2
-                page += 10
+                page += pageLabel.Length
                 UpdatePageButton()
                 UpdatePageSetting()
                 UpdateButton()
@@ -724,7 +736,7 @@ Public Class SettingMenuForm
 
     Private Sub UpdatePageSetting()
         PageNumLabel.Text = "ページ番号：" + page.ToString()
-        PageTextBox.Text() = pageLabel(page - (pageTab - 1) * 10 - 1).LText
+        PageTextBox.Text() = pageLabel(page - (pageTab - 1) * pageLabel.Length - 1).LText
     End Sub
 
     ''' <summary>
@@ -837,7 +849,7 @@ Public Class SettingMenuForm
 
         Dim cd As New ColorDialog
 
-        cd.Color = Color.FromArgb(pageLabel(page - (pageTab - 1) * 10 - 1).ButtonBackColor)
+        cd.Color = Color.FromArgb(pageLabel(page - (pageTab - 1) * pageLabel.Length - 1).ButtonBackColor)
 
         'デフォルトでカスタムする色（16個の長さでないといけない）
 
@@ -914,8 +926,8 @@ Public Class SettingMenuForm
     ''' </summary>
     Private Sub SetPage(ByVal name As String, ByVal clr As Integer)
 
-        pageLabel(page - (pageTab - 1) * 10 - 1).LText = name
-        pageLabel(page - (pageTab - 1) * 10 - 1).ButtonBackColor = clr
+        pageLabel(page - (pageTab - 1) * pageLabel.Length - 1).LText = name
+        pageLabel(page - (pageTab - 1) * pageLabel.Length - 1).ButtonBackColor = clr
 
         Dim idExists As Boolean = False
 
@@ -1018,12 +1030,14 @@ Public Class SettingMenuForm
 
             touchDR = Nothing
             ' There is no Exit For, so the last row matching the page and button wins.
-            For Each rd As DataRow In touchPanelDR
-                If CInt(rd("Page")) = page AndAlso _
-                        CInt(rd("Num")) = btnNo Then
-                    touchDR = rd
-                End If
-            Next
+            If Not touchPanelDR Is Nothing Then
+                For Each rd As DataRow In touchPanelDR
+                    If CInt(rd("Page")) = page AndAlso _
+                            CInt(rd("Num")) = btnNo Then
+                        touchDR = rd
+                    End If
+                Next
+            End If
 
             'ボタン番号ボックスの更新
             UpdateButtonSetting()

@@ -25,32 +25,48 @@ Public Class OrderMenuAndChangePriceTest
     End Sub
 
     <Fact>
-    Public Sub GoodsPutOnTwoOrderMenuKeysAreSavedWithTheirKeys()
+    Public Sub GoodsPutOnTwoOrderMenuKeysAreSavedWithTheKeysThereBefore()
         Dim server As New ServerStart("127.0.0.1", 11191, "YOUR_COM_PASSWORD")
         Config.SetConnectAddressPort("127.0.0.1", 11191, "127.0.0.1", 11191)
         Dim clash As Double
         Assert.Equal(0, DB.AddGoodsInfo(1001, "beer a", "", 200, 0, 0, 0, 0, 0, 1001, 0, 0, 3, 1, 1, 0, 0, 350, 24, 5.5, 150, 0, 3600, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
         Assert.Equal(0, DB.AddGoodsInfo(1002, "wine b", "", 1500, 0, 0, 0, 0, 0, 1002, 0, 0, 3, 1, 1, 0, 0, 750, 12, 12.5, 900, 0, 9000, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
 
+        ' A new install's layout is empty: a key clicked first, then the screen closed with F12.
+        Dim empty As New SettingMenuForm()
+        empty.ShowForm(Nothing)
+        Click(empty.Controls("ButtonLabel13"))
+        Invoke(empty, "F12Button_Click")
+
+        ' The touch-panel master (J51) has put the second goods on key 2 of page 1.
+        Dim before As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetTouchPanelNewDR(before))
+        before("Page") = 1 : before("Num") = 2 : before("Name") = "wine b" : before("CodeType") = 1 : before("Code") = 1002
+        Assert.Equal(0, DB.PutTouchPanel({before}))
+
         Dim form As New SettingMenuForm()
         form.ShowForm(Nothing)
-        ' Key 1 is selected on opening; the second goods goes on the key clicked next.
+        ' J51's key shows on opening; key 3 is clicked first, then 1001 goes on key 1 and 1002 on key 5.
+        Assert.Equal("wine b", CallByName(form.Controls("ButtonLabel12"), "LText", CallType.Get))
+        Click(form.Controls("ButtonLabel13"))
+        Click(form.Controls("ButtonLabel11"))
         answers.Steps.Enqueue(PickGoods("1001"))
         Invoke(form, "F3Button_Click")
-        Click(form.Controls("ButtonLabel12"))
+        Click(form.Controls("ButtonLabel15"))
         answers.Steps.Enqueue(PickGoods("1002"))
         Invoke(form, "F3Button_Click")
-        ' Page 2 and back to page 1 shows the keys again from the rows being edited.
-        Click(form.Controls("ButtonLabelRad2"))
-        Click(form.Controls("ButtonLabelRad1"))
-        Assert.Equal("wine b", CallByName(form.Controls("ButtonLabel12"), "LText", CallType.Get))
+        ' Pages 2 and 1, the second tab's pages 10 and 9, and back to the first tab, on page 1 again.
+        For Each label As String In {"ButtonLabelRad2", "ButtonLabelRad1", "ButtonLabelRad12", "ButtonLabelRad2", "ButtonLabelRad1", "ButtonLabelRad11"}
+            Click(form.Controls(label))
+        Next
+        Assert.Equal("wine b", CallByName(form.Controls("ButtonLabel15"), "LText", CallType.Get))
         Invoke(form, "F10Button_Click")
         form.Dispose()
 
         Assert.Equal(0, DB.reopenDB())
         Dim keys As Data.DataRow() = Nothing
         Assert.Equal(0, DB.GetTouchPanel(keys))
-        Assert.Equal({"1-1 1001", "1-2 1002"}, keys.Select(Function(k) $"{k("Page")}-{k("Num")} {k("Code")}").OrderBy(Function(k) k).ToArray())
+        Assert.Equal({"1-1 1001", "1-2 1002", "1-5 1002"}, keys.Select(Function(k) $"{k("Page")}-{k("Num")} {k("Code")}").OrderBy(Function(k) k).ToArray())
     End Sub
 
     ''' <summary>
