@@ -38,4 +38,6 @@ cd "$run/bin"
 export MONO_IOMAP=all
 # the Windows font names of the forms, mapped to the IPA fonts
 export FONTCONFIG_FILE="$root/stubs/Windows/fonts.conf"
+# no sound device here: sounds play to ALSA's null device
+export ALSA_CONFIG_PATH="$root/stubs/Windows/asound.conf"
 exec mono "$prog" "$@"
