@@ -2,6 +2,9 @@ Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Text
 
+' Mono's forms share one X11 driver: no two tests show forms at the same time (the message-box test's timer answers any box).
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes.</summary>
 Public Class RulesTest
 
