@@ -71,6 +71,16 @@ Friend Module NewInstall
         CallByName(box, If(TypeOf box Is Windows.Forms.TextBox, "Text", "Value"), CallType.Let, value)
     End Sub
 
+    ''' <summary>One line of an outside-sales or purchase slip typed as the clerk types it, then the slip saved (F10).</summary>
+    Friend Sub TypeSlipLine(screen As Windows.Forms.Form, goods As String, quantity As String, price As String)
+        SetBox(screen, "GoodsCodeBox", goods)
+        Invoke(screen, "InputBox_KeyPress", 3)
+        SetBox(screen, "QuantityBox", quantity)
+        SetBox(screen, "PriceBox", price)
+        Invoke(screen, "InputBox_KeyPress", 8)
+        Invoke(screen, "F10Button_Click")
+    End Sub
+
     Friend Sub Sqlite(file As String, sql As String)
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         Dim p = Process.Start(New ProcessStartInfo("sqlite3", file) With {.UseShellExecute = False, .RedirectStandardInput = True})

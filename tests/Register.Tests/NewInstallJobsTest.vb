@@ -48,12 +48,7 @@ Public Class NewInstallJobsTest
         ' J24: an outside-sales slip of 10,000, then the receipt on a slip of its own
         SetBox(screen, "PartnerCodeBox", "1")
         Invoke(screen, "PartnerCodeBox_PressEnter")
-        SetBox(screen, "GoodsCodeBox", "1")
-        Invoke(screen, "InputBox_KeyPress", 3)
-        SetBox(screen, "QuantityBox", "50")
-        SetBox(screen, "PriceBox", "200")
-        Invoke(screen, "InputBox_KeyPress", 8)
-        Invoke(screen, "F10Button_Click")
+        TypeSlipLine(screen, "1", "50", "200")
         SetBox(screen, "PartnerCodeBox", "1")
         Invoke(screen, "PartnerCodeBox_PressEnter")
         ' F9 lists the payment kinds; 振り込み is picked

@@ -23,12 +23,7 @@ Public Class PurchaseStockJobsTest
         Invoke(screen, "PartnerCodeBox_PressEnter")
         ' With 取引先 off the typed code is the goods code; Enter on the tax box commits the line.
         DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
-        SetBox(screen, "GoodsCodeBox", "1")
-        Invoke(screen, "InputBox_KeyPress", 3)
-        SetBox(screen, "QuantityBox", "10")
-        SetBox(screen, "PriceBox", "200")
-        Invoke(screen, "InputBox_KeyPress", 8)
-        Invoke(screen, "F10Button_Click")
+        TypeSlipLine(screen, "1", "10", "200")
         screen.Dispose()
     End Sub
 
