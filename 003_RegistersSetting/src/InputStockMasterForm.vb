@@ -365,9 +365,11 @@ Public Class InputStockMasterForm
         ' Any number marks the row for saving with the stocktaking day.
         If StockBox.IsNull Then
             add.edit = 0
+            add.differenceStock = 0
             add.realStockInputDay = add.preRealStockInputDay
         Else
             add.edit = 1
+            add.differenceStock = add.realStock - add.calcStock
             add.realStockInputDay = inputDay
         End If
 

@@ -206,6 +206,11 @@ Public NotInheritable Class MsgBoxForm
         If buttonLength >= 1 Then f.Button1.Text = " " & Button1 & "(F1) "
         If buttonLength >= 2 Then f.Button2.Text = " " & Button2 & "(F2) "
         If buttonLength >= 3 Then f.Button3.Text = " " & Button3 & "(F3) "
+        ' A button hidden by an earlier box is not resized by AutoSize under Mono, so each one
+        ' takes the width of its new text here, before the row is measured.
+        f.Button1.Size = f.Button1.PreferredSize
+        f.Button2.Size = f.Button2.PreferredSize
+        f.Button3.Size = f.Button3.PreferredSize
 
         f.Button1.Select()
         f.Button1.Focus()

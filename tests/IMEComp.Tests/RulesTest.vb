@@ -83,26 +83,36 @@ Public Class RulesTest
 
     <Fact>
     Public Sub MessageBoxesKeepTheirButtonHeightBoxAfterBox()
-        ' one- and two-button boxes in turn, each answered with its first button as it shows; the button heights are read then
+        ' one-, two- and three-button boxes in turn, with texts of other lengths, each answered with its first button as it shows;
+        ' the button heights are read then, and each row is checked: 6 pixels between buttons, the last one inside the box
         Dim heights As New List(Of Integer)
+        Dim layoutFaults As New List(Of String)
         Using answer As New Timer With {.Interval = 20}
             AddHandler answer.Tick, Sub()
                                         Dim box As MsgBoxForm = MsgBoxForm.Form
                                         If box Is Nothing OrElse Not box.Visible Then Return
-                                        Dim shown = box.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.Name)
+                                        Dim shown = box.Controls.OfType(Of Button)().Where(Function(b) b.Visible).OrderBy(Function(b) b.Name).ToList()
                                         heights.AddRange(shown.Select(Function(b) b.Height))
+                                        For n As Integer = 1 To shown.Count - 1
+                                            If shown(n).Left <> shown(n - 1).Right + 6 Then layoutFaults.Add(box.Text & " " & shown(n).Name & " at " & shown(n).Left)
+                                        Next
+                                        If shown.Last().Right > box.ClientSize.Width Then layoutFaults.Add(box.Text & " ends outside the box")
                                         shown.First().PerformClick()
                                     End Sub
             answer.Start()
             For i As Integer = 1 To 30
-                If i Mod 2 = 1 Then
-                    Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "t", "message " & i, "OK"))
-                Else
-                    Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "t", "message " & i, "Yes", "No"))
-                End If
+                Select Case i Mod 3
+                    Case 1
+                        Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "box " & i, "message", "OK"))
+                    Case 2
+                        Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "box " & i, "message", "Yes", "Register quickly"))
+                    Case Else
+                        Assert.Equal(1, MsgBoxForm.ShowBox(Nothing, "box " & i, "message", "End", "Cancel" & New String("!"c, i Mod 4), "End and shut the computer down"))
+                End Select
             Next
         End Using
-        Assert.Equal(45, heights.Count)
+        Assert.Equal(60, heights.Count)
         Assert.All(heights, Sub(h) Assert.Equal(heights(0), h))
+        Assert.Empty(layoutFaults)
     End Sub
 End Class

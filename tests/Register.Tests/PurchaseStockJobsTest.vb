@@ -50,6 +50,11 @@ Public Class PurchaseStockJobsTest
         Dim screen As InputStockMasterForm = Application.OpenForms.OfType(Of InputStockMasterForm)().Single()
         SetBox(screen, "StockBox", "8")
         Invoke(screen, "StockBox_PressEnter")
+        ' the counted row shows 差異 = 実在庫 − 計算在庫
+        Dim table As Control = screen.Controls.Find("RegisterGoodsTable1", True)(0)
+        Dim rows As Array = DirectCast(table.GetType().GetField("_registerGoodsRow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(table), Array)
+        Dim counted As Control = DirectCast(rows.GetValue(CInt(CallByName(table, "SelectedRow", CallType.Get)) - 1), Control)
+        Assert.Equal(Format(8 - CDbl(counted.Controls.Find("Label7", True)(0).Text), "#,0"), counted.Controls.Find("Label9", True)(0).Text)
         Invoke(screen, "F10Button_Click")
         screen.Dispose()
         report.Dispose()
