@@ -207,7 +207,7 @@ Public NotInheritable Class MsgBoxForm
         If buttonLength >= 2 Then f.Button2.Text = " " & Button2 & "(F2) "
         If buttonLength >= 3 Then f.Button3.Text = " " & Button3 & "(F3) "
         ' A button hidden by an earlier box is not resized by AutoSize under Mono, so each one
-        ' takes the width of its new text here, before the row is measured.
+        ' takes the size of its new text here, before the row and the heights are measured.
         f.Button1.Size = f.Button1.PreferredSize
         f.Button2.Size = f.Button2.PreferredSize
         f.Button3.Size = f.Button3.PreferredSize
@@ -295,9 +295,9 @@ Public NotInheritable Class MsgBoxForm
         w1 = f.Button1.Width
         w2 = f.Button2.Width
         w3 = f.Button3.Width
-        h1 = f.Button1.PreferredSize.Height
-        h2 = f.Button2.PreferredSize.Height
-        h3 = f.Button3.PreferredSize.Height
+        h1 = f.Button1.Height
+        h2 = f.Button2.Height
+        h3 = f.Button3.Height
         f.Button1.AutoSize = False
         f.Button2.AutoSize = False
         f.Button3.AutoSize = False
