@@ -87,6 +87,7 @@ Public Class LiqPos
                     Try
                         MyCopyDirectory(newpath, EXE_PATH)
                     Catch ex As Exception
+                        UpdateCopyFailed = True
                     End Try
                     Try
                         System.Threading.Thread.Sleep(1000)
@@ -95,7 +96,9 @@ Public Class LiqPos
 
                     ' VR Copy
                     Try
-                        My.Computer.FileSystem.CopyDirectory(newpath, EXE_PATH, True)
+                        If Not UpdateCopyFailed Then
+                            My.Computer.FileSystem.CopyDirectory(newpath, EXE_PATH, True)
+                        End If
                     Catch x As System.IO.IOException
                         Try
                             System.Threading.Thread.Sleep(1000)
@@ -141,6 +144,10 @@ Public Class LiqPos
                     Dim Register_exe As String
                     Register_exe = My.Computer.FileSystem.CombinePath(EXE_PATH, "Register.exe")
                     If My.Computer.FileSystem.FileExists(Register_exe) = True Then
+                        If p IsNot Nothing Then
+                            p.Dispose()
+                            p = Nothing
+                        End If
                         p = System.Diagnostics.Process.Start(Register_exe)
                     End If
 
@@ -166,6 +173,8 @@ Public Class LiqPos
         End Try
     End Sub
 
+    Private Shared UpdateCopyFailed As Boolean = False
+
     Private Shared Sub MyCopyDirectory(ByVal sourceDirName As String, ByVal destDirName As String)
         If Not System.IO.Directory.Exists(destDirName) Then
             System.IO.Directory.CreateDirectory(destDirName)
@@ -178,13 +187,14 @@ Public Class LiqPos
 
         Dim fileName As String
         For Each fileName In System.IO.Directory.GetFiles(sourceDirName)
-            ' LiqPos.exeはコピーしない
-            If System.IO.Path.GetFileName(fileName) = "LiqPos.exe" Then
+            ' LiqPos.exeとz.vrはコピーしない
+            If System.IO.Path.GetFileName(fileName) = "LiqPos.exe" OrElse System.IO.Path.GetFileName(fileName) = "z.vr" Then
                 Continue For
             End If
             Try
                 System.IO.File.Copy(fileName, destDirName & System.IO.Path.GetFileName(fileName), True)
             Catch ex As Exception
+                UpdateCopyFailed = True
             End Try
         Next fileName
 
@@ -193,6 +203,7 @@ Public Class LiqPos
             Try
                 MyCopyDirectory(subdirName, destDirName & System.IO.Path.GetFileName(subdirName))
             Catch ex As Exception
+                UpdateCopyFailed = True
             End Try
         Next subdirName
     End Sub
