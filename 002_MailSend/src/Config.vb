@@ -181,9 +181,10 @@ Public Class Config
             If Not My.Computer.FileSystem.DirectoryExists(My.Computer.FileSystem.GetParentPath(filePath)) Then
                 My.Computer.FileSystem.CreateDirectory(My.Computer.FileSystem.GetParentPath(filePath))
             End If
-            ' Write errors are dropped, and the in-memory value is already updated either way.
+            ' Write errors reach the caller, and the in-memory value is already updated either way.
             System.IO.File.WriteAllText(filePath, _config.bodySample, System.Text.Encoding.GetEncoding("shift_jis"))
         Catch ex As Exception
+            Throw
 
         End Try
     End Sub

@@ -273,7 +273,11 @@ Public Class Form1
         '登録
         If MsgBox("登録しますか？", vbYesNoCancel) = vbYes Then
             Config.SubjectSample = TextBox1.Text
-            Config.BodySample = TextBox2.Text
+            Try
+                Config.BodySample = TextBox2.Text
+            Catch ex As Exception
+                MsgBox(ex.Message)
+            End Try
         End If
     End Sub
 
