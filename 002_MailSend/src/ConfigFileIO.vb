@@ -29,7 +29,9 @@ Public Class ConfigFileIO
         Dim found As Integer = 0
         Dim outb As String = ""
         On Error Resume Next
-        GetFromBinIniFileToString(inb, fileName)
+        If GetFromBinIniFileToString(inb, fileName) <> 0 AndAlso System.IO.File.Exists(fileName) Then
+            Return 1
+        End If
         ' Both CRLF and a lone LF end a line, and the file is always written back with CRLF
         ' between lines.
         fs = inb.Replace(vbCrLf, vbLf).Split(vbLf)
@@ -83,7 +85,7 @@ Public Class ConfigFileIO
             ' keyそのものがない場合は追加する
             outb &= vbCrLf & keyName & "=" & data
         End If
-        PutToIniFileBinFromString(outb, fileName)
+        returnValue = PutToIniFileBinFromString(outb, fileName)
         Return returnValue
     End Function
 
@@ -167,6 +169,7 @@ Public Class ConfigFileIO
         If returnValue = 1 Then
             WriteBinIniFile(sectionName, keyName, defaultData, fileName)
         End If
+        Return returnValue
     End Function
 
     ''' <summary>
@@ -193,7 +196,7 @@ Public Class ConfigFileIO
         Dim fsr As IO.FileStream
         Dim readsize As Integer, cns As Integer, rcns As Integer
         If Not compress Then
-            fsr = New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.ReadWrite)
+            fsr = New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.Read)
             ReDim data(fsr.Length - 1)
             readsize = 0
             cns = data.Length
@@ -207,13 +210,16 @@ Public Class ConfigFileIO
             fsr.Close()
         Else
             Dim gzs As GZipStream
-            Dim fs As New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.ReadWrite)
-            gzs = New GZipStream(fs, CompressionMode.Decompress)
-            Dim ms As New IO.MemoryStream()
-            gzs.CopyTo(ms)
-            data = ms.ToArray()
-            gzs.Close()
-            fs.Close()
+            Dim fs As New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.Read)
+            Try
+                gzs = New GZipStream(fs, CompressionMode.Decompress)
+                Dim ms As New IO.MemoryStream()
+                gzs.CopyTo(ms)
+                data = ms.ToArray()
+                gzs.Close()
+            Finally
+                fs.Close()
+            End Try
         End If
         Return data
     End Function
@@ -258,7 +264,7 @@ Public Class ConfigFileIO
                 data = System.IO.File.ReadAllText(path, Encoding.GetEncoding("shift_jis"))
             End If
         Catch ex As Exception
-            ' A missing or unreadable file reads as empty, so the next write starts a new file.
+            ' A missing or unreadable file reads as empty, and a write starts a new file only if none exists.
             data = ""
             retVal = 1
         End Try
