@@ -123,7 +123,7 @@ Public Class Form1
                                 row.Item("MemberName") = user(i).name
                                 row.Item("Email") = user(i).mail
                                 row.Item("CheckState") = user(i).check
-                                row.Item("Idx") = i
+                                row.Item("Idx") = i + 1
 
                                 updateFlag = True
                             End If
@@ -224,6 +224,7 @@ Public Class Form1
         If MsgBox("送信しますか？", vbYesNoCancel) = vbYes Then
             Button5.Enabled = False
             Button6.Enabled = True
+            Button1.Enabled = False : Button2.Enabled = False
             '送信
             If Config.SMTP.Length > 0 Then
                 If Config.FromAddress.Length > 0 Then
@@ -242,6 +243,7 @@ Public Class Form1
             If sendFlag <> 2 OrElse sendLength = 0 Then
                 Button5.Enabled = True
                 Button6.Enabled = False
+                Button1.Enabled = True : Button2.Enabled = True
             End If
         End If
     End Sub
@@ -387,6 +389,7 @@ Public Class Form1
         ' Rebuilt from nothing on every load. An empty result leaves user as Nothing, and send()
         ' then queues nothing.
         user = Nothing
+        ListBox1.Items.Clear()
 
         Try
             Dim totalCount As Integer = 0
@@ -556,6 +559,7 @@ Public Class Form1
         Dim errstate As Integer = -1
         Dim con1 As System.Data.OleDb.OleDbConnection = Nothing
         user = Nothing
+        ListBox1.Items.Clear()
 
         Try
             Try
@@ -871,9 +875,9 @@ Public Class Form1
                     ElseIf user(p).check = "E2" Then
                     End If
 
-                    ' Replace the two leading spaces with the status. A full-width 送 takes the
-                    ' place of the two half-width spaces.
-                    ListBox1.Items.Item(p) = user(p).check & ListBox1.Items.Item(p).ToString.Substring(2)
+                    ' Replace the old status in front of the first | with the new one. A full-width
+                    ' 送 takes the place of the two half-width spaces.
+                    ListBox1.Items.Item(p) = user(p).check & ListBox1.Items.Item(p).ToString.Substring(ListBox1.Items.Item(p).ToString.IndexOf("|"))
                     If user(p).check = "送" Then
                         sendLength += 1
                         If sendLength = 1 Then
@@ -940,9 +944,48 @@ Public Class Form1
                     End If
                 End If
             Next
-            ' Set only after the loop, so the handler's history save can happen only for
-            ' completions that arrive after this point.
-            sendFlag = 2
+            ' Set only after the loop. If every completion already arrived during the loop,
+            ' the history is saved here instead of in the handler.
+            SyncLock syncObject
+                sendFlag = 2
+                If sendLength > 0 AndAlso sendLength = sendCompletedLength Then
+                    If _mailSendDataSet IsNot Nothing Then
+                        Dim updateFlag As Boolean = False
+                        Dim row As DataRow = Nothing
+                        For j As Integer = 0 To user.Length - 1
+                            If Not user(j).check = "  " Then
+                                row = _mailSendDataSet.Tables("ToAddress").NewRow()
+                                _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
+
+                                row.Item("MailNumber") = sendingNumber
+                                row.Item("MemberCode") = user(j).code.TrimEnd
+                                row.Item("MemberName") = user(j).name
+                                row.Item("Email") = user(j).mail
+                                row.Item("CheckState") = user(j).check
+                                row.Item("Idx") = j + 1
+
+                                updateFlag = True
+                            End If
+                        Next
+                        If updateFlag Then
+                            Try
+                                ''テーブルを更新
+                                Dim ocb As New OleDbCommandBuilder()
+                                ocb.DataAdapter = _mailAddressAdapter
+
+                                ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
+                            Catch excpt As Exception
+                                MsgBox(excpt.Message)
+                            End Try
+                        End If
+
+                        Button5.Enabled = True
+                        Button6.Enabled = False
+                        Button1.Enabled = True : Button2.Enabled = True
+                    End If
+                    sendFlag = 3
+                End If
+            End SyncLock
         End If
     End Sub
 
@@ -1009,8 +1052,9 @@ Public Class Form1
             End If
 
             RemoveHandler user(i - 1).sc.SendCompleted, AddressOf sc_SendCompleted
-            ' Each message is disposed once its send has finished.
+            ' Each message and its client are disposed once its send has finished.
             user(i - 1).msg.Dispose()
+            user(i - 1).sc.Dispose()
             ' Queued rows start with the one-character 送, so dropping one character and putting
             ' the new status in front keeps the rest of the row intact.
             ListBox1.Items.Item(i - 1) = user(i - 1).check & ListBox1.Items.Item(i - 1).ToString.Substring(1)
@@ -1051,6 +1095,7 @@ Public Class Form1
 
                     Button5.Enabled = True
                     Button6.Enabled = False
+                    Button1.Enabled = True : Button2.Enabled = True
                 End If
                 sendFlag = 3
             End If
