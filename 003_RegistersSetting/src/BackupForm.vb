@@ -221,9 +221,21 @@ Partial Public Class BackupForm
                                 ' Writes the "Restart On" flag in Shift_JIS into the data folder
                                 ' beside the executable's folder, before copying there. Overwrite
                                 ' True lets backup files replace existing ones.
-                                System.IO.File.WriteAllText(My.Computer.FileSystem.CombinePath(copyPath, "..\data\rs"), "Restart On", System.Text.Encoding.GetEncoding("shift_jis"))
-                                My.Computer.FileSystem.CopyDirectory(basePath, copyPath & ".\..\data", True)
-                                MsgBoxForm.ShowBox(Me, "バックアップの実行", "バックアップが終了しました" & vbCrLf & "ソフトを再起動します", "了解", 0, 0)
+                                Try
+                                    System.IO.File.WriteAllText(My.Computer.FileSystem.CombinePath(copyPath, "..\data\rs"), "Restart On", System.Text.Encoding.GetEncoding("shift_jis"))
+                                    My.Computer.FileSystem.CopyDirectory(basePath, copyPath & ".\..\data", True)
+                                    MsgBoxForm.ShowBox(Me, "バックアップの実行", "バックアップが終了しました" & vbCrLf & "ソフトを再起動します", "了解", 0, 0)
+                                Catch ex As Exception
+                                    DB.SetPause(False)
+                                    ServerStart.SetPause(False)
+                                    okFlag = 0
+                                    Try
+                                        System.IO.File.Delete(My.Computer.FileSystem.CombinePath(copyPath, "..\data\rs"))
+                                    Catch ex2 As Exception
+
+                                    End Try
+                                    MsgBoxForm.ShowBox(Me, "バックアップの実行", "バックアップに失敗しました" & vbCrLf & ex.Message, "了解", 0, 0)
+                                End Try
                             End If
                         End If
                     End If
