@@ -510,6 +510,7 @@ Public Class BaseFButtonForm1
             _preWindowState = _currentWindowState
             _currentWindowState = Me.WindowState
         End If
+        MyBase.OnResize(e)
         ' Maximising always records Maximized in Config and re-lays out the form. Returning to
         ' Normal records Normal only after SetInitial has run and outside a drag resize. During a
         ' drag, Form_ResizeEnd does the layout once at the end.
@@ -817,6 +818,7 @@ Public Class BaseFButtonForm1
     <Security.Permissions.SecurityPermission(Security.Permissions.SecurityAction.LinkDemand, UnmanagedCode:=True)> _
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
 
+        Dim suppressed As Boolean = False
         Try
             If m.Msg = &H302 Then
                 Exit Sub
@@ -841,26 +843,31 @@ Public Class BaseFButtonForm1
                     ' close checks act only for that value.
                     If Config.GetWindowConfig() = 0 Then
                         m.Result = IntPtr.Zero
+                        suppressed = True
                         Exit Sub
                     End If
                 End If
                 'SC_CLOSE(formのXボタン) は抑制
                 If (m.WParam.ToInt64 And &HFFF0) = &HF060 Then
                     If Config.GetWindowConfig() = 0 Then
+                        suppressed = True
                         Exit Sub
                     End If
                 End If
             End If
         Catch ex As Exception
-
+            MyLog.WriteLog(Me.Name & ":" & ex.ToString(), MyLog.LogType.All)
         Finally
             ' The base WndProc runs inside its own Try, so an exception from default message
-            ' handling is swallowed rather than raised to the caller.
-            Try
+            ' handling is logged rather than raised to the caller.
+            If Not suppressed Then
+                Try
 
-                MyBase.WndProc(m)
-            Catch ex As Exception
-            End Try
+                    MyBase.WndProc(m)
+                Catch ex As Exception
+                    MyLog.WriteLog(Me.Name & ":" & ex.ToString(), MyLog.LogType.All)
+                End Try
+            End If
 
         End Try
 
