@@ -31,6 +31,7 @@ Partial Public Class BaseSmallForm1
         If Me.Owner IsNot Nothing AndAlso Me.Owner.TopMost Then
             Me.TopMost = True
         End If
+        _closeReason = Nothing
         '/*----- OwnerClosed連動 -----
         If Me.Owner IsNot Nothing Then
             AddHandler Me.Owner.Activated, AddressOf _owner_Activated
@@ -142,6 +143,7 @@ Partial Public Class BaseSmallForm1
                 Activate()
             End If
         Else
+            RemoveHandler DirectCast(sender, Form).Activated, AddressOf _owner_Activated
             Me.Dispose()
         End If
     End Sub
