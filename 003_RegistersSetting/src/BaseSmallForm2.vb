@@ -194,6 +194,10 @@ Partial Public Class BaseSmallForm2
     Private Sub Form_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         '/*----- Log書込み -----
         MyLog.WriteLog(DirectCast(sender, Control).Name & ":" & _closeReason, 3)
+        '/*----- OwnerClosed連動解除 -----
+        If Me.Owner IsNot Nothing Then
+            RemoveHandler Me.Owner.Activated, AddressOf _owner_Activated
+        End If
     End Sub
 
     <System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.LinkDemand, Flags:=System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode)> _
