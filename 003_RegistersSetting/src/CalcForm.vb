@@ -13,8 +13,9 @@ Public NotInheritable Class CalcForm
 
     Public Shared Function ShowForm(ByVal parent As System.Windows.Forms.Form, ByVal title As String, ByVal button As String, ByVal label2 As String) As Integer
         _instance.CloseButtonLabel.LText = button
+        Dim rc As Integer = ShowForm(parent, title)
         _instance.SetLabelText2(label2)
-        Return ShowForm(parent, title)
+        Return rc
     End Function
 
     ''' <summary>
