@@ -301,6 +301,7 @@ Public Class CampaignMasterForm
                     p1 & "|" & _
                     cp1
             Next
+            PutF11Enabled(False)
             MsgBoxForm.ShowBox(Me, "全体変更", "変更しました", "了解", 0, 0)
 
         Else
@@ -495,7 +496,10 @@ Public Class CampaignMasterForm
                     ListBox1.Visible = False
                     ListBox1.Items.Clear()
 
-                    If Not campaignItemDR Is Nothing AndAlso campaignItemDR.Length > 0 Then
+                    If campaignItemDR Is Nothing Then
+                        campaignItemDR = New DataRow() {}
+                    End If
+                    If Not campaignItemDR Is Nothing Then
                         ' Length + 3 as the upper bound gives Length + 4 slots. The title goes at
                         ' 0, the period at 1, the column header at 3 and item i at i + 4. Index 2
                         ' is left Nothing. An item whose goods lookup fails keeps its slot as
@@ -835,7 +839,8 @@ Public Class CampaignMasterForm
                     DB.PutVersion(versionType, CDbl(Now.ToString("yyyyMMddHHmmss")))
                     WriteStatusBar("キャンペーン登録完了", Color.Black, 1)
                     MsgBoxForm.ShowBox(Me, "キャンペーン登録", "キャンペーン登録完了", "了解", 0, 0)
-                    PutF11Enabled(True)
+                    editCode = 0
+                    DigitTextBoxC1_PressTab()
                 Else
                     WriteStatusBar("キャンペーン登録失敗", Color.Black, 1)
                     MsgBoxForm.ShowBox(Me, "キャンペーン登録", "キャンペーン登録失敗", "了解", 0, 0)

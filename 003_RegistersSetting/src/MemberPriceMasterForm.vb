@@ -295,6 +295,7 @@ Partial Public Class MemberPriceMasterForm
 
                 a += 1
             End While
+            Call PutF11Enabled(False)
             Call MsgBoxForm.ShowBox(Me, "全体変更", "変更しました", "了解", 0, 0)
         Else
             Call MsgBoxForm.ShowBox(Me, "全体変更", "変更する商品がありません", "了解", 0, 0)
