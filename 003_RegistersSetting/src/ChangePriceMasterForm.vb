@@ -286,16 +286,19 @@ Public Class ChangePriceMasterForm
                 '価格変更
                 Call ChangeVal(casePrice, operator1, operand1, roundVal, figures1)
                 backupCasePoint = MyString.SubString(ListBox1.Items(lptr).ToString(), 79, 2)
-                If afterTaxConfig = "" Then
-                    afterTaxConfig = MyString.SubString(ListBox1.Items(lptr).ToString(), 82, 2)
+                Dim rowTaxConfig As String = afterTaxConfig
+                If rowTaxConfig = "" Then
+                    rowTaxConfig = MyString.SubString(ListBox1.Items(lptr).ToString(), 82, 2)
                 End If
                 ''データ再設定
                 ListBox1.Items(lptr) = MyString.SubString(ListBox1.Items(lptr).ToString(), 0, 56) & _
                                      price.ToString("#,0").PadLeft(10) & backupPoint & "|" & _
                                      casePrice.ToString("#,0").PadLeft(10) & backupCasePoint & "|" & _
-                                     afterTaxConfig
+                                     rowTaxConfig
 
             Next
+
+            PutF11Enabled(False)
 
             MsgBoxForm.ShowBox(Me, "全体変更", "変更しました", "了解", MsgBoxIcon.None, MsgBoxDefaultButton.Button1)
 
@@ -527,7 +530,10 @@ Public Class ChangePriceMasterForm
 
                     Label3.Text = ""
 
-                    If Not changePriceItemDR Is Nothing AndAlso changePriceItemDR.Length > 0 Then
+                    If changePriceItemDR Is Nothing Then
+                        changePriceItemDR = New DataRow() {}
+                    End If
+                    If changePriceItemDR.Length > 0 OrElse Not changePriceDR Is Nothing Then
 
                         ''印字
                         ReDim printLine(changePriceItemDR.Length + 3)
@@ -856,6 +862,9 @@ Public Class ChangePriceMasterForm
 
                         WriteStatusBar("登録完了", System.Drawing.Color.Black, 1)
                         MsgBoxForm.ShowBox(Me, "登録", "登録完了", "了解", MsgBoxIcon.None, MsgBoxDefaultButton.Button1)
+
+                        editCode = -1.0#
+                        DigitTextBoxC1_PressTab()
 
                         PutF11Enabled(True)
                     Else
