@@ -61,11 +61,11 @@ Public Class CheckSalesForm
     ''' F1 toggles settle mode, F5 runs the button action, and F12 closes.
     ''' </summary>
     Protected Overrides Sub F1Button_Click()
-        CheckBox1.Checked = Not CheckBox1.Checked
+        If CheckBox1.Enabled Then CheckBox1.Checked = Not CheckBox1.Checked
     End Sub
 
     Protected Overrides Sub F5Button_Click()
-        OKButton()
+        If Button1.Enabled Then OKButton()
     End Sub
 
     Protected Overrides Sub F12Button_Click()
@@ -232,7 +232,7 @@ Public Class CheckSalesForm
                 "" & vbCrLf & "" & vbCrLf & " 非課税           " & MyString.PadLeft(nonTaxSales.ToString("#,0"), 23) & _
                 "" & vbCrLf & "" & vbCrLf & "入金              " & MyString.PadLeft(collectCount.ToString("0組"), 8) & MyString.PadLeft(collectSales.ToString("#,0"), 15) & _
                 "" & vbCrLf & IIf(Config.GetTorrenia = 1, _
-                    " 現金＆入金       " & MyString.PadLeft((sales - ticketSales - creditSales - debitSales - giftSales + collectCount).ToString("0組"), 8) & MyString.PadLeft(collectSales.ToString("#,0"), 15) & "" & vbCrLf, "").ToString & _
+                    " 現金＆入金       " & MyString.PadLeft(collectCount.ToString("0組"), 8) & MyString.PadLeft((sales - ticketSales - creditSales - debitSales - giftSales + collectSales).ToString("#,0"), 15) & "" & vbCrLf, "").ToString & _
                 "" & "支払              " & MyString.PadLeft(loanCount.ToString("0組"), 8) & MyString.PadLeft(loanSales.ToString("#,0"), 15) & _
                 "" & vbCrLf & "" & "ポイント値引      " & MyString.PadLeft(discountPointCount.ToString("0組"), 8) & MyString.PadLeft(discountPointSales.ToString("#,0"), 15) & _
                 "" & vbCrLf & "" & vbCrLf & "現金在高          " & MyString.PadLeft((sales - ticketSales - creditSales - debitSales - giftSales - discountPointSales + collectSales - loanSales).ToString("#,0"), 23) & _
