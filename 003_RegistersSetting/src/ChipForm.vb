@@ -199,7 +199,9 @@ Partial Public NotInheritable Class ChipForm
                     .Owner = CType(parent, Form)
                     AddHandler .Owner.Activated, AddressOf ._owner_Activated
                 End If
-                .Show(parent)
+                If Not .Visible Then
+                    .Show(parent)
+                End If
             End If
         End With
     End Sub
