@@ -1778,8 +1778,10 @@ Public Class Config
     Public Shared Sub SetWindowSize(ByVal size As System.Drawing.Size)
         _config.windowWidth = size.Width
         _config.windowHeight = size.Height
-        ConfigFileIO.WriteBinIniFile("Window", "Width", _config.windowWidth, _basePath & _configPath, _configPassword)
-        ConfigFileIO.WriteBinIniFile("Window", "Height", _config.windowHeight, _basePath & _configPath, _configPassword)
+        ' The file keeps the height under "Width" and the width under "Height", as GetConfig
+        ' reads them and as its defaults 768 and 1024 were written.
+        ConfigFileIO.WriteBinIniFile("Window", "Width", _config.windowHeight, _basePath & _configPath, _configPassword)
+        ConfigFileIO.WriteBinIniFile("Window", "Height", _config.windowWidth, _basePath & _configPath, _configPassword)
     End Sub
     Public Shared Sub SetWindowState(ByVal windowState As System.Windows.Forms.FormWindowState)
         ' Minimized has no stored form and is saved as "normal", so a minimized window comes back
@@ -1801,8 +1803,9 @@ Public Class Config
     Public Shared Sub SetWindowSizeDefault(ByVal size As System.Drawing.Size)
         _config.windowWidthDefault = size.Width
         _config.windowHeightDefault = size.Height
-        ConfigFileIO.WriteBinIniFile("Window", "WidthDefault", _config.windowWidthDefault, _basePath & _configPath, _configPassword)
-        ConfigFileIO.WriteBinIniFile("Window", "HeightDefault", _config.windowHeightDefault, _basePath & _configPath, _configPassword)
+        ' Swapped in the file as in SetWindowSize.
+        ConfigFileIO.WriteBinIniFile("Window", "WidthDefault", _config.windowHeightDefault, _basePath & _configPath, _configPassword)
+        ConfigFileIO.WriteBinIniFile("Window", "HeightDefault", _config.windowWidthDefault, _basePath & _configPath, _configPassword)
     End Sub
 
     Public Shared Sub SetWindowStateDefault(ByVal windowState As System.Windows.Forms.FormWindowState)
@@ -1949,7 +1952,7 @@ Public Class Config
     ''' value stays in memory until the next GetConfig applies the clamp.
     ''' </summary>
     Public Shared Sub SetTimeToScreen(ByVal t As Integer)
-        _config.timeToScreen = t * 1000
+        _config.timeToScreen = CLng(t) * 1000
         ConfigFileIO.WriteBinIniFile("Screen", "TimeToScreen", t, _basePath & _configPath, _configPassword)
     End Sub
 
@@ -2137,12 +2140,12 @@ Public Class Config
     End Function
 
     ''' <summary>
-    ''' The key is named "Pre" here, but GetConfig reads "PrePlu". A value written through this
-    ''' setter is therefore not what the next load reads.
+    ''' The key is "PrePlu", the same key GetConfig reads. A value written through this setter is
+    ''' therefore what the next load reads.
     ''' </summary>
     Public Shared Sub PutPrePlu(ByVal val As Integer)
         _config.prePlu = val
-        ConfigFileIO.WriteBinIniFile("Master", "Pre", _config.prePlu, _basePath & _configPath, _configPassword)
+        ConfigFileIO.WriteBinIniFile("Master", "PrePlu", _config.prePlu, _basePath & _configPath, _configPassword)
     End Sub
 
     Public Shared Function GetCostTaxConfigDefault() As Integer
@@ -2327,14 +2330,14 @@ Public Class Config
             ' left from the previous load, or Nothing on the first load, and would always take the
             ' Else path on a fresh start.
             If (_config.mailMemberUse = "True") Then
-                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonType", 16, _config.button17Type, _basePath & _configPath, _configPassword)
-                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonText", " メール 会員登録", _config.button17Text, _basePath & _configPath, _configPassword)
+                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonType", 16, _config.button16Type, _basePath & _configPath, _configPassword)
+                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonText", " メール 会員登録", _config.button16Text, _basePath & _configPath, _configPassword)
             Else
-                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonType", 0, _config.button17Type, _basePath & _configPath, _configPassword)
-                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonText", "", _config.button17Text, _basePath & _configPath, _configPassword)
+                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonType", 0, _config.button16Type, _basePath & _configPath, _configPassword)
+                ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "16ButtonText", "", _config.button16Text, _basePath & _configPath, _configPassword)
             End If
-            ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "17ButtonType", 0, _config.button16Type, _basePath & _configPath, _configPassword)
-            ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "17ButtonText", "", _config.button16Text, _basePath & _configPath, _configPassword)
+            ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "17ButtonType", 0, _config.button17Type, _basePath & _configPath, _configPassword)
+            ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "17ButtonText", "", _config.button17Text, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "18ButtonType", 18, _config.button18Type, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "18ButtonText", "会員", _config.button18Text, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("ShortcutKeys", "19ButtonType", 19, _config.button19Type, _basePath & _configPath, _configPassword)
@@ -2420,7 +2423,7 @@ Public Class Config
             ' This scales to milliseconds, and GetTimeToScreen hands out this scaled value rather
             ' than the number in the file. For example, the fallback of 300 seconds becomes 300000
             ' here.
-            _config.timeToScreen = retMsg * 1000
+            _config.timeToScreen = CLng(retMsg) * 1000
             ConfigFileIO.ReadWriteBinIniFile("Screen", "state", "max", _config.screenState, _basePath & _configPath, _configPassword)
 
 
@@ -2438,7 +2441,7 @@ Public Class Config
             ConfigFileIO.ReadWriteBinIniFile("User", "Profit0pGoodsCode", "", _config.profit0pGoodsCode, _basePath & _configPath, _configPassword)
             ' Ueta is stored as text, and GetUeta parses it. The text "0" fallback parses to 0.
             ConfigFileIO.ReadWriteBinIniFile("User", "Ueta", "0", _config.ueta, _basePath & _configPath, _configPassword)
-            ' The fallback is 21 and the key is "PrePlu". PutPrePlu writes under a different key.
+            ' The fallback is 21 and the key is "PrePlu". PutPrePlu writes under the same key.
             ConfigFileIO.ReadWriteBinIniFile("Master", "PrePlu", 21, _config.prePlu, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("Master", "CostTaxConfigDefault", 1, _config.costTaxConfigDefault, _basePath & _configPath, _configPassword)
             ConfigFileIO.ReadWriteBinIniFile("Master", "PriceTaxConfigDefault", 2, _config.priceTaxConfigDefault, _basePath & _configPath, _configPassword)
@@ -2473,8 +2476,8 @@ Public Class Config
         _configEditor.SetPathPassword(_basePath & _configPath, _configPassword)
         _configEditor.ShowDialog()
         ' The reload repeats the full GetConfig pass, including the log open. Its return code is
-        ' not checked here, so a failed reload leaves a mix of old and new values in memory.
-        GetConfig(_basePath, _configPath, _configPassword)
+        ' passed back to the caller; a failed reload leaves a mix of old and new values in memory.
+        Return GetConfig(_basePath, _configPath, _configPassword)
     End Function
 
 End Class
