@@ -174,10 +174,10 @@ Partial Class Config2Form
         Me.OKButtonLabel.BackColor = System.Drawing.Color.WhiteSmoke
         Me.OKButtonLabel.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.OKButtonLabel.Location = New System.Drawing.Point(16, 128)
-        Me.OKButtonLabel.LText = "取消"
+        Me.OKButtonLabel.LText = "確定"
         Me.OKButtonLabel.LTextFontSize = 16.0!
         Me.OKButtonLabel.Name = "OKButtonLabel"
-        Me.OKButtonLabel.RText = "F12"
+        Me.OKButtonLabel.RText = "F1"
         Me.OKButtonLabel.Size = New System.Drawing.Size(219, 29)
         Me.OKButtonLabel.TabIndex = 68
         Me.OKButtonLabel.TabStop = False
