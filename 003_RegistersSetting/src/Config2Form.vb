@@ -17,7 +17,7 @@ Public NotInheritable Class Config2Form
         ' Reset before showing so an OK from an earlier showing does not count for this one.
         okFlag = 0
         With _instance
-            .Show(parent)
+            .ShowDialog(parent)
         End With
         If okFlag = 1 Then
             ' OKが押された
