@@ -52,6 +52,8 @@ Partial Public Class ConfigForm
 
         backBrush = New SolidBrush(SystemColors.Control)
         foreBrush = New SolidBrush(SystemColors.ControlText)
+        backBrush.Dispose()
+        foreBrush.Dispose()
 
         'タブが選択されているか調べる
         If ((e.State And System.Windows.Forms.DrawItemState.Selected) = System.Windows.Forms.DrawItemState.Selected) Then
@@ -82,6 +84,7 @@ Partial Public Class ConfigForm
         sf.LineAlignment = StringAlignment.Center
         'タブの文字を描く
         e.Graphics.DrawString(tabName, e.Font, foreBrush, rectf, sf)
+        sf.Dispose()
         ' The text brush is disposed here, after DrawString. Whichever brush the if-block picked
         ' is the one released.
         foreBrush.Dispose()
