@@ -548,10 +548,10 @@ Partial Public Class ConfigForm
 			PutPreDate(PreDateTimePicker.Value)
 		End If
 
-		' Same conversion as above. Non-numeric text in PreDoDigitBox throws before anything is
-		' compared.
-		If CInt(PreDoDigitBox.Value) <> GetPreDo() Then
-			PutPreDo(CInt(PreDoDigitBox.Value))
+		' Non-numeric text in PreDoDigitBox is not written, so the stored value is kept.
+		Dim nPreDo As Integer = 0
+		If Integer.TryParse(PreDoDigitBox.Value, nPreDo) AndAlso nPreDo <> GetPreDo() Then
+			PutPreDo(nPreDo)
 		End If
 
 		' ''自動更新
