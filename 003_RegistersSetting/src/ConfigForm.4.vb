@@ -152,6 +152,8 @@ Partial Public Class ConfigForm
             ElseIf i > 3600 Then
                 i = 3600
             End If
+        Else
+            i = 1
         End If
         If Config.GetSubDisplaySecond <> i Then Config.PutSubDisplaySecond(i)
 
@@ -341,7 +343,7 @@ Partial Public Class ConfigForm
             If Not My.Computer.FileSystem.DirectoryExists(System.IO.Path.GetDirectoryName(newPath)) Then
                 Directory.CreateDirectory(System.IO.Path.GetDirectoryName(newPath))
             End If
-            File.Copy(image_choice, newPath)
+            File.Copy(image_choice, newPath, True)
 
             '環境設定\default\default ファイルがない場合、ファイルを創る
             defaultPath = My.Computer.FileSystem.CombinePath(Me.AppPath, ".\..\SubDisplayData\default\default")
