@@ -157,7 +157,7 @@ Public Class CreditInputForm
         Me.Close()
     End Sub
 
-    Private Sub RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton1.Click, RadioButton2.Click, RadioButton3.Click
+    Private Sub RadioButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton1.Click, RadioButton2.Click, RadioButton3.Click, RadioButton4.Click, RadioButton5.Click
         DigitTextBox1.Focus()
     End Sub
 
@@ -230,7 +230,7 @@ Public Class CreditInputForm
         ElseIf RadioButton5.Checked Then
             RadioButton1.Text = "クレジットカード (F7)"
             RadioButton1.Font = New System.Drawing.Font(RadioButton1.Font, FontStyle.Regular)
-            RadioButton2.Text = "後払い (F7)"
+            RadioButton2.Text = "売掛 (F7)"
             RadioButton2.Font = New System.Drawing.Font(RadioButton2.Font, FontStyle.Regular)
             RadioButton3.Text = "ギフト券 (F7)"
             RadioButton3.Font = New System.Drawing.Font(RadioButton3.Font, FontStyle.Regular)
