@@ -458,7 +458,7 @@ Public Class CustomerPriceMasterForm
     Protected Overrides Sub F11Button_Click()
         Dim result As Integer = MsgBoxForm.ShowBox(Me, "印刷確認", "印刷しますか", "印刷", "プレビュー", "取消", 0, 0)
 
-        If result = 1 OrElse result = 2 Then
+        If (result = 1 OrElse result = 2) AndAlso item IsNot Nothing Then
             Dim preview As Integer = CInt(IIf(result = 1, 1, 0))
 
             ' The array has item.Length + 4 entries. Entries 0 to 2 are left empty, entry 3 is the
@@ -470,7 +470,7 @@ Public Class CustomerPriceMasterForm
             For ii As Integer = 0 To item.Length - 1
                 ' Column widths are 10 for the number, 10 for the code, 30 for the name, 15 for
                 ' the PLU code and 11 for each price.
-                writeText(ii + 4) = (ii + 1).ToString("0").PadLeft(10) & "|" & item(ii).goodsCode.ToString.PadLeft(10) & "|" & MyString.PadRight(item(ii).goodsName.ToString, 30) & "|" & item(ii).pluCode.ToString.PadLeft(15) & "|" & ("\" & item(ii).goodsPrice.ToString("#,0")).PadLeft(11) & "|" & ("\" & item(ii).casePrice.ToString("#,0")).PadLeft(11)
+                writeText(ii + 4) = (ii + 1).ToString("0").PadLeft(10) & "|" & item(ii).goodsCode.ToString.PadLeft(10) & "|" & MyString.PadRight(item(ii).goodsName.ToString, 30) & "|" & item(ii).pluCode.ToString.PadLeft(15) & "|" & ("\" & item(ii).goodsPrice.ToString("#,0")).PadLeft(11) & "|" & ("\" & item(ii).caseGoodsPrice.ToString("#,0")).PadLeft(11)
             Next
 
             If writeText IsNot Nothing AndAlso writeText.Length > 0 Then
@@ -538,12 +538,14 @@ Public Class CustomerPriceMasterForm
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub PrintPartnerName()
-        ' TryParse sets partnerCode to 0 when the box does not parse. Goods entry, history,
+        ' partnerCode changes only when the box holds the code of a known customer. Goods entry, history,
         ' containers, delete and search all require partnerCode > 0.
         logSelectedIndex = 0
         Dim dr As DataRow = Nothing
+        Dim newPartnerCode As Double = 0
 
-        If Double.TryParse(PartnerCodeBox.Value, partnerCode) AndAlso DB.GetCustomerInfo(CInt(Config.GetStoreNo()), partnerCode, dr) = 0 AndAlso dr IsNot Nothing AndAlso dr("Name") IsNot DBNull.Value Then
+        If Double.TryParse(PartnerCodeBox.Value, newPartnerCode) AndAlso DB.GetCustomerInfo(CInt(Config.GetStoreNo()), newPartnerCode, dr) = 0 AndAlso dr IsNot Nothing AndAlso dr("Name") IsNot DBNull.Value Then
+            partnerCode = newPartnerCode
             PartnerNameLabel.Text = dr("Name").ToString
             Call KakeHyouji(dr)
 
@@ -638,31 +640,31 @@ Public Class CustomerPriceMasterForm
                                 End If
 
                                 If onerow("CostCasePrice") IsNot DBNull.Value AndAlso CDbl(onerow("CostCasePrice")) <> 0 Then
-                                    add.costCasePrice = CDbl(onerow("CostCasePrice"))
+                                    .costCasePrice = CDbl(onerow("CostCasePrice"))
                                 Else
                                     If onerow("CaseAmount") IsNot DBNull.Value Then
-                                        add.costCasePrice = MyRound.Round(add.costPrice * CInt(onerow("CaseAmount")), 5, -3)
+                                        .costCasePrice = MyRound.Round(.costPrice * CInt(onerow("CaseAmount")), 5, -3)
                                     End If
                                 End If
 
                                 If onerow("CostCasePrice2") IsNot DBNull.Value AndAlso CDbl(onerow("CostCasePrice2")) <> 0 Then
-                                    add.costCasePrice2 = CDbl(onerow("CostCasePrice2"))
+                                    .costCasePrice2 = CDbl(onerow("CostCasePrice2"))
                                 Else
                                     If onerow("CaseAmount") IsNot DBNull.Value Then
-                                        add.costCasePrice2 = MyRound.Round(add.costPrice2 * CInt(onerow("CaseAmount")), 5, -3)
+                                        .costCasePrice2 = MyRound.Round(.costPrice2 * CInt(onerow("CaseAmount")), 5, -3)
                                     End If
                                 End If
 
                                 If onerow("CostPriceTaxConfig") IsNot DBNull.Value Then
-                                    Integer.TryParse(onerow("CostPriceTaxConfig").ToString, add.costPriceTaxConfig)
+                                    Integer.TryParse(onerow("CostPriceTaxConfig").ToString, .costPriceTaxConfig)
                                 Else
-                                    add.costPriceTaxConfig = 0
+                                    .costPriceTaxConfig = 0
                                 End If
 
                                 If onerow("CostPrice2TaxConfig") IsNot DBNull.Value Then
-                                    Integer.TryParse(onerow("CostPrice2TaxConfig").ToString, add.costPrice2TaxConfig)
+                                    Integer.TryParse(onerow("CostPrice2TaxConfig").ToString, .costPrice2TaxConfig)
                                 Else
-                                    add.costPrice2TaxConfig = 0
+                                    .costPrice2TaxConfig = 0
                                 End If
 
                                 ' These overwrite the regular and special prices that
@@ -687,16 +689,12 @@ Public Class CustomerPriceMasterForm
                                 ' when all three are null.
                                 If goodsrows(ii)("JanCode1") IsNot DBNull.Value Then
                                     Double.TryParse(goodsrows(ii)("JanCode1").ToString, .pluCode)
-                                    Double.TryParse(goodsrows(ii)("JanCode1").ToString, add.pluCode)
                                 ElseIf goodsrows(ii)("JanCode2") IsNot DBNull.Value Then
                                     Double.TryParse(goodsrows(ii)("JanCode2").ToString, .pluCode)
-                                    Double.TryParse(goodsrows(ii)("JanCode2").ToString, add.pluCode)
                                 ElseIf goodsrows(ii)("JanCode3") IsNot DBNull.Value Then
                                     Double.TryParse(goodsrows(ii)("JanCode3").ToString, .pluCode)
-                                    Double.TryParse(goodsrows(ii)("JanCode3").ToString, add.pluCode)
                                 Else
                                     .pluCode = 0
-                                    add.pluCode = 0
                                 End If
 
                                 ' DoEvents lets the progress form repaint and register its cancel
@@ -713,6 +711,14 @@ Public Class CustomerPriceMasterForm
                                 Call WriteTableRow(item(item.Length - 1))
                             End If
                         End With
+
+                        If Not (iRet = 0 AndAlso onerow IsNot DBNull.Value) Then
+                            If item.Length > 1 Then
+                                ReDim Preserve item(item.Length - 2)
+                            Else
+                                item = Nothing
+                            End If
+                        End If
                     Next
                 End If
 
@@ -1474,8 +1480,10 @@ Public Class CustomerPriceMasterForm
                 tempRieki = goodsPrice - goodsPrice2
                 tempRate = 100 - (goodsPrice2 / goodsPrice) * 100
 
-                tempCase = caseGoodsPrice - preCaseGoodsPrice
-                tempCaseRate = 100 - (preCaseGoodsPrice / caseGoodsPrice) * 100
+                If caseGoodsPrice <> 0 Then
+                    tempCase = caseGoodsPrice - preCaseGoodsPrice
+                    tempCaseRate = 100 - (preCaseGoodsPrice / caseGoodsPrice) * 100
+                End If
             End If
         End If
 
@@ -1620,6 +1628,7 @@ Public Class CustomerPriceMasterForm
             End If
         Else
             add = Nothing
+            rowIndex = 0
             GoodsCodeBox.Text = ""
             GoodsNameBox.Text = ""
             TaxConfigBox.SelectedIndex = -1
