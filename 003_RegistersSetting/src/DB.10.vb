@@ -736,6 +736,7 @@ Partial Public Class DB
                 difDR = _stockMonthDataSet.Tables("StockMonthMaster").Select("StoreCode='" & storeCode & "' AND GoodsCode='" & goodsCode & "' AND InputDay<>'" & inputDay & "'", "GoodsCode ASC")
                 If Not difDR Is Nothing AndAlso difDR.Length > 0 Then
                     For i As Integer = 0 To difDR.Length - 1
+                        sx = 0
                         If difDR(i)("Stock") IsNot DBNull.Value Then Double.TryParse(difDR(i)("Stock").ToString, sx)
                         ' Shifts every other month of this store and goods code by the gap between
                         ' dif and the new input quantity. With dif 10, stock 7 and a month Stock
