@@ -211,7 +211,7 @@ Partial Public Class DB
                     ' This is the second step. It rolls baseStock forward from the day after
                     ' stockDay through endDay and saves the result as the endDay snapshot.
                     ' baseStock is kept, while monthStock and sold start again from zero.
-                    If stockDay <> Nothing OrElse endDay <> Nothing Then
+                    If endDay <> Nothing Then
                         monthStock = 0
                         sold = 0
 
@@ -219,7 +219,7 @@ Partial Public Class DB
                             ' When stockDay is the default date, this lower bound is the second
                             ' day of year 1, so every slip up to endDay is counted on top of a
                             ' baseStock of 0.
-                            _supplySlipRDataView.RowFilter = "StoreCode='" & storeCode & "' AND GoodsCode='" & goodsCode & "' AND SlipDateTime>='" & stockDay.Date.AddDays(1) & "' AND SlipDateTime<'" & endDay.AddDays(1) & "'"
+                            _supplySlipRDataView.RowFilter = "StoreCode='" & storeCode & "' AND GoodsCode='" & goodsCode & "' AND SlipDateTime>='" & stockDay.Date.AddDays(1) & "' AND SlipDateTime<'" & endDay.Date.AddDays(1) & "'"
                             For Each supplySlipRowView As DataRowView In _supplySlipRDataView
                                 goodsQuantity = 0
                                 If supplySlipRowView("GoodsCaseQuantity") IsNot DBNull.Value AndAlso Integer.TryParse(supplySlipRowView("GoodsCaseQuantity").ToString, goodsQuantity) AndAlso goodsQuantity <> 0 Then
@@ -243,7 +243,7 @@ Partial Public Class DB
                         End If
 
                         If _receiptSlipSumCheckedDataSet IsNot Nothing Then
-                            _receiptSlipSumCheckedRDataView.RowFilter = "StoreCode='" & storeCode & "' AND GoodsCode='" & goodsCode & "' AND ReceiptDateTime>='" & stockDay.Date.AddDays(1) & "' AND ReceiptDateTime<'" & endDay.AddDays(1) & "'"
+                            _receiptSlipSumCheckedRDataView.RowFilter = "StoreCode='" & storeCode & "' AND GoodsCode='" & goodsCode & "' AND ReceiptDateTime>='" & stockDay.Date.AddDays(1) & "' AND ReceiptDateTime<'" & endDay.Date.AddDays(1) & "'"
                             For Each receiptSlipSumCheckedRowView As DataRowView In _receiptSlipSumCheckedRDataView
                                 goodsQuantity = 0
                                 If receiptSlipSumCheckedRowView("GoodsCaseQuantity") IsNot DBNull.Value AndAlso Integer.TryParse(receiptSlipSumCheckedRowView("GoodsCaseQuantity").ToString, goodsQuantity) AndAlso goodsQuantity <> 0 Then
