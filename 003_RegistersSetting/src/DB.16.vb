@@ -457,10 +457,10 @@ Partial Public Class DB
 
                         ' InOutの処理
                         Dim value As Double = 0.0
-                        ' InOut is touched only when the opening stock, supply and outgoing totals
-                        ' are all non-zero. If any of them is zero, the section row is left as it
+                        ' InOut is touched when the opening stock, supply or outgoing total is
+                        ' non-zero. If all of them are zero, the section row is left as it
                         ' was.
-                        If inputStock_2 <> 0.0 AndAlso plusStock <> 0.0 AndAlso minusStock <> 0.0 Then
+                        If inputStock_2 <> 0.0 OrElse plusStock <> 0.0 OrElse minusStock <> 0.0 Then
                             ' The key has no goods code. One row therefore collects every product
                             ' of the section and capacity for the period.
                             rows_inout = _inOutDataSet.Tables("InOut").Select("StoreCode='" & storeCode & "' AND SectionCode='" & sectionCode & "' AND StartDay='" & startDay & "' AND EndDay='" & endDay & "' AND Capacity='" & capacity & "'")
@@ -504,13 +504,13 @@ Partial Public Class DB
                             If row_inout.Item("Sold2") Is DBNull.Value OrElse Double.TryParse(row_inout.Item("Sold2").ToString(), value) = False Then
                                 value = 0
                             End If
-                            row_inout.Item("Sold2") = minusStock
+                            row_inout.Item("Sold2") = minusStock + value
 
                             value = 0
                             If row_inout.Item("Stock") Is DBNull.Value OrElse Double.TryParse(row_inout.Item("Stock").ToString(), value) = False Then
                                 value = 0
                             End If
-                            row_inout.Item("Stock") = inputStock_2 + plusStock - minusStock
+                            row_inout.Item("Stock") = inputStock_2 + plusStock - minusStock + value
 
                             dataCommandBuilder_inout.DataAdapter = _inOutDataAdapter
                             dataCommandBuilder_inout.DataAdapter.Update(_inOutDataSet, "InOut")
