@@ -245,9 +245,9 @@ Partial Public Class DB
                                                                                             "' AND EndDay='" & endDay & _
                                                                                             "' AND SupplyDay='" & SIPDay(cnt) & _
                                                                                             "' AND SlipCode='" & SLNBR(cnt) & _
-                                                                                            "' AND SupplierName='" & SUPPL(cnt) & _
+                                                                                            "' AND SupplierName='" & SUPPL(cnt).Replace("'", "''") & _
                                                                                             "' AND GoodsCode='" & baseGoodsCode & _
-                                                                                            "' AND GoodsName='" & tmpGoodsMasterGoodsName & _
+                                                                                            "' AND GoodsName='" & tmpGoodsMasterGoodsName.Replace("'", "''") & _
                                                                                             "' AND Capacity='" & capacity & "'")    '更新データの検索
                                 Else
                                     tmpRowCnt = _inOutSupplyDataSet.Tables("Supply").Select("StoreCode='" & storeCode & _
@@ -256,9 +256,9 @@ Partial Public Class DB
                                                                                             "' AND EndDay='" & endDay & _
                                                                                             "' AND SupplyDay='" & SIPDay(cnt) & _
                                                                                             "' AND SlipCode='" & SLNBR(cnt) & _
-                                                                                            "' AND SupplierName='" & SUPPL(cnt) & _
+                                                                                            "' AND SupplierName='" & SUPPL(cnt).Replace("'", "''") & _
                                                                                             "' AND GoodsCode='" & goodsCode & _
-                                                                                            "' AND GoodsName='" & tmpGoodsMasterGoodsName & _
+                                                                                            "' AND GoodsName='" & tmpGoodsMasterGoodsName.Replace("'", "''") & _
                                                                                             "' AND Capacity='" & capacity & "'")    '更新データの検索
                                 End If
 
