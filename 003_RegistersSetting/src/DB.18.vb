@@ -162,7 +162,7 @@ Partial Public Class DB
                                 End If
                                 If flg = 0 Then
                                     If time IsNot Nothing AndAlso time.Length > 0 Then
-                                        ReDim Preserve time(time.Length - 1)
+                                        ReDim Preserve time(time.Length)
                                         ReDim Preserve tableNumber(time.Length - 1)
                                         ReDim Preserve totalAmount(time.Length - 1)
                                     Else
@@ -170,9 +170,9 @@ Partial Public Class DB
                                         ReDim Preserve tableNumber(0)
                                         ReDim Preserve totalAmount(0)
                                     End If
-                                    time(ii) = subDset2(ii).Item("AcceptDateTime")
-                                    tableNumber(ii) = subDset2(ii).Item("MainTableNumber")
-                                    totalAmount(ii) = subDset2(ii).Item("Total")
+                                    time(time.Length - 1) = subDset2(ii).Item("AcceptDateTime")
+                                    tableNumber(time.Length - 1) = subDset2(ii).Item("MainTableNumber")
+                                    totalAmount(time.Length - 1) = subDset2(ii).Item("Total")
                                 End If
                             Next
                         End If
@@ -220,6 +220,7 @@ Partial Public Class DB
 
                             subDset = Nothing
                             put = New OleDbCommandBuilder
+                            ret = 1
                             ' A non-numeric customerCode throws here and returns 13118. A positive
                             ' code updates that customer, "0" creates a new one, and any other
                             ' value skips both branches.
@@ -679,8 +680,8 @@ Partial Public Class DB
                                             item(kk + jj)(2) = dRow2(jj).Item("GoodsPrice").ToString
                                             item(kk + jj)(3) = dRow2(jj).Item("GoodsQuantity").ToString
                                             item(kk + jj)(4) = dRow2(jj).Item("GoodsAmount").ToString
-                                            item(kk + jj)(5) = CType(dRow2(jj).Item("NonDiscount"), Integer).ToString
-                                            item(kk + jj)(6) = CType(dRow2(jj).Item("NonPoint"), Integer).ToString
+                                            item(kk + jj)(5) = If(dRow2(jj).Item("NonDiscount") Is DBNull.Value, "0", CType(dRow2(jj).Item("NonDiscount"), Integer).ToString)
+                                            item(kk + jj)(6) = If(dRow2(jj).Item("NonPoint") Is DBNull.Value, "0", CType(dRow2(jj).Item("NonPoint"), Integer).ToString)
                                         Next
                                         kk += dRow2.Length
                                     End If
