@@ -29,8 +29,8 @@ Partial Public Class DB
     Public Shared Function OpenUser() As Integer
         Dim ret As Integer = -1
 
-        ' Only the first entry is checked here, so masterPath itself must not be Nothing.
-        If masterPath(0) IsNot Nothing Then
+        ' -1 is returned when masterPath or its first entry is Nothing.
+        If masterPath IsNot Nothing AndAlso masterPath(0) IsNot Nothing Then
             ret = openDB(0, masterPath(0), "UserMaster", _userDataAdapter, _userDataSet)
         End If
 
