@@ -641,16 +641,18 @@ Partial Public Class DB
                     End If
 
                     '旧メール
-                    Dim oldDr As DataRow() = _memberDataSet.Tables("MemberMaster").Select( _
-                                                                   "MemberCode='" & memberCode & "'")
+                    SyncLock syncObject
+                        Dim oldDr As DataRow() = _memberDataSet.Tables("MemberMaster").Select( _
+                                                                       "MemberCode='" & memberCode & "'")
 
-                    ' oldEmail is filled only when the member exists and the new address is
-                    ' non-null and longer than two characters. Otherwise it keeps its prior value.
-                    If oldDr IsNot Nothing AndAlso oldDr.Length > 0 AndAlso _
-                        dr(0)("E-mail") IsNot DBNull.Value AndAlso _
-                        dr(0)("E-mail").ToString.Length > 2 Then
-                        oldEmail = oldDr(0)("Email").ToString
-                    End If
+                        ' oldEmail is filled only when the member exists and the new address is
+                        ' non-null and longer than two characters. Otherwise it keeps its prior value.
+                        If oldDr IsNot Nothing AndAlso oldDr.Length > 0 AndAlso _
+                            dr(0)("E-mail") IsNot DBNull.Value AndAlso _
+                            dr(0)("E-mail").ToString.Length > 2 Then
+                            oldEmail = oldDr(0)("Email").ToString
+                        End If
+                    End SyncLock
 
                     rtn = True
                 End If
@@ -695,11 +697,13 @@ Partial Public Class DB
         If objFlg = 0 AndAlso _userDataSet IsNot Nothing Then
             Try
                 Dim dr As DataRow()
-                dr = _userDataSet.Tables("UserMaster").Select( _
-                                                            "UserCode='" & userCode & "'")
-                If dr IsNot Nothing AndAlso dr.Length > 0 Then
-                    dataRow = dr(0)
-                End If
+                SyncLock syncObject
+                    dr = _userDataSet.Tables("UserMaster").Select( _
+                                                                "UserCode='" & userCode & "'")
+                    If dr IsNot Nothing AndAlso dr.Length > 0 Then
+                        dataRow = dr(0)
+                    End If
+                End SyncLock
                 ' A missing user still returns 0, with dataRow set to Nothing.
                 rtn = 0
             Catch ex As Exception
@@ -853,6 +857,7 @@ Partial Public Class DB
 
                 Catch ex As Exception
                     rtn = 13572
+                    _userDataSet.Tables("UserMaster").RejectChanges()
 
                     'エラーログ
                     MyLog.WriteLog(rtn & ":" & ex.Message, MyLog.LogType.Err)
@@ -899,9 +904,9 @@ Partial Public Class DB
                     Dim dr As DataRow() = _timecardDataSet.Tables("TimecardMaster").Select( _
                                             "UserCode='" & userCode & "' AND RecordTime='" & DateTime.ParseExact(time, "yyyyMMddHHmm", New Globalization.DateTimeFormatInfo) & "'")
 
-                    ' A punch for a minute that already has a row inserts nothing, even when that
-                    ' row is flagged DelDT. Such a flagged row stays hidden from the monthly list
-                    ' below.
+                    ' A punch for a minute that already has a visible row inserts nothing. When
+                    ' every row for that minute is flagged DelDT, the first one is made visible
+                    ' again.
                     If dr Is Nothing OrElse dr.Length = 0 Then
                         'データがない場合はインサートを実行する
                         dr = Nothing
@@ -913,6 +918,13 @@ Partial Public Class DB
                         ' removing the row.
                         newDr("DelDT") = False
                         _timecardDataSet.Tables("TimecardMaster").Rows.Add(newDr)
+
+                        Dim oldCmdBuilder As New OleDb.OleDbCommandBuilder
+                        oldCmdBuilder.DataAdapter = _timecardDataAdapter
+                        _timecardDataAdapter.Update(_timecardDataSet, "TimecardMaster")
+                    ElseIf Array.TrueForAll(dr, Function(r) r("DelDT").Equals(True)) Then
+                        dr(0)("DelDT") = False
+                        dr(0)("DeleteDay") = DBNull.Value
 
                         Dim oldCmdBuilder As New OleDb.OleDbCommandBuilder
                         oldCmdBuilder.DataAdapter = _timecardDataAdapter
