@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports System.Data.OleDb
 Imports Microsoft.Office.Interop
 
@@ -36,6 +37,7 @@ Partial Public Class DB
         ' get the same number before either row is added.
         SyncLock syncObject
             If objFlg = 0 Then
+                Dim addedRows As New List(Of DataRow)
 
                 Try
 
@@ -147,6 +149,7 @@ Partial Public Class DB
                             _receiptSlipStopDataSet.Tables("ReceiptSlipMaster").Rows.Add(row)
                         End If
                     End If
+                    addedRows.Add(row)
 
 
 
@@ -159,8 +162,7 @@ Partial Public Class DB
                         If Not stopCheck Then
                             oldBuilder.DataAdapter = _receiptSlipUncheckedDataAdapter
                             ' The header is committed before any item row is built. A later
-                            ' failure returns 13828 with the header already in the database and
-                            ' its items missing.
+                            ' failure returns 13828 and the header is deleted again in Catch.
                             oldBuilder.DataAdapter.Update(_receiptSlipUncheckedDataSet, "ReceiptSlipMaster")
                             copy(receiptPath(6))
                         Else
@@ -220,7 +222,7 @@ Partial Public Class DB
 
                             ' Entries 8-28 are optional: Nothing or "" leaves the column at its
                             ' default. Each item array still needs 29 entries, or indexing throws
-                            ' and the call returns 13828 after the header is saved.
+                            ' and the call returns 13828.
                             If Not item(i)(8) Is Nothing AndAlso item(i)(8) <> "" Then row.Item("SectionCode") = item(i)(8)
                             If Not item(i)(9) Is Nothing AndAlso item(i)(9) <> "" Then row.Item("SectionName") = item(i)(9)
                             If Not item(i)(10) Is Nothing AndAlso item(i)(10) <> "" Then row.Item("NonReadCode") = item(i)(10)
@@ -265,6 +267,7 @@ Partial Public Class DB
                             End If
 
 
+                            addedRows.Add(row)
                         Next
                         headerOK = True
                     End If
@@ -302,10 +305,9 @@ Partial Public Class DB
 
                         Dim giftStartIndex As Integer = 0
 
-                        ' itemRow(0) needs at least one item row for this slip already in the
-                        ' chosen item table. Gift items sent with no item rows throw here, and the
-                        ' call returns 13828 with the header row already saved.
-                        Integer.TryParse(itemRow(0)("ReceiptIndex").ToString, giftStartIndex)
+                        ' itemRow(0) is read only when this slip already has item rows in the
+                        ' chosen item table.
+                        If itemRow.Length > 0 Then Integer.TryParse(itemRow(0)("ReceiptIndex").ToString, giftStartIndex)
 
                         Dim j As Integer
                         For j = 0 To giftItem.Length - 1
@@ -382,6 +384,7 @@ Partial Public Class DB
                                 End If
                             End If
 
+                            addedRows.Add(row)
                         Next
                         headerOK = True
                     End If
@@ -417,10 +420,29 @@ Partial Public Class DB
                     retCode = 0
 
                 Catch ex As Exception
-                    ' Rows added to the DataSets before the exception stay there as pending rows,
-                    ' so the next Update of that table sends them as well.
+                    ' Rows added by this call are taken out of the DataSets, and those already
+                    ' saved are deleted again, so the next Update does not send them.
                     retCode = 13828
                     MyLog.WriteLog(retCode & ":" & ex.Message, MyLog.LogType.Warning)
+                    Try
+                        For k As Integer = addedRows.Count - 1 To 0 Step -1
+                            Dim addedRow As DataRow = addedRows(k)
+                            If addedRow.RowState = DataRowState.Added Then
+                                addedRow.Table.Rows.Remove(addedRow)
+                            ElseIf addedRow.RowState = DataRowState.Unchanged Then
+                                Dim undoAdapter As OleDbDataAdapter = CType(IIf(addedRow.Table.TableName = "ReceiptSlipMaster", _
+                                    IIf(stopCheck, _receiptSlipStopDataAdapter, IIf(trainingMode, _receiptSlipTDataAdapter, _receiptSlipUncheckedDataAdapter)), _
+                                    IIf(stopCheck, _receiptSlipItemStopDataAdapter, IIf(trainingMode, _receiptSlipItemTDataAdapter, _receiptSlipItemUncheckedDataAdapter))), OleDbDataAdapter)
+                                Dim undoBuilder As New OleDbCommandBuilder
+                                undoBuilder.DataAdapter = undoAdapter
+                                addedRow.Delete()
+                                undoBuilder.DataAdapter.Update(addedRow.Table.DataSet, addedRow.Table.TableName)
+                                copy(receiptPath(CInt(IIf(stopCheck, 7, IIf(trainingMode, 5, 6)))))
+                            End If
+                        Next
+                    Catch undoEx As Exception
+                        MyLog.WriteLog(retCode & ":" & undoEx.Message, MyLog.LogType.Warning)
+                    End Try
                 End Try
             End If
         End SyncLock
