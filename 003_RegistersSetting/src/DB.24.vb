@@ -147,9 +147,9 @@ Partial Public Class DB
                 ' When no receipt matches, nothing is written, and -1 is returned rather than 0.
                 If Not row Is Nothing AndAlso row.Length > 0 Then
 
-                    ' Lines are picked only by the code range from the first to the last selected
-                    ' master row, so this relies on the ascending sort above.
-                    row2 = _receiptSlipItemUncheckedDataSet.Tables("ReceiptSlipItemMaster").Select("ReceiptSlipCode>='" & row(0)("ReceiptSlipCode").ToString & "' AND ReceiptSlipCode<='" & row(row.Length - 1)("ReceiptSlipCode").ToString & "'", "ReceiptSlipCode ASC")
+                    ' Lines are picked by this store and register and by the code range from the
+                    ' first to the last selected master row, so this relies on the ascending sort above.
+                    row2 = _receiptSlipItemUncheckedDataSet.Tables("ReceiptSlipItemMaster").Select("StoreCode='" & storeCode & "' AND RegiCode='" & regiCode & "' AND ReceiptSlipCode>='" & row(0)("ReceiptSlipCode").ToString & "' AND ReceiptSlipCode<='" & row(row.Length - 1)("ReceiptSlipCode").ToString & "'", "ReceiptSlipCode ASC")
 
                     ' The staging file receiptPath(2) is reloaded, emptied and refilled. It holds
                     ' only the latest batch, never an accumulation.
@@ -271,7 +271,7 @@ Partial Public Class DB
 
                 If Not row Is Nothing AndAlso row.Length > 0 Then
 
-                    row2 = _receiptSlipItemDataSet.Tables("ReceiptSlipItemMaster").Select("ReceiptSlipCode>='" & row(0)("ReceiptSlipCode").ToString & "' AND ReceiptSlipCode<='" & row(row.Length - 1)("ReceiptSlipCode").ToString & "'", "ReceiptSlipCode ASC")
+                    row2 = _receiptSlipItemDataSet.Tables("ReceiptSlipItemMaster").Select("StoreCode='" & storeCode & "' AND RegiCode='" & regiCode & "' AND ReceiptSlipCode>='" & row(0)("ReceiptSlipCode").ToString & "' AND ReceiptSlipCode<='" & row(row.Length - 1)("ReceiptSlipCode").ToString & "'", "ReceiptSlipCode ASC")
 
                     ' Unlike MakeUnCheckedReceiptSlipFile, both staging tables are opened before
                     ' anything is written, so a failed open leaves the staging file untouched.
