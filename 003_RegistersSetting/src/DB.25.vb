@@ -513,6 +513,8 @@ Partial Public Class DB
                         ReDim sectionNon(sectionInfo.Length - 1)
                         ReDim sectionOut(sectionInfo.Length - 1)
                         ReDim sectionIn(sectionInfo.Length - 1)
+                    Else
+                        sectionInfo = Nothing
                     End If
 
                     For i As Integer = 0 To rows.Length - 1
@@ -575,7 +577,7 @@ Partial Public Class DB
                                             Case 1        '外税
                                         End Select
                                         Dim index As Double = -1
-                                        If rowsI(j)("SectionCode") IsNot System.DBNull.Value Then
+                                        If rowsI(j)("SectionCode") IsNot System.DBNull.Value AndAlso sectionInfo IsNot Nothing Then
                                             ' Sections match by string equality of SectionCode. An
                                             ' item whose code matches no section still counts in
                                             ' goodsCount and nonTaxSales, but in no section slot.
@@ -706,12 +708,17 @@ Partial Public Class DB
                             ' The whole item table in the file at receiptPath(6) is emptied here
                             ' through DAO, not only the copied rows. Items with codes below the
                             ' lowest pending slip are removed as well.
-                            mdb.Execute("DELETE * FROM ReceiptSlipItemMaster")
-                            ' After emptying, the dataset still holds the old rows, so it is
-                            ' reloaded from the file next.
-                            mdb.TableDefs("ReceiptSlipItemMaster").Fields.Refresh()
+                            Try
+                                mdb.Execute("DELETE * FROM ReceiptSlipItemMaster")
+                                ' After emptying, the dataset still holds the old rows, so it is
+                                ' reloaded from the file next.
+                                mdb.TableDefs("ReceiptSlipItemMaster").Fields.Refresh()
+                            Finally
+                                mdb.Close()
+                            End Try
                             '検収完了一覧を読み込みなおし
                             ret = openDB(0, receiptPath(6), "ReceiptSlipItemMaster", _receiptSlipItemUncheckedDataAdapter, _receiptSlipItemUncheckedDataSet)
+                            If ret <> 0 Then Exit Try
                         End If
                         ret = -9
                     End If
