@@ -436,10 +436,15 @@ Partial Public Class DB
                                             item(i)(2) = itemRows(i)("GoodsName").ToString()
                                             item(i)(3) = itemRows(i)("GoodsPrice").ToString()
                                             ' Quantity, case quantity and amount are converted to
-                                            ' Integer. Any of these columns that is null throws,
-                                            ' and the whole call then returns 14083.
+                                            ' Integer. A null quantity or amount throws, and the
+                                            ' whole call then returns 14083. A null case quantity
+                                            ' is returned as "0".
                                             item(i)(4) = CType(itemRows(i)("GoodsQuantity"), Integer).ToString()
-                                            item(i)(5) = CType(itemRows(i)("GoodsCaseQuantity"), Integer).ToString()
+                                            If (itemRows(i)("GoodsCaseQuantity") Is DBNull.Value = False) Then
+                                                item(i)(5) = CType(itemRows(i)("GoodsCaseQuantity"), Integer).ToString()
+                                            Else
+                                                item(i)(5) = "0"
+                                            End If
                                             item(i)(6) = CType(itemRows(i)("GoodsAmount"), Integer).ToString()
                                             item(i)(7) = itemRows(i)("SectionCode").ToString()
                                             item(i)(8) = itemRows(i)("SectionName").ToString()
