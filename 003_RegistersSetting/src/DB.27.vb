@@ -75,7 +75,7 @@ Partial Public Class DB
                 End If
 
                 '検索キーによる仕入先別商品マスターレコードの検索
-                dataRow = _supplierGoodsCodeDataSet.Tables("SupplierGoodsCodeMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode) & "'")
+                dataRow = _supplierGoodsCodeDataSet.Tables("SupplierGoodsCodeMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode).Replace("'", "''") & "'")
 
                 '該当データがなければ追加する
                 If ((dataRow Is Nothing) OrElse (0 = dataRow.Length)) Then
@@ -177,7 +177,7 @@ Partial Public Class DB
             Try
                 Dim dataRow As DataRow()
 
-                dataRow = _supplierGoodsCodeDataSet.Tables("SupplierGoodsCodeMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode) & "'")
+                dataRow = _supplierGoodsCodeDataSet.Tables("SupplierGoodsCodeMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode).Replace("'", "''") & "'")
 
                 ' goodsCode is set only when GetGoodsInfo confirms a GoodsMaster row. A mapping
                 ' with no goods row still returns 0, with goodsCode left at 0.
@@ -192,7 +192,7 @@ Partial Public Class DB
 
                         '商品マスター検索
                         If ((Not dataRow(j).Item("GoodsCode") Is System.DBNull.Value) AndAlso (0 = GetGoodsInfo(dataRow(j).Item("GoodsCode").ToString, False, goodsRow)) AndAlso (goodsRow IsNot Nothing)) Then
-                            Double.TryParse(dataRow(0).Item("GoodsCode").ToString, goodsCode)
+                            Double.TryParse(dataRow(j).Item("GoodsCode").ToString, goodsCode)
                         End If
 
                     Next
@@ -231,7 +231,7 @@ Partial Public Class DB
                     ' its numeric form.
                     If ((GetGoodsCodeBySupplierGoodsCode <> 0)) Then
 
-                        dataRow = _goodsDataSet.Tables("GoodsMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode) & "'")
+                        dataRow = _goodsDataSet.Tables("GoodsMaster").Select("SupplierCode='" & CStr(supplierCode) & "' AND SupplierGoodsCode='" & CStr(supplierGoodsCode).Replace("'", "''") & "'")
 
                         If ((Not (dataRow Is Nothing)) AndAlso (0 < dataRow.Length)) Then
                             If (Not dataRow(0).Item("GoodsCode") Is System.DBNull.Value) Then
@@ -347,7 +347,7 @@ Partial Public Class DB
                                     ' The rows are created with NewRow but never added to a table,
                                     ' and the values are copied through ItemArray. Callers get
                                     ' detached copies, not the table rows.
-                                    dataRow1(dataRow1.Length - 1) = _customerPriceDataSet.Tables("CustomerPriceMaster").NewRow
+                                    dataRow1(dataRow1.Length - 1) = _supplierCostDataSet.Tables("SupplierCostMaster").NewRow
                                     dataRow1(dataRow1.Length - 1).ItemArray = costRows(ii).ItemArray
                                     dataRow2(dataRow2.Length - 1) = _goodsDataSet.Tables("GoodsMaster").NewRow
                                     dataRow2(dataRow2.Length - 1).ItemArray = goodsRows(ii).ItemArray
