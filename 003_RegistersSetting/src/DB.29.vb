@@ -417,7 +417,7 @@ Partial Public Class DB
                             ' CInt rounds quantities and amounts to whole numbers with halves to
                             ' even, so 2.5 is returned as "2".
                             item(i)(4) = CInt(itemList(i)("GoodsQuantity")).ToString
-                            item(i)(5) = CInt(itemList(i)("GoodsCaseQuantity")).ToString
+                            If itemList(i)("GoodsCaseQuantity") IsNot DBNull.Value Then item(i)(5) = CInt(itemList(i)("GoodsCaseQuantity")).ToString Else item(i)(5) = "0"
                             item(i)(6) = CInt(itemList(i)("GoodsAmount")).ToString
                             'v1.8.2?@+8
                             item(i)(7) = itemList(i)("SectionCode").ToString
