@@ -361,10 +361,11 @@ Partial Public Class DB
 
                     If rows IsNot Nothing AndAlso rows.Length > 0 Then
 
-                        ' Only buttons with CodeType 1 are matched, and only the first match is
-                        ' removed; any further button with the same goods code stays. No match
-                        ' returns 0 without touching the database.
-                        rows(0).Delete()
+                        ' Only buttons with CodeType 1 are matched, and every match is
+                        ' removed. No match returns 0 without touching the database.
+                        For i = 0 To rows.Length - 1
+                            rows(i).Delete()
+                        Next
 
                         commandBuilder = New OleDbCommandBuilder()
                         commandBuilder.DataAdapter = _touchDataAdapter
