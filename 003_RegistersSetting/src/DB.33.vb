@@ -434,6 +434,8 @@ Partial Public Class DB
 
                         flgCurrentIsBaraZero = False
                         flgCurrentIsCaseZero = False
+                        goodsPriceBaraInMaster = 0
+                        goodsPriceCaseInMaster = 0
 
                         ' 商品マスターの単価情報も検索する
                         Dim dtGoodsInMasterRows As DataRow() = _goodsDataSet.Tables("GoodsMaster").Select("GoodsCode='" & goodsCode & "'")
@@ -734,7 +736,7 @@ Partial Public Class DB
             End If
 
         Catch ex As Exception
-
+            MyLog.WriteLog(ex.Message, MyLog.LogType.ERROR)
         End Try
 
         Return 0
