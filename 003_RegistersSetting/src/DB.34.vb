@@ -29,7 +29,7 @@ Partial Public Class DB
 
     ''' <summary>
     ''' Builds a text list in txt of customer prices that exist in the old price master and not in
-    ''' CustomerPriceMaster. The return value is never assigned, so it stays 0.
+    ''' CustomerPriceMaster. Returns 0, or 12290 after logging an exception.
     ''' </summary>
     Public Shared Function AddTest15(ByRef txt As String) As Integer
         Dim result As Integer
@@ -71,6 +71,8 @@ Partial Public Class DB
                         customerCode = rows(i)("取引先コード")
                         goodsPrice = rows(i)("バラ単価")
                         casePrice = rows(i)("ケース単価")
+                        goodsPriceWithout = 0
+                        casePriceWithout = 0
 
                         rowsGoods = _goodsDataSet.Tables("GoodsMaster").Select("GoodsCode='" & goodsCode & "'")
 
@@ -224,7 +226,8 @@ Partial Public Class DB
             End If
 
         Catch ex As Exception
-
+            MyLog.WriteLog(ex.Message, MyLog.LogType.SystemError)
+            result = 12290
         End Try
 
         Return result
@@ -305,9 +308,11 @@ Partial Public Class DB
             End If
 
         Catch oleEx As OleDbException
-
+            MyLog.WriteLog(oleEx.Message, MyLog.LogType.SystemError)
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
         Catch ex As Exception
-
+            MyLog.WriteLog(ex.Message, MyLog.LogType.SystemError)
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
         Finally
 
         End Try
@@ -410,9 +415,11 @@ Partial Public Class DB
             End If
 
         Catch oleEx As OleDbException
-
+            MyLog.WriteLog(oleEx.Message, MyLog.LogType.SystemError)
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
         Catch ex As Exception
-
+            MyLog.WriteLog(ex.Message, MyLog.LogType.SystemError)
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
         Finally
 
         End Try
