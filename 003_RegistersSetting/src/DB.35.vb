@@ -592,7 +592,7 @@ Partial Public Class DB
     ''' <summary>
     ''' Subtracts y from the code of every supply slip whose code is at least x, in all stores,
     ''' along with its item lines. With x 500 and y 100, slip 520 becomes 420. Rows are taken in
-    ''' table order.
+    ''' code order, lowest first when y is positive and highest first otherwise.
     ''' </summary>
     Public Shared Function EditSupplySlipQuantity2(ByVal x As Double, ByVal y As Double) As Integer
 
@@ -612,7 +612,7 @@ Partial Public Class DB
 
                     ' x is written into the filter as text, so it has to format as a plain number.
                     foundrows = _supplySlipDataSet.Tables("SupplySlipMaster").Select("SupplySlipCode>='" & _
-                                                         x & "'")
+                                                         x & "'", If(y > 0, "SupplySlipCode ASC", "SupplySlipCode DESC"))
                     If foundrows Is Nothing = False Then
 
                         If foundrows.Length > 0 Then
@@ -712,10 +712,10 @@ Partial Public Class DB
                             GoodsCaseQuantity = 0
                             GoodsQuantity1 = 0
 
+                            Dim myCommandBuilder As OleDbCommandBuilder = New OleDbCommandBuilder
 
                             For RecordCount = 0 To foundrows.Length - 1
 
-                                Dim myCommandBuilder As OleDbCommandBuilder = New OleDbCommandBuilder
 
                                 SupplySlipCode = foundrows(RecordCount).Item("SupplySlipCode")
                                 StoreCode = foundrows(RecordCount).Item("StoreCode")
@@ -747,8 +747,8 @@ Partial Public Class DB
                                         ' not throw.
                                         GoodsQuantity1 = GoodsAmount / GoodsPrice
 
-                                        ' A zero quotient is not written back.
-                                        If GoodsQuantity1 <> 0 Then
+                                        ' A zero or infinite quotient is not written back.
+                                        If GoodsQuantity1 <> 0 AndAlso Not Double.IsInfinity(GoodsQuantity1) Then
 
                                             foundrows2(RecordCount2).Item("GoodsQuantity") = GoodsQuantity1
 
