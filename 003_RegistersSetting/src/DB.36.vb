@@ -205,10 +205,10 @@ Partial Public Class DB
                                             (CDbl(outstoreSlipItemDataRows(Index)("NetCostPrice2")) * goodsCaseAmount)
 
                                     Else
-                                        ' Shows the goods code when the master CaseAmount is
+                                        ' Logs the goods code when the master CaseAmount is
                                         ' missing, unparsable or not above zero. That line's costs
                                         ' are left unscaled.
-                                        MsgBox("商品コード" & outstoreSlipItemDataRows(Index)("GoodsCode").ToString)
+                                        MyLog.WriteLog("商品コード" & outstoreSlipItemDataRows(Index)("GoodsCode").ToString, MyLog.LogType.ERROR_LEVEL)
                                     End If
 
                                 End If
@@ -612,7 +612,9 @@ Partial Public Class DB
             End If
 
         Catch ex As OleDb.OleDbException
+            MyLog.WriteLog(ex.Message, MyLog.LogType.ERROR_LEVEL)
         Catch ex As Exception
+            MyLog.WriteLog(ex.Message, MyLog.LogType.ERROR_LEVEL)
         Finally
         End Try
 
@@ -704,7 +706,9 @@ Partial Public Class DB
             End If
 
         Catch ex As OleDb.OleDbException
+            MyLog.WriteLog(ex.Message, MyLog.LogType.ERROR_LEVEL)
         Catch ex As Exception
+            MyLog.WriteLog(ex.Message, MyLog.LogType.ERROR_LEVEL)
         Finally
         End Try
 
