@@ -11,7 +11,7 @@ Partial Public Class DB
            Optional ByVal filePath As String = ".\..\data\MAST.csv" _
             ) As Integer
         ' Returns 0 only after Update succeeds. It returns 1 when either data set is missing or on
-        ' any exception, which is swallowed without a log.
+        ' any exception, which is logged and whose pending GoodsMaster changes are discarded.
         Dim ret As Integer = 1
 
         Try
@@ -159,7 +159,11 @@ Partial Public Class DB
             ret = 0
 
         Catch ex0 As OleDbException
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
+            MyLog.WriteLog(ret & ":" & ex0.Message, MyLog.LogType.Error)
         Catch ex As Exception
+            _goodsDataSet.Tables("GoodsMaster").RejectChanges()
+            MyLog.WriteLog(ret & ":" & ex.Message, MyLog.LogType.Error)
         Finally
 
         End Try
@@ -176,7 +180,7 @@ Partial Public Class DB
            Optional ByVal filePath As String = ".\..\data\campaign.csv" _
             ) As Integer
         ' Returns 0 only after both Updates succeed. It returns 1 when the campaign data set is
-        ' missing or on any exception, which is swallowed without a log.
+        ' missing or on any exception, which is logged and whose pending changes are discarded.
         Dim ret As Integer = 1
 
         Try
@@ -281,8 +285,11 @@ Partial Public Class DB
             ret = 0
 
         Catch ex0 As OleDbException
+            RejectCampaignChanges()
+            MyLog.WriteLog(ret & ":" & ex0.Message, MyLog.LogType.Error)
         Catch ex As Exception
-
+            RejectCampaignChanges()
+            MyLog.WriteLog(ret & ":" & ex.Message, MyLog.LogType.Error)
         Finally
 
 
@@ -290,6 +297,15 @@ Partial Public Class DB
         Return ret
 
     End Function
+
+    Private Shared Sub RejectCampaignChanges()
+        If _campaignDataSet IsNot Nothing Then
+            _campaignDataSet.Tables("CampaignMaster").RejectChanges()
+        End If
+        If _campaignItemDataSet IsNot Nothing Then
+            _campaignItemDataSet.Tables("CampaignGoods").RejectChanges()
+        End If
+    End Sub
 
 #End Region
 
@@ -437,7 +453,10 @@ Partial Public Class DB
                             Dim commonCaseSpecialCD As Double = 0
                             ' A price that b leaves at 0 means no slip line was found for that
                             ' kind, and the checks below treat it that way.
-                            b(storecode, customerCode, goodsCode, specialFlag, caseSpecialFlag, commonSpecial, commonCaseSpecial, commonSpecialDate, commonCaseSpecialDate, commonSpecialCD, commonCaseSpecialCD)
+                            Dim searchRet As Integer = b(storecode, customerCode, goodsCode, specialFlag, caseSpecialFlag, commonSpecial, commonCaseSpecial, commonSpecialDate, commonCaseSpecialDate, commonSpecialCD, commonCaseSpecialCD)
+                            If searchRet <> 0 Then
+                                Return searchRet
+                            End If
 
                             Dim result As String = "x"
                             ' A flagged special price of 0, including one that fails to parse,
