@@ -153,14 +153,19 @@ Partial Public Class DB
             AndAlso tableName IsNot Nothing AndAlso tableName.Length > 0 _
             AndAlso column IsNot Nothing AndAlso column.Length > 0 _
             AndAlso newName IsNot Nothing AndAlso newName.Length > 0 Then
+            Dim db As DAO.Database = Nothing
             Try
                 Dim dbEngine As DAO.DBEngine = New DAO.DBEngine()
-                Dim db As DAO.Database = dbEngine.Workspaces(0).OpenDatabase(path, False, False, ";pwd=" & "<DB_PASSWORD>")
+                db = dbEngine.Workspaces(0).OpenDatabase(path, False, False, ";pwd=" & "<DB_PASSWORD>")
                 CType(CType(db.TableDefs(tableName), DAO.TableDef).Fields(column), DAO.Field).Name = newName
                 CType(db.TableDefs(tableName), DAO.TableDef).Fields.Refresh()
                 MsgBox("完了 列の名前変更" & vbCrLf & path & vbCrLf & tableName & vbCrLf & column & vbCrLf & newName)
             Catch ex As Exception
                 MsgBox("失敗 列の名前変更" & vbCrLf & ex.Message & vbCrLf & path & vbCrLf & tableName & vbCrLf & column & vbCrLf & newName)
+            Finally
+                If db IsNot Nothing Then
+                    db.Close()
+                End If
             End Try
         Else
             MsgBox("失敗 列の名前変更 ない")

@@ -153,8 +153,8 @@ Public Class CreateTable
             Return
         End If
 
+        Dim db As dao.Database = Nothing
         Try
-            Dim db As dao.Database
             db = New dao.DBEngine().Workspaces(0).OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
             ' Renaming through DAO keeps the column's data, type and position. A missing table or
             ' column raises and is reported in the message.
@@ -163,6 +163,9 @@ Public Class CreateTable
         Catch ex As Exception
             MsgBox("失敗 列の名前変更" & vbCrLf & ex.Message & vbCrLf & path & vbCrLf & tableName & vbCrLf & column & vbCrLf & newName)
         Finally
+            If Not db Is Nothing Then
+                db.Close()
+            End If
         End Try
     End Sub
 
