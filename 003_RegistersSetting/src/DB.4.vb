@@ -179,6 +179,10 @@ Partial Public Class DB
                MyLog.WriteLog(retCode & ":" & ex.Message, MyLog.LogType.ERROR_LOG)
                Exit Try
             Finally
+               If retCode <> 0 Then
+                  _changePriceDataSet.Tables("ChangePriceMaster").RejectChanges()
+                  _changePriceItemDataSet.Tables("ChangePriceGoods").RejectChanges()
+               End If
 
             End Try
          End If
@@ -694,13 +698,9 @@ Partial Public Class DB
                   sdr = _goodsDataSet.Tables("GoodsMaster").Select("(GoodsCode='" & goodsCode & "')")
                End If
 
-               ' The result of this overload is not checked, so 0 is returned whenever no
-               ' exception occurs, even if sdr is empty.
-               If GetPriceRow(sdr, storeCode, caseFlag, deleteSearchFlag, dataRow, goodsPrice, point, campaignFlag,
-                              sectionName, sectionPoint, mmtDR, regularGoodsPrice, regularPoint, campaignGoodsPrice, campaignPoint, memberGoodsPrice, memberPoint, mailMemberGoodsPrice, mailMemberPoint, proMemberGoodsPrice, proMemberPoint, costPrice1, costPrice2, priceTaxConfig, costTaxConfig) = 0 Then
-               End If
-
-               retCode = 0
+               ' The result of this overload is returned to the caller as is.
+               retCode = GetPriceRow(sdr, storeCode, caseFlag, deleteSearchFlag, dataRow, goodsPrice, point, campaignFlag,
+                              sectionName, sectionPoint, mmtDR, regularGoodsPrice, regularPoint, campaignGoodsPrice, campaignPoint, memberGoodsPrice, memberPoint, mailMemberGoodsPrice, mailMemberPoint, proMemberGoodsPrice, proMemberPoint, costPrice1, costPrice2, priceTaxConfig, costTaxConfig)
 
             Catch ex As Exception
                retCode = 12310
