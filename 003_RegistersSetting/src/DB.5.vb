@@ -310,6 +310,9 @@ Partial Public Class DB
                                     Dim costPr As Double = 0
                                     Dim costPr2 As Double = 0
 
+                                    costPrice1Tmp = 0
+                                    costPrice2Tmp = 0
+
                                     If GetGoodsInfo(goodsCode(i).ToString(), True, dtrw) = 0 AndAlso Not dtrw Is Nothing Then
 
                                         If Not (dtrw("CostPrice") Is DBNull.Value) Then
@@ -439,8 +442,8 @@ Partial Public Class DB
                                 If campaignItemRow(i)("Price") IsNot DBNull.Value Then
                                     campaignGoodsPrice = CLng(campaignItemRow(i)("Price"))
                                     If campaignItemRow(i)("Point") IsNot DBNull.Value Then
+                                        Integer.TryParse(campaignItemRow(i)("Point").ToString(), campaignPoint)
                                     End If
-                                    Integer.TryParse(campaignItemRow(i)("Point").ToString(), campaignPoint)
                                 End If
                                 If campaignGoodsPrice < goodsPriceW Then
                                     goodsPriceW = campaignGoodsPrice
@@ -544,7 +547,7 @@ Partial Public Class DB
                         Dim wkparam As Integer
                         If Not memberPriceRow(0)("StoreCode") Is DBNull.Value Then
                             wkparam = CInt(memberPriceRow(0)("StoreCode"))
-                            If wkparam = storeCode Then
+                            If wkparam > 0 AndAlso wkparam <> storeCode Then
                                 Continue For
                             End If
                         End If
