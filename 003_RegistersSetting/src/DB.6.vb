@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Collections.Generic
 
 Partial Public Class DB
 
@@ -288,6 +289,7 @@ Partial Public Class DB
                         errValue = 0
                     Catch ex As Exception
                         errValue = 12315
+                        _goodsSetDataSet.Tables("GoodsSetMaster").RejectChanges()
                         MyLog.WriteLog(errValue & ":" & ex.Message, MyLog.LogType.ERR)
                     End Try
                 End If
@@ -326,6 +328,7 @@ Partial Public Class DB
             Dim m As Integer
             Dim r1() As DataRow
             Dim r2 As DataRow
+            Dim changedGoodsRows As New List(Of DataRow)
 
             errValue = -1
 
@@ -386,6 +389,7 @@ Partial Public Class DB
                                                     End If
                                                     If declareChangeFlag Then
                                                         r1(0)("SetType") = 0
+                                                        changedGoodsRows.Add(r1(0))
                                                         ' j marks that GoodsMaster has pending changes and
                                                         ' must be saved after the set rows.
                                                         j = 1
@@ -405,19 +409,19 @@ Partial Public Class DB
                         r2 = Nothing
                         If Not setGoodsCode Is Nothing AndAlso setGoodsCode.Length > 0 Then
                             For m = 0 To setGoodsCode.Length - 1
-                                ' The first existing row of this set in this store is reused,
-                                ' whichever part it held, and is repointed to partsGoodsCode
-                                ' below; only when the set has no row here is a new one added,
-                                ' always with Idx 1.
-                                rows = _goodsSetDataSet.Tables("GoodsSetMaster").Select("StoreCode='" & storeCode & "' AND GoodsCode='" & setGoodsCode(m) & "'")
+                                ' The existing row of this part in this set in this store is
+                                ' reused and updated below; only when there is none is a new
+                                ' one added, after the set's other parts.
+                                rows = _goodsSetDataSet.Tables("GoodsSetMaster").Select("StoreCode='" & storeCode & "' AND GoodsCode='" & setGoodsCode(m) & "' AND SetGoodsCode='" & partsGoodsCode & "'")
                                 If Not rows Is Nothing AndAlso rows.Length > 0 Then
                                     r2 = rows(0)
                                     r2("ModifiedDay") = Now
                                 Else
+                                    Dim lastIdx As Object = _goodsSetDataSet.Tables("GoodsSetMaster").Compute("MAX(Idx)", "StoreCode='" & storeCode & "' AND GoodsCode='" & setGoodsCode(m) & "'")
                                     r2 = _goodsSetDataSet.Tables("GoodsSetMaster").NewRow()
                                     _goodsSetDataSet.Tables("GoodsSetMaster").Rows.Add(r2)
                                     r2("StoreCode") = storeCode
-                                    r2("Idx") = 1
+                                    r2("Idx") = If(IsDBNull(lastIdx), 0, CInt(lastIdx)) + 1
                                     r2("RegisteredDay") = Now
                                 End If
 
@@ -437,10 +441,12 @@ Partial Public Class DB
                                         If r1(0)("SetType") IsNot DBNull.Value AndAlso Integer.TryParse(r1(0)("SetType").ToString, k) Then
                                             If k <> setSetType(m) Then
                                                 r1(0)("SetType") = setSetType(m)
+                                                changedGoodsRows.Add(r1(0))
                                                 j = 1
                                             End If
                                         ElseIf setSetType(m) > 0 Then
                                             r1(0)("SetType") = setSetType(m)
+                                            changedGoodsRows.Add(r1(0))
                                             j = 1
                                         End If
                                     End If
@@ -472,6 +478,10 @@ Partial Public Class DB
                         errValue = 0
                     Catch ex As Exception
                         errValue = 12316
+                        _goodsSetDataSet.Tables("GoodsSetMaster").RejectChanges()
+                        For Each gr As DataRow In changedGoodsRows
+                            gr.RejectChanges()
+                        Next
                         MyLog.WriteLog(errValue & ":" & ex.Message, MyLog.LogType.ERR)
                     End Try
                 End If
