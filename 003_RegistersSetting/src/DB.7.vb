@@ -170,6 +170,7 @@ Partial Public Class DB
     Public Shared Function GetGoodsInfoByJanCode(ByVal janCode As String, ByVal deleteSearchFlag As Boolean, ByRef dataRow As DataRow()) As Integer
         SyncLock syncObject
             GetGoodsInfoByJanCode = -1
+            dataRow = Nothing
 
             If (objFlg <> 0) OrElse (_goodsDataSet Is Nothing) Then
                 Exit Function
@@ -186,8 +187,7 @@ Partial Public Class DB
                     dr = _goodsDataSet.Tables("GoodsMaster").Select("(JanCode1 LIKE '" + janCode + "' OR JanCode2 LIKE '" + janCode + "' OR JanCode3 LIKE '" + janCode + "')")
                 End If
 
-                ' dataRow is not cleared on entry, so when nothing matches it keeps whatever the
-                ' caller passed in.
+                ' dataRow is cleared on entry, so when nothing matches it stays null.
                 If ((Not dr Is Nothing) AndAlso (0 < dr.Length)) Then
                     dataRow = dr
                 End If
@@ -212,6 +212,7 @@ Partial Public Class DB
     Public Shared Function GetGoodsInfoByJanCode(ByVal janCode As String, ByVal deleteSearchFlag As Boolean, ByRef dataRow As DataRow) As Integer
         SyncLock syncObject
             GetGoodsInfoByJanCode = -1
+            dataRow = Nothing
 
             If (objFlg <> 0) OrElse (_goodsDataSet Is Nothing) Then
                 Exit Function
