@@ -555,12 +555,13 @@ drsC.Length > 0 Then
                         End If
                     Catch exp As OleDbException
                         AddGoodsInfo = 5
+                        _goodsDataSet.Tables("GoodsMaster").RejectChanges()
                         ' Logged as "12557(return code):message", for example "12557(5):..." for
                         ' an OLE DB error.
                         MyLog.WriteLog(CStr(12557) & "(" & CStr(AddGoodsInfo) & "):" & exp.Message, MyLog.LogType.WairningStatus)
                     Catch exp As Exception
                         AddGoodsInfo = 4
-
+                        _goodsDataSet.Tables("GoodsMaster").RejectChanges()
                         MyLog.WriteLog(CStr(12557) & "(" & CStr(AddGoodsInfo) & "):" & exp.Message, MyLog.LogType.WairningStatus)
                     Finally
                         '作業を終了
@@ -716,7 +717,7 @@ drsC.Length > 0 Then
                                 goodsCode = EASYREGISTERD_CODE - 1
 
                                 Dim regGoodsRows() As DataRow = _easyRegGoodsCodeDataSet.Tables("EasyRegGoodsCodeMaster").Select( _
-                                     "GoodsCode<'" & CStr(EASYREGISTERD_CODE) & "'", "GoodsCode ASC")
+                                     "GoodsCode<'" & CStr(EASYREGISTERD_CODE) & "'", "GoodsCode DESC")
                                 If Not regGoodsRows Is Nothing AndAlso _
                                 regGoodsRows.Length > 0 Then
                                     Dim i As Integer
