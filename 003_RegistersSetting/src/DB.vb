@@ -107,7 +107,9 @@ Partial Public Class DB
         Dim ret As Integer = -1
         If filePath IsNot Nothing Then
             ret = openDB(1, filePath, "GoodsMaster", _goodsDataAdapter, _goodsDataSet)
-            ret = openDB(1, filePath, "GoodsSetMaster", _goodsSetDataAdapter, _goodsSetDataSet)
+            If ret = 0 Then
+                ret = openDB(1, filePath, "GoodsSetMaster", _goodsSetDataAdapter, _goodsSetDataSet)
+            End If
         End If
         Return ret
     End Function
@@ -247,18 +249,18 @@ Partial Public Class DB
     Public Shared Function OpenSectionUserTaxMaster(filePath As String) As Integer
         Dim ret As Integer = -1
         If filePath IsNot Nothing Then
-            ret = openDB(1, masterPath(0), "SectionMaster", _sectionDataAdapter, _sectionDataSet)
+            ret = openDB(1, filePath, "SectionMaster", _sectionDataAdapter, _sectionDataSet)
             If ret = 0 Then
-                ret = openDB(1, masterPath(0), "LiquorSection", _liquorSectionDataAdapter, _liquorSectionDataSet)
+                ret = openDB(1, filePath, "LiquorSection", _liquorSectionDataAdapter, _liquorSectionDataSet)
             End If
             If ret = 0 Then
-                ret = openDB(0, masterPath(0), "PointConfigMaster", _pointConfigDataAdapter, _pointConfigDataSet)
+                ret = openDB(0, filePath, "PointConfigMaster", _pointConfigDataAdapter, _pointConfigDataSet)
             End If
             If ret = 0 Then
-                ret = openDB(1, masterPath(0), "TaxMaster", _taxDataAdapter, _taxDataSet)
+                ret = openDB(1, filePath, "TaxMaster", _taxDataAdapter, _taxDataSet)
             End If
             If ret = 0 Then
-                ret = openDB(0, masterPath(0), "UserMaster", _userDataAdapter, _userDataSet)
+                ret = openDB(0, filePath, "UserMaster", _userDataAdapter, _userDataSet)
             End If
         End If
         Return ret
