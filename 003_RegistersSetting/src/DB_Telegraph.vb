@@ -800,7 +800,7 @@ Partial Public Class DB
                             ' Items come back in Idx order, which AddGoodsSubInfo sets to each
                             ' item's array position. No items gives an empty array, and the result
                             ' is still 0.
-                            foundSubRows = _goodsSubItemDataSet.Tables("GoodsSubGoods").Select("Code='" & code.ToString & "'", "Idx ASC")
+                            foundSubRows = _goodsSubItemDataSet.Tables("GoodsSubGoods").Select("GoodsSubCode='" & code.ToString & "'", "Idx ASC")
                             goodsSubItemDR = foundSubRows
                             ret = 0
                         End If
