@@ -359,7 +359,7 @@ Public Class DigitTextBox
     <System.ComponentModel.DefaultValue("#")> _
     Public Property ToolTipCaption() As String
         Get
-            Return Me.ToolTip1.GetToolTip(Me)
+            Return Me.ToolTip1.GetToolTip(Me.InputTextBox)
         End Get
         Set(ByVal Value As String)
             Me.ToolTip1.SetToolTip(Me.InputTextBox, Value)
