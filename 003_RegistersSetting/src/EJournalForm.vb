@@ -263,6 +263,8 @@ Public Class EJournalForm
                 End If
                 ''Mod End 2015/04/23
 
+            Else
+                CalcForm.CloseForm()
             End If
 
         End If
