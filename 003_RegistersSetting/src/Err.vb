@@ -58,7 +58,7 @@ Public Class Err
 	Public Const DB_ERR_GET_POINT As Integer = &H301E
 	Public Const DB_ERR_GET_POINTCHANGE As Integer = &H301F
 	Public Const DB_ERR_EXISTS_POINTCHANGE As Integer = &H3020
-	Public Const DB_ERR_GET_POINTCONFIG As Integer = &H3017
+	Public Const DB_ERR_GET_POINTCONFIG As Integer = &H3021
 	Public Const DB_ERR_PUT_POINTCONFIG As Integer = &H3022
 
 	Public Const DB_ERR_GET_TAXRATE As Integer = &H3023
