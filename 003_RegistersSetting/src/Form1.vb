@@ -34,6 +34,8 @@ Public Class Form1
     ' Write the parsed value back, so an entry of " +007" shows as "7".
     TextBox1.Text = slipSize.ToString
 
+    Button1.Enabled = False
+    Try
     For index As Integer = 0 To slipSize - 1
 
       ' Thirteen header fields, most offset by index so each slip differs. Index 3 gives
@@ -151,8 +153,12 @@ Public Class Form1
       End If
       ' Lets the label repaint while the loop runs on the UI thread.
       Application.DoEvents()
+      If Me.IsDisposed Then Exit Sub
 
     Next
+    Finally
+      If Not Me.IsDisposed Then Button1.Enabled = True
+    End Try
 
   End Sub
 
