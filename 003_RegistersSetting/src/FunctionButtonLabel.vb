@@ -914,7 +914,7 @@ Public Class FunctionButtonLabel
             Select Case CType(sender, Control).Name
                 Case "F13ButtonLabel"
                 Case "F14ButtonLabel"
-                Case "F13ButtonLabel"
+                Case "F15ButtonLabel"
                 Case Else
                     OnControlClick(sender, e)
             End Select
