@@ -515,7 +515,7 @@ Public Class GiftPresentForm
 
                     'PLU番号
                     Dim GoodsCode As Double = 0
-                    Dim GoodsName As String = Nothing
+                    Dim GoodsName As String = ""
                     'PLU情報が取得できた場合
 
                     If dr("GoodsCode") IsNot DBNull.Value Then
