@@ -221,7 +221,7 @@ Public NotInheritable Class GoodsCombiForm
                 ' The empty Then branch lets a product with a null SetType through. Otherwise only
                 ' a SetType of "0" continues, so only base products can be chosen as components.
                 If DB.GetGoodsInfo(goodsCode.ToString, IIf(altFlag = True, True, False), goodsRow) = 0 AndAlso Not goodsRow Is Nothing AndAlso goodsRow("SetType") Is DBNull.Value Then
-                ElseIf goodsRow("SetType").ToString <> "0" Then
+                ElseIf goodsRow Is Nothing OrElse goodsRow("SetType").ToString <> "0" Then
                     Exit Sub
                 End If
 
