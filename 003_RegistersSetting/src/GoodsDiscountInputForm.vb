@@ -52,8 +52,11 @@ Public Class GoodsDiscountInputForm
             order.discountAmount = 0
         Else
             ' Thousands separators are accepted, e.g. "1,000" gives 1000; a value with a decimal
-            ' point fails to parse and leaves 0.
-            Long.TryParse(DigitTextBox1.Value, Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, order.discountAmount)
+            ' point fails to parse and the dialog stays open without committing.
+            If Not Long.TryParse(DigitTextBox1.Value, Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, order.discountAmount) Then
+                DigitTextBox1.Select()
+                Return
+            End If
         End If
 
         order.discountType = GoodsDiscountInputForm.type
