@@ -178,6 +178,8 @@ Public Class GoodsLogComparerCapacity
         End If
         If CType(y, GoodsLog1).goodsDR("Capacity") IsNot DBNull.Value Then
             Double.TryParse(CType(y, GoodsLog1).goodsDR("Capacity").ToString, gy)
+        Else
+            gy = 0
         End If
 
         If Me.type <> 0 Then
@@ -296,10 +298,10 @@ Public Class GoodsLogComparerSalesDay
 				Else
 					Dim index1 As Double = CType(x, GoodsLog1).slipCode
 					Dim index2 As Double = CType(y, GoodsLog1).slipCode
-					' The slip code decides only when y's code exceeds x's by more than 1.
+					' The slip code decides only when the two codes differ by more than 1.
 					' Otherwise slipIndex decides. For example, slips 10 and 11 are ordered by
 					' slipIndex.
-					If index2 - index1 > 1 Then
+					If Math.Abs(index2 - index1) > 1 Then
 						If index2 - index1 > Int32.MaxValue Then
 							Return Int32.MaxValue
 						ElseIf index2 - index1 < Int32.MinValue Then
@@ -327,9 +329,9 @@ Public Class GoodsLogComparerSalesDay
 				Else
 					Dim index1 As Double = CType(x, GoodsLog1).slipCode
 					Dim index2 As Double = CType(y, GoodsLog1).slipCode
-					' The slip code decides only when x's code exceeds y's by more than 1.
+					' The slip code decides only when the two codes differ by more than 1.
 					' Otherwise slipIndex decides.
-					If index1 - index2 > 1 Then
+					If Math.Abs(index1 - index2) > 1 Then
 						If index1 - index2 > Int32.MaxValue Then
 							Return Int32.MaxValue
 						ElseIf index1 - index2 < Int32.MinValue Then
