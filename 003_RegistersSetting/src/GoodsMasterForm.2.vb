@@ -136,6 +136,9 @@ Partial Public Class GoodsMasterForm
         format.LineAlignment = StringAlignment.Center
         '文字列を描画
         e.Graphics.DrawString(tabText, e.Font, foreBrush, textRect, format)
+        format.Dispose()
+        foreBrush.Dispose()
+        backBrush.Dispose()
 
     End Sub
 
