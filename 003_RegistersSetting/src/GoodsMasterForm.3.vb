@@ -357,13 +357,13 @@ Partial Public Class GoodsMasterForm
         If DB.GetLiquorSectionInfo(dr) = 0 Then
             If (dr IsNot Nothing) Then
                 If dr.Length > 0 Then
-                    ReDim listIndex1(dr.Length - 1)
+                    ReDim listIndex2(dr.Length - 1)
 
                     Dim i As Integer
 
                     For i = 0 To dr.Length - 1
                         ComboBox5.Items.Add(dr(i)("SectionCode").ToString.PadLeft(10) & " | " & MyString.PadRight(dr(i)("SectionName").ToString(), 20))
-                        Double.TryParse(dr(i)("SectionCode").ToString(), listIndex1(i))
+                        Double.TryParse(dr(i)("SectionCode").ToString(), listIndex2(i))
                     Next
                 End If
             End If
@@ -706,12 +706,13 @@ Partial Public Class GoodsMasterForm
                         DB.copy(DB.goodsPath(0))
 
                         ' Per-store selling and cost prices are written only when a store was
-                        ' selected at entry. result then holds the last of these calls.
+                        ' selected at entry. result then holds the first failure of these calls.
                         If supplyPropriety > 0 Then
                             ' 価格登録
                             result = DB.PutGoodsStorePrice(supplyPropriety, goodsCode, unitPrice, caseUnitPrice, centerUnitPrice, centerCaseUnitPrice, centerUnitPriceTax, centerCaseUnitPriceTax)
                             ' 仕入価格
-                            result = DB.PutGoodsCostStorePrice(supplyPropriety, goodsCode, costPrice, costPriceTax, caseCostPrice, caseCostPriceTax)
+                            Dim costResult As Integer = DB.PutGoodsCostStorePrice(supplyPropriety, goodsCode, costPrice, costPriceTax, caseCostPrice, caseCostPriceTax)
+                            If result = 0 Then result = costResult
                             DB.CompactMdb(DB.goodsPricePath(0))
                             DB.copy(DB.goodsPricePath(0))
                             DB.CompactMdb(DB.goodsPricePath(2))
@@ -724,7 +725,7 @@ Partial Public Class GoodsMasterForm
                             DB.copy(DB.supplierPath(1))
                         End If
 
-                        ' The package-case step runs only when the last write reported 0.
+                        ' The package-case step runs only when every price write reported 0.
                         If result = 0 Then
                             saveVersionType = True
                             SetPackageCase(0, goodsCode, goodsName, goodsName2, costRate, caseAmount, taxConfig, unitPrice, centerUnitPrice, centerUnitPriceTax, categoryClass2, costPrice, costPriceTax, caseCostPrice, caseCostPriceTax, GetStoreCodeFromComboBox(), sectionCode, sectionCode1, comparePrice, priceType1, priceType2, fill0Figures, supplierCode, supplierGoodsCode, description, storeMgrFlag)
@@ -750,7 +751,7 @@ Partial Public Class GoodsMasterForm
                     SetPackageCase(1, goodsCode, goodsName, goodsName2, costRate, caseAmount, taxConfig, unitPrice, centerUnitPrice, centerUnitPriceTax, categoryClass2, costPrice, costPriceTax, caseCostPrice, caseCostPriceTax, GetStoreCodeFromComboBox(), sectionCode, sectionCode1, comparePrice, priceType1, priceType2, fill0Figures, supplierCode, supplierGoodsCode, description, storeMgrFlag)
                 ElseIf existsFlag = True Then
                     MsgBoxForm.ShowBox(Me, "登録", "削除された商品では登録できません。", "了解", 0, 0)
-                ElseIf costRate <> 0 OrElse caseAmount <> 0 Then
+                Else
                     MsgBoxForm.ShowBox(Me, "登録", "容量と入数が入力されていない商品では登録できません。", "了解", 0, 0)
                 End If
 
