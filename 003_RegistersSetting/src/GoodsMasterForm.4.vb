@@ -133,7 +133,8 @@ Partial Public Class GoodsMasterForm
                             ' 0 and 2 are then compacted and copied.
                             If storeCode = 1 OrElse storeCode = 2 Then
                                 result = DB.PutGoodsStorePrice(storeCode, newGoodsCode, setPrice, 0, setMemberPrice, 0, setMailMemberPrice, 0)
-                                result = DB.PutGoodsCostStorePrice(storeCode, newGoodsCode, cost1, cost2, 0, 0)
+                                Dim costResult As Integer = DB.PutGoodsCostStorePrice(storeCode, newGoodsCode, setCost1, setCost2, 0, 0)
+                                If result = 0 Then result = costResult
                                 DB.CompactMdb(DB.goodsPricePath(0))
                                 DB.copy(DB.goodsPricePath(0))
                                 DB.CompactMdb(DB.goodsPricePath(2))
