@@ -653,7 +653,7 @@ Partial Public Class GoodsMasterForm
     End Sub
 
     Private Sub RadioButton1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RadioButton1.KeyPress, RadioButton2.KeyPress, RadioButton3.KeyPress, RadioButton4.KeyPress
-        InputBox_KeyPress(13)
+        InputBox_KeyPress(13, e)
     End Sub
 
 #End Region
