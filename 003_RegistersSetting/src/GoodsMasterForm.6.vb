@@ -19,7 +19,7 @@ Partial Public Class GoodsMasterForm
             ElseIf e.KeyCode = Keys.Escape Then
                 WriteStatusBar(" ", Color.Black, 1)
             ElseIf (Me.ActiveControl.Name = "DigitTextBox1" OrElse Me.ActiveControl.Name = "DigitTextBox1") AndAlso _
-                    (Not e.Shift AndAlso e.KeyCode = Keys.OemQuestion) OrElse e.KeyCode = Keys.Divide Then
+                    ((Not e.Shift AndAlso e.KeyCode = Keys.OemQuestion) OrElse e.KeyCode = Keys.Divide) Then
                 SupplyLog(0)
             ElseIf (Me.ActiveControl.Name = "ComboBox2" OrElse _
                     Me.ActiveControl.Name = "ComboBox4" OrElse _
@@ -90,6 +90,7 @@ Partial Public Class GoodsMasterForm
 
                 For i As Integer = 0 To Bara.Length - 1
                     Dim SirenInfoTable As DataRow = Nothing
+                    SirenName = Nothing
                     If (DB.GetSupplierInfo(SirenHmb(i), SirenInfoTable) = 0) Then
                         If SirenInfoTable IsNot Nothing Then
                             SirenName = SirenInfoTable("Name").ToString()
