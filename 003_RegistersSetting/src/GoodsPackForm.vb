@@ -230,6 +230,9 @@ Public NotInheritable Class GoodsPackForm
         Double.TryParse(DigitTextBox12.Value, pluCode2)
 
         '店舗コード　あるいは　課税種別
+        If ComboBox2.Enabled Then
+            storeCode = Me.GetStoreCodeFromComboBox()
+        End If
         taxConfig = Me.GetTaxConfigFromComboBox()
         Double.TryParse(DigitTextBox2.Value, goodsPrice)
 
