@@ -125,7 +125,7 @@ Public NotInheritable Class GoodsSetForm
     '登録ボタンの処理
     Private Sub OKButton()
         Dim yes As Boolean = DB.ExistsGoodsSet(0, GoodsSetForm.setGoodsCode)
-        If (yes AndAlso MsgBoxForm.ShowBox(Me, "登録", "登録しますか？", "登録", "取消", 0, 0) = 1) OrElse (Not yes AndAlso MsgBoxForm.ShowBox(Me, "登録", "上書きしますか？", "はい", "いいえ", 0, 0) = 1) Then
+        If (Not yes AndAlso MsgBoxForm.ShowBox(Me, "登録", "登録しますか？", "登録", "取消", 0, 0) = 1) OrElse (yes AndAlso MsgBoxForm.ShowBox(Me, "登録", "上書きしますか？", "はい", "いいえ", 0, 0) = 1) Then
             Dim codes() As Double = Nothing
             Dim amounts() As Integer = Nothing
             ' An empty list sends Nothing for both arrays to PutGoodsSet.
@@ -145,14 +145,14 @@ Public NotInheritable Class GoodsSetForm
                 'バージョンアップ
                 DB.PutVersion(1, CDbl(Now.ToString("yyyyMMddHHmmss")))
                 MsgBoxForm.ShowBox(Me, "登録", "登録完了", "了解", 0, 0)
+
+                'ダイアログを閉じる
+                okFlag = 1
+                Me.Close()
             Else
                 MsgBoxForm.ShowBox(Me, "登録", "登録失敗", "了解", 0, 0)
             End If
         End If
-
-        'ダイアログを閉じる
-        okFlag = 1
-        Me.Close()
     End Sub
 
     Private Sub SearchGoods()
@@ -349,9 +349,10 @@ Public NotInheritable Class GoodsSetForm
 
         If code > 0 Then
             Dim row_ As DataRow = Nothing
-            If DB.GetGoodsInfo(code.ToString, CBool(IIf(Me.altFlag, True, False)), row_) = 0 AndAlso row_ IsNot Nothing AndAlso row_("SetType") Is DBNull.Value Then
+            Dim ret As Integer = DB.GetGoodsInfo(code.ToString, CBool(IIf(Me.altFlag, True, False)), row_)
+            If ret = 0 AndAlso row_ IsNot Nothing AndAlso row_("SetType") Is DBNull.Value Then
                 '何もしない
-            ElseIf row_("SetType").ToString <> "0" Then
+            ElseIf ret <> 0 OrElse row_ Is Nothing OrElse row_("SetType").ToString <> "0" Then
                 Return
             End If
             ' The box is rewritten with the resolved goods code, so a scanned JAN code is replaced
