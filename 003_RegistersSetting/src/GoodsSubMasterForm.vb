@@ -616,6 +616,16 @@ Public Class GoodsSubMasterForm
             MsgBoxForm.ShowBox(Me, "登録", "登録完了", "了解", 0, 0)
 
             '印刷ボタンを有効にする
+            If ListBox1.Items.Count > 0 Then
+                ReDim printLine(ListBox1.Items.Count + 3)
+                printLine(0) = "[" & code & CStr(IIf(name.TrimEnd = "", "", ":" & name.TrimEnd)) & "]"
+                printLine(3) = "  番  号  |商品コード|   商  品  名                 |  ＰＬＵコード |   価  格  | ケース価格|ポイント"
+                For i As Integer = 0 To ListBox1.Items.Count - 1
+                    printLine(i + 4) = (i + 1).ToString("0").PadLeft(10) & "|" & ListBox1.Items(i).ToString
+                Next
+            Else
+                printLine = Nothing
+            End If
             PutF11Enabled(True)
         Else
             WriteStatusBar("登録失敗", Color.Black, 1)
@@ -918,7 +928,7 @@ Public Class GoodsSubMasterForm
                                     ("\" & CDbl(dr("Price")).ToString("#,0")).PadLeft(11) & "|" & _
                                     ("\" & CDbl(dr("CasePrice")).ToString("#,0")).PadLeft(11) & "|" & _
                                     CStr(IIf(dr("Point") Is System.DBNull.Value, "0", dr("Point"))).ToString & "|" & _
-                                    CStr(IIf(dr("Point") Is System.DBNull.Value, "0", dr("Point"))).ToString)
+                                    CStr(IIf(dr("CasePoint") Is System.DBNull.Value, "0", dr("CasePoint"))).ToString)
 
                     ListBox1.SelectedIndex = index + 1 + i
 
