@@ -105,9 +105,8 @@ Public NotInheritable Class InputPageForm
         Dim newVal As Double = 0
 
         Double.TryParse(InputTextBox.Value, newVal)
-        ' Steps down only when min < max, min is not 0, and the value is not already min. With min
-        ' 0 the value never steps down.
-        If min < max AndAlso min <> 0 AndAlso min <> newVal Then
+        ' Steps down only when min < max and the value is not already min.
+        If min < max AndAlso min <> newVal Then
             newVal -= 1
         End If
         Me.InputTextBox.Value = newVal.ToString()
