@@ -144,7 +144,7 @@ Public Class InputStockMasterForm
             Else
                 ' Moves down only when another item exists. This stops on the last page's final
                 ' item.
-                If (currentPage - 1) * pageItemSize + RegisterGoodsTable1.SelectedRow < item.Length Then
+                If Not item Is Nothing AndAlso (currentPage - 1) * pageItemSize + RegisterGoodsTable1.SelectedRow < item.Length Then
                     RegisterGoodsTable1.SelectedRow += 1
                 End If
             End If
@@ -229,6 +229,10 @@ Public Class InputStockMasterForm
 
         '行数取得
         rowCount = (currentPage - 1) * pageItemSize + RegisterGoodsTable1.SelectedRow
+
+        If item Is Nothing Then
+            Exit Sub
+        End If
 
         ret = InputPageForm.ShowForm(Me, rowCount, 1, item.Length, "指定行番号移動", "移動先行番号")
         If ret = 0 Then
@@ -383,6 +387,7 @@ Public Class InputStockMasterForm
 
         ' Stops on the last item instead of moving past the end.
         If (currentPage - 1) * pageItemSize + RegisterGoodsTable1.SelectedRow >= item.Length Then
+            PrintItem(rowNumber)
             Exit Sub
         End If
 
