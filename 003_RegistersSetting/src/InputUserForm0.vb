@@ -276,7 +276,8 @@ Partial Public Class InputUserForm0
     Private Function CheckPassword(ByVal id As String, ByVal password As String) As Boolean
         ' The PIN is compared as an integer, not as text, so leading zeros do not matter: an entry
         ' of "0056" matches a stored "56". An empty PIN never reaches the conversion.
-        If User.IsExistUserId(id) AndAlso password <> "" AndAlso CInt(password) = CInt(User.GetUserPassword(id)) Then
+        Dim pin As Integer
+        If User.IsExistUserId(id) AndAlso password <> "" AndAlso Integer.TryParse(password, pin) AndAlso pin = CInt(User.GetUserPassword(id)) Then
             User.SetCurrentUser(id)
             _buttonFlag = 1
             CloseForm()
