@@ -23,11 +23,7 @@ Public Class InputUserForm1
             ' not return until the dialog closes, so this reads the result of this showing.
             Select Case _buttonFlag
                 Case 1
-                    '新規ユーザーIDとパスワードをセットする
-                    _newUser.id = .NewUserIdTextBox.Text
-                    ' The text boxes still hold their values here because a form closed after
-                    ' ShowDialog is hidden, not disposed.
-                    _newUser.password = .NewUserPasswordTextBox.Text
+                    '新規ユーザーIDとパスワードはOKButtonでセット済み
 
                     Return ButtonType.OK
                 Case Else
@@ -113,6 +109,9 @@ Public Class InputUserForm1
     Private Sub OKButton()
         ' The flag must be set before Close, because ShowBox reads it once ShowDialog returns.
         _buttonFlag = 1
+        '新規ユーザーIDとパスワードをセットする
+        _newUser.id = NewUserIdTextBox.Text
+        _newUser.password = NewUserPasswordTextBox.Text
         MyBase.Close()
         ScreenControl.SetNonTouchTime(0)
     End Sub
@@ -242,13 +241,17 @@ Public Class InputUserForm1
     ''' <param name="password">パスワード</param>
     Private Function CheckPassword(ByVal id As String, ByVal password As String) As Boolean
         'パスワードはパックしない
+        Dim enteredPassword As Integer
+        Dim storedPassword As Integer
         If User.IsExistUserId(id) = True AndAlso _
             password <> "" AndAlso _
-            CInt(password) = CInt(User.GetUserPassword(id)) Then
+            Integer.TryParse(password, enteredPassword) AndAlso _
+            Integer.TryParse(User.GetUserPassword(id), storedPassword) AndAlso _
+            enteredPassword = storedPassword Then
 
             ' Reached only when the id exists, the password is not empty, and both convert to
-            ' equal integers, so "0123" matches a stored "123". The empty test comes first so CInt
-            ' never sees "". The current user is switched before the dialog closes.
+            ' equal integers, so "0123" matches a stored "123". The empty test comes first so the
+            ' conversion never sees "". The current user is switched before the dialog closes.
             User.SetCurrentUser(id)
             OKButton()
         Else
