@@ -47,6 +47,8 @@ Public Class KitchenPrinter
     ''' </summary>
     Private Shared exitFlag As Integer = 0
     Private Shared orderList() As orderStructure = Nothing
+    ' Each Start gives the new polling thread its own run number; an older thread leaves its loop.
+    Private Shared runGeneration As Integer = 0
 
     '-------------------------------------------------------------------------------
     ' 機能：取得する
@@ -62,6 +64,8 @@ Public Class KitchenPrinter
         Else
             posPrinter2 = Nothing
         End If
+        exitFlag = 0
+        runGeneration += 1
         Dim thread As New System.Threading.Thread(AddressOf GetOrderSlipThread)
         thread.Name = "KitchenPrinter"
         ' A background thread does not keep the process alive on exit.
@@ -97,8 +101,8 @@ Public Class KitchenPrinter
     '-------------------------------------------------------------------------------
     Private Shared Sub GetOrderSlipThread()
         Dim order As New orderStructure
-        exitFlag = 0
-        Do While exitFlag = 0
+        Dim myGeneration As Integer = runGeneration
+        Do While exitFlag = 0 AndAlso myGeneration = runGeneration
             SyncLock syncObject
                 Dim result As Boolean = True
                 Try
@@ -216,6 +220,7 @@ Public Class KitchenPrinter
                         result = False
                     End If
                 Catch ex As Exception
+                    MyLog.WriteLog(ex.Message, MyLog.LogType.Error)
                     result = False
                 Finally
                 End Try
@@ -224,7 +229,9 @@ Public Class KitchenPrinter
                 System.Threading.Thread.Sleep(1000)
             End If
         Loop
-        exitFlag = 2
+        If myGeneration = runGeneration Then
+            exitFlag = 2
+        End If
     End Sub
     ''' <summary>
     ''' Matches are appended to whatever the caller's array already holds. When none match, the
@@ -232,6 +239,7 @@ Public Class KitchenPrinter
     ''' always 0.
     ''' </summary>
     Public Shared Function GetOrder(ByVal customerCode As Integer, ByRef order() As orderStructure) As Integer
+        SyncLock syncObject
         If orderList IsNot Nothing AndAlso orderList.Length > 0 Then
             For i As Integer = 0 To orderList.Length - 1
                 If orderList(i).customerCode = customerCode Then
@@ -247,6 +255,7 @@ Public Class KitchenPrinter
         Else
             order = Nothing
         End If
+        End SyncLock
         Return 0
     End Function
     ''' <summary>
@@ -295,6 +304,7 @@ Public Class KitchenPrinter
         Dim body() As String = Nothing
         If order.moveTable = "" Then
             '部品毎に列を作成する
+            If order.goodsList Is Nothing Then order.goodsList = New goodsStructure() {}
             If order.goodsList IsNot Nothing Then
                 ' The upper bound is 2n+6, so there are 2n+7 lines. For n=2 that is 0 to 2 header,
                 ' 3 item, 4 separator, 5 item, and 6 to 10 footer.
@@ -313,15 +323,15 @@ Public Class KitchenPrinter
                         "┃□│" & _
                         MyString.PadRight(order.goodsList(i).name, 18) & "│" & _
                         (order.goodsList(i).number).ToString("0").PadLeft(4) & "│" & _
-                        (order.goodsList(i).amount).ToString("#,#").PadLeft(8) & _
+                        (order.goodsList(i).amount).ToString("#,0").PadLeft(8) & _
                         "┃"
                 Next
             End If
             ' The footer starts right after the last item line, at index 2n+2.
             body((2 + order.goodsList.Length * 2 - 1 + 1)) = "┗━┷━━━━━┳━━┳┷━━┷━━━━┫"
-            body((2 + order.goodsList.Length * 2 - 1 + 2)) = "┃小計┃" & order.subTotal.ToString("#,#").PadLeft(14) & "円┃"
+            body((2 + order.goodsList.Length * 2 - 1 + 2)) = "┃小計┃" & order.subTotal.ToString("#,0").PadLeft(14) & "円┃"
             body((2 + order.goodsList.Length * 2 - 1 + 3)) = "┣━━╋━━━━━━━━┫"
-            body((2 + order.goodsList.Length * 2 - 1 + 4)) = "┃合計┃" & order.total.ToString("#,#").PadLeft(14) & "円┃"
+            body((2 + order.goodsList.Length * 2 - 1 + 4)) = "┃合計┃" & order.total.ToString("#,0").PadLeft(14) & "円┃"
             body((2 + order.goodsList.Length * 2 - 1 + 5)) = "┗━━┻━━━━━━━━┛"
         Else
             '移動
