@@ -77,7 +77,6 @@ Public Class MailAddressConnectForm
 
 
     Private Sub OKButton()
-        okFlag = 1
 
         Me.Close()
         ScreenControl.SetNonTouchTime(0)
@@ -154,6 +153,7 @@ Public Class MailAddressConnectForm
             Label2.Text = "検索完了" & vbCrLf & searchMemberEmail
 
             ' This closes the form with okFlag set, which is what makes ShowForm return 0.
+            okFlag = 1
             OKButton()
         End If
     End Sub
