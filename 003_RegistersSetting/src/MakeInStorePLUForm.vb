@@ -69,8 +69,10 @@ Public NotInheritable Class MakeInStorePLUForm
     End Sub
 
     Private Sub OKButton()
-        okFlag = 1
-        Me.Close()
+        If pluCode > 0 Then
+            okFlag = 1
+            Me.Close()
+        End If
     End Sub
 
     Private Sub InputBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
