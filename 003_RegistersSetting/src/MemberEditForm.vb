@@ -56,6 +56,7 @@ Public Class MemberEditForm
             .DigitTextBox4.Value = ""
             .Label3.Text = "電話番号                  "
             .DateTimePicker1.Value = .DateTimePicker1.MinDate
+            .DateTimePicker1.Checked = False
             .DigitTextBox2.Value = ""
             .TextBox2.Text = ""
             .TextBox3.Text = ""
