@@ -9,6 +9,7 @@ Public Class MemberPointAutoEditForm
     Private Shared moveFlag As Integer = 0
     Private Shared writeReceiptFlag As Integer = 0
     Private Shared okFlag As Integer = 0
+    Private editThread As Thread = Nothing
     ''' <summary>
     ''' Arguments go into shared fields because the dialog is the default instance and the worker
     ''' thread reads them there. Returns 0 and sets updatePoint only when the back-office call
@@ -25,7 +26,7 @@ Public Class MemberPointAutoEditForm
         With MemberPointAutoEditForm
             .ShowDialog(owner)
         End With
-        ' If the user closes the dialog first, okFlag is still 0 here and ret stays 1.
+        ' The dialog closes only after the worker has set okFlag, so okFlag is final here.
         If (okFlag = 1) Then
             updatePoint = MemberPointAutoEditForm.updatePoint
             ret = 0
@@ -41,16 +42,24 @@ Public Class MemberPointAutoEditForm
 
     Protected Overrides Sub F12Button_Click()
         'キャンセルボタン
+        ' While the edit is being sent, the worker closes the dialog when it finishes.
+        If (editThread IsNot Nothing AndAlso editThread.IsAlive) Then
+            Return
+        End If
         Me.Close()
     End Sub
 
     Private Sub CloseButtonLabel_Click(sender As System.Object, e As System.EventArgs) Handles CloseButtonLabel.Click
+        If (editThread IsNot Nothing AndAlso editThread.IsAlive) Then
+            Return
+        End If
         Me.Close()
     End Sub
     Public Sub EditMemberPointStart()
         Dim thread As New Thread(AddressOf EditMemberPoint)
         thread.Name = "MemberPointAutoEditForm"
         thread.IsBackground = True
+        editThread = thread
         thread.Start()
     End Sub
 
