@@ -11,6 +11,7 @@ Public Class MemberPointEditForm
     Private Shared minusOKFlag As Integer = 0
     Private Shared moveFlag As Integer = 0
     Private Shared writeReceiptFlag As Integer = 0
+    Private Shared putRunning As Boolean = False
     ''' <summary>
     ''' Always returns 0, so the caller cannot tell whether points changed. touchKey enlarges the
     ''' buttons and shows the ten-key pad.
@@ -89,6 +90,7 @@ Public Class MemberPointEditForm
     End Sub
 
     Private Sub AddMemberPoint()
+        If putRunning Then Return
         ' Unparseable input does nothing and shows no message.
         If (Double.TryParse(InputTextBox.Value, usePoint) = True) Then
             updatePoint = 0
@@ -100,6 +102,7 @@ Public Class MemberPointEditForm
     End Sub
 
     Private Sub UseMemberPoint()
+        If putRunning Then Return
         If (Double.TryParse(InputTextBox.Value, usePoint) = True) Then
             ' The box accepts "-", so entering -10 here sends +10.
             usePoint = usePoint * (-1)
@@ -132,6 +135,7 @@ Public Class MemberPointEditForm
     End Sub
 
     Private Sub MoveMemberPoint()
+        If putRunning Then Return
         If (Double.TryParse(InputTextBox.Value, usePoint) = True) Then
             updatePoint = 0
             minusOKFlag = 0
@@ -144,6 +148,7 @@ Public Class MemberPointEditForm
         Dim thread As New Thread(AddressOf PutMemberPoint)
         thread.Name = "PutMemberPoint"
         thread.IsBackground = True
+        putRunning = True
         thread.Start()
     End Sub
     Private Sub PutMemberPoint()
@@ -166,6 +171,7 @@ Public Class MemberPointEditForm
                 MsgBoxForm.ShowBox(Me, Me.Text, "失敗しました", "了解", 1, 0)
             End If
         End If
+        putRunning = False
     End Sub
     Private Sub MeClose()
         ' Re-invokes itself on the UI thread when called from the worker.
