@@ -66,8 +66,9 @@ Public Class MemberPointLogForm
 
          'データ検索
          Dim dr() As DataRow = Nothing
-         If DB.GetMemberAccessLog(MemberPointLogForm.memberCode, .DateTimePickerC3.Value, .DateTimePickerC4.Value, dr) = 0 _
-          AndAlso dr IsNot Nothing AndAlso 0 < dr.Length Then
+         If DB.GetMemberAccessLog(MemberPointLogForm.memberCode, .DateTimePickerC3.Value, .DateTimePickerC4.Value, dr) = 0 Then
+            ' No matching rows leaves dr Nothing, which is zero records.
+            If dr Is Nothing Then dr = New DataRow() {}
 
             '変数の初期化
             Dim memberCurr As Double = 0
@@ -138,6 +139,8 @@ Public Class MemberPointLogForm
                      moveFlagStr = "ポイント加算"
                   Case 5
                      moveFlagStr = "ポイント減算"
+                  Case Else
+                     moveFlagStr = ""
                End Select
 
                ' The balance is read per row without a date, so every line shows the member's
@@ -172,7 +175,7 @@ Public Class MemberPointLogForm
                End If
             Next
 
-            .Label2.Text = (dr.Length - 1).ToString("0") & "件"
+            .Label2.Text = dr.Length.ToString("0") & "件"
 
          Else
             .Label2.Text = "検索失敗"
