@@ -39,6 +39,11 @@ Public Class MemberSalesDataForm
             .CodeLabel.Text = memberCode.ToString()
             .PhoneLabel.Text = memberPhone
             .NameLabel.Text = memberName
+            .Label3.Text = String.Empty
+            .DetailLabel.Text = String.Empty
+            ' The window handle is created here on the UI thread, so the search thread's
+            ' InvokeRequired checks route label changes back to this thread.
+            Dim formHandle As IntPtr = .Handle
             ' The search runs on its own thread and the dialog opens without waiting for it.
             .SearchStart()
 
@@ -119,6 +124,7 @@ Public Class MemberSalesDataForm
         If Me.InvokeRequired Then
             Invoke(New MethodInvoker(AddressOf SearchOK))
         Else
+            Me.CommentLabel.Visible = False
             Me.Label3.Text = data1
             Me.DetailLabel.Text = data2
         End If
