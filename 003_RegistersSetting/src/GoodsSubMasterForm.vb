@@ -921,7 +921,7 @@ Public Class GoodsSubMasterForm
 
                     ' The chosen goods are inserted in order just after the selected row, and each
                     ' new row becomes the selection.
-                    ListBox1.Items.Insert(index + 1 + i, _
+                    ListBox1.Items.Insert(index + 1, _
                                     dr("GoodsCode").ToString.PadLeft(10) & "|" & _
                                     MyString.PadRight(dr("GoodsName").ToString, 30) & "|" & _
                                     dr("JanCode1").ToString.PadLeft(15) & "|" & _
@@ -930,7 +930,8 @@ Public Class GoodsSubMasterForm
                                     CStr(IIf(dr("Point") Is System.DBNull.Value, "0", dr("Point"))).ToString & "|" & _
                                     CStr(IIf(dr("CasePoint") Is System.DBNull.Value, "0", dr("CasePoint"))).ToString)
 
-                    ListBox1.SelectedIndex = index + 1 + i
+                    index += 1
+                    ListBox1.SelectedIndex = index
 
                 End If
             Next

@@ -1393,9 +1393,10 @@ Partial Public Class MemberPriceMasterForm
 
                         ' Blank prices use 11 spaces and a "| |" blank flag, the same text a zero
                         ' price produces, so every parser reads them as 0.
-                        ListBox1.Items.Insert(selIndex + 1 + a, goodsDR("GoodsCode").ToString.PadLeft(10) & "|" & MyString.PadRight(goodsDR("GoodsName").ToString, 30) & "|" & CStr(IIf(plu > 0, plu.ToString(), "")).PadLeft(13) & "|" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |")
+                        ListBox1.Items.Insert(selIndex + 1, goodsDR("GoodsCode").ToString.PadLeft(10) & "|" & MyString.PadRight(goodsDR("GoodsName").ToString, 30) & "|" & CStr(IIf(plu > 0, plu.ToString(), "")).PadLeft(13) & "|" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |" & "".PadLeft(11) & "| |")
                         ' Selecting each new row in turn leaves the last one added selected.
-                        ListBox1.SelectedIndex = selIndex + 1 + a
+                        selIndex += 1
+                        ListBox1.SelectedIndex = selIndex
 
                     End If
                     a += 1

@@ -642,7 +642,10 @@ Public Class MmtMasterForm
                     DB.PutVersion(versionType, versionNo)
                     WriteStatusBar("ミックスマッチ登録完了", Color.Black, 1)
                     MsgBoxForm.ShowBox(Me, "ミックスマッチ登録", "ミックスマッチ登録完了", "了解", 0, 0)
-                    PutF11Enabled(True)
+                    ' Reloads the saved promotion so the print buffer matches it; a complete load
+                    ' enables printing.
+                    editCode = -1
+                    DigitTextBoxC1_PressTab()
                 Else
                     WriteStatusBar("ミックスマッチ登録失敗", Color.Black, 1)
                     MsgBoxForm.ShowBox(Me, "ミックスマッチ登録", "ミックスマッチ登録失敗", "了解", 0, 0)
@@ -738,8 +741,9 @@ Public Class MmtMasterForm
                             ' The row layout must match the load code: a 10-character code,
                             ' 30-character name, 15-character JAN code and 11-character price.
                             ' Unlike printLine, a row has no item-number column.
-                            ListBox1.Items.Insert(key + 1 + i, goodsMstDR.Item("GoodsCode").ToString.PadLeft(10) & "|" & MyString.PadRight(goodsName, 30) & "|" & janCode.PadLeft(15) & "|" & price)
-                            ListBox1.SelectedIndex = key + 1 + i
+                            ListBox1.Items.Insert(key + 1, goodsMstDR.Item("GoodsCode").ToString.PadLeft(10) & "|" & MyString.PadRight(goodsName, 30) & "|" & janCode.PadLeft(15) & "|" & price)
+                            key += 1
+                            ListBox1.SelectedIndex = key
                         End If
                     End If
                 Next
@@ -1098,7 +1102,7 @@ Public Class MmtMasterForm
                 DigitTextBox2.Select()
                 DigitTextBox2.Focus()
             End If
-        ElseIf type = 0 Then
+        ElseIf type = 18 Then 'PointCheckBox
             If Not ShiftKey Then
                 ListBox1.Select()
                 ListBox1.Focus()
