@@ -505,6 +505,16 @@ Public Class MyServer
                             snd = ComCommands.ResOK
                         End If
                     Catch ex As Exception
+                        MyLog.WriteLog("MyServer:PUT_CHECKEDRECEIPTMASTER:NG:Exception," & ex.Message & "," & cmds(1) & "," & cmds(2), MyLog.LogType.Add)
+                        Try
+                            If temp IsNot Nothing AndAlso System.IO.File.Exists(temp & ".oldtemp") Then
+                                '失敗した場合元のデータに復元する処理
+                                System.IO.File.Copy(temp & ".oldtemp", temp, True)
+                                System.IO.File.Delete(temp & ".oldtemp")
+                            End If
+                        Catch ex2 As Exception
+                            MyLog.WriteLog("MyServer:PUT_CHECKEDRECEIPTMASTER:NG:Restore," & ex2.Message, MyLog.LogType.Add)
+                        End Try
                     Finally
                         receiveReceiptFlag = 0
                     End Try
@@ -568,6 +578,16 @@ Public Class MyServer
                             snd = ComCommands.ResOK
                         End If
                     Catch ex As Exception
+                        MyLog.WriteLog("MyServer:PUT_UNCHECKEDRECEIPTMASTER:NG:Exception," & ex.Message & "," & cmds(1) & "," & cmds(2), MyLog.LogType.Add)
+                        Try
+                            If temp IsNot Nothing AndAlso System.IO.File.Exists(temp & ".oldtemp") Then
+                                '失敗した場合元のデータに復元する処理
+                                System.IO.File.Copy(temp & ".oldtemp", temp, True)
+                                System.IO.File.Delete(temp & ".oldtemp")
+                            End If
+                        Catch ex2 As Exception
+                            MyLog.WriteLog("MyServer:PUT_UNCHECKEDRECEIPTMASTER:NG:Restore," & ex2.Message, MyLog.LogType.Add)
+                        End Try
                     Finally
                         receiveReceiptFlag = 0
                     End Try
