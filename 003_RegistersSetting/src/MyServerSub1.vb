@@ -343,7 +343,7 @@ Partial Module MyServerSub1
 
                     'Name	point	停止状況	電話number1	電話number2	生年月日	郵便番号	住所1	住所2	性別	email	pro	memo1	oldmembercode   oldcardmembercode
                     '0      1       2           3           4           5       6       7       8       9   10      11  12      13              14
-                    snd = record.Item("MemberName").ToString & vbTab & point.ToString & vbTab & state & vbTab & record.Item("PhoneNumber").ToString & vbTab & record.Item("PhoneNumber2").ToString & vbTab & record.Item("BirthDay").ToString & vbTab & record.Item("Post").ToString & vbTab & record.Item("Address1").ToString & vbTab & record.Item("Address2").ToString & vbTab & record.Item("Sex").ToString & vbTab & record.Item("Email").ToString & vbTab & IIf(record.Item("Pro"), "T", "F").ToString & vbTab & record.Item("Memo1").ToString & vbTab & record.Item("OldMemberCode").ToString & vbTab & record.Item("OldCardMemberCode").ToString
+                    snd = record.Item("MemberName").ToString & vbTab & point.ToString & vbTab & state & vbTab & record.Item("PhoneNumber").ToString & vbTab & record.Item("PhoneNumber2").ToString & vbTab & record.Item("BirthDay").ToString & vbTab & record.Item("Post").ToString & vbTab & record.Item("Address1").ToString & vbTab & record.Item("Address2").ToString & vbTab & record.Item("Sex").ToString & vbTab & record.Item("Email").ToString & vbTab & IIf(record.Item("Pro") IsNot DBNull.Value AndAlso CBool(record.Item("Pro")), "T", "F").ToString & vbTab & record.Item("Memo1").ToString & vbTab & record.Item("OldMemberCode").ToString & vbTab & record.Item("OldCardMemberCode").ToString
                 End If
             End If
         End If
@@ -503,7 +503,7 @@ Partial Module MyServerSub1
                 point = 0
                 Dim resultPoint As Double = 0
                 DB.GetMemberPoint(membercode, point)
-                If point <> 0 AndAlso DB.EditMemberPoint(membercode, usercode, -point, 0, resultPoint, 1) = 0 Then
+                If point = 0 OrElse DB.EditMemberPoint(membercode, usercode, -point, 0, resultPoint, 1) = 0 Then
                     snd = "OK"
                 Else
                     snd = "3"
