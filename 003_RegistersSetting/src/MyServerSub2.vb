@@ -180,9 +180,8 @@ Module MyServerSub2
         Next
     End Sub
     Public Sub CMD_DELETE_ORDERGOODSSTOCK(ByVal cmd As String(), ByRef snd As String)
-        snd = ComCommands.ResOK
         If DB.DeleteStock(CInt(cmd(1))) = 0 Then
-
+            snd = ComCommands.ResOK
         End If
     End Sub
     Public Sub CMD_GET_PRICENUMBER(ByVal cmd As String(), ByRef snd As String)
@@ -340,6 +339,8 @@ Module MyServerSub2
                             snd = "OK"
                         End If
                     End If
+                Else
+                    Exit For
                 End If
             Next
         End If
