@@ -40,7 +40,7 @@ Public Class NonGoodsForm
     Public Overloads Sub Show()
         Try
             MyBase.Show()
-            If ActiveForm.Equals(Me) = False Then
+            If ActiveForm Is Nothing OrElse ActiveForm.Equals(Me) = False Then
                 Me.Activate() ' アクティブ化
                 If Me.WindowState = FormWindowState.Minimized Then
                     Me.WindowState = FormWindowState.Normal ' 最小化されている時の処理
@@ -101,6 +101,7 @@ Public Class NonGoodsForm
                 If (recvLines.Length <= 1 OrElse recvLines(0) <> "OK") Then
                     Return GetStock
                 Else
+                    stockInfo = Nothing
                     If recvLines(1) <> "0" Then
                         ReDim stockInfo(recvLines.Length - 2)
                         For ii As Integer = 0 To recvLines.Length - 2
@@ -182,10 +183,12 @@ Public Class NonGoodsForm
         Dim stockInfoIndex As Integer = ListBox1.SelectedIndex
         Dim goodsInfoIndex As Integer = ComboBox1.SelectedIndex
         Dim quantity As Integer = 0
-        ' There is no Catch. The Finally writes the parsed value, or 0 if parsing failed, back to
-        ' the box, and a parse exception still leaves this handler.
+        ' The Finally writes the parsed value, or 0 if parsing failed, back to
+        ' the box, and a failed parse ends this handler.
         Try
             quantity = CInt(TextBox1.Text)
+        Catch ex As Exception
+            Exit Sub
         Finally
             TextBox1.Text = quantity.ToString
         End Try
@@ -216,9 +219,9 @@ Public Class NonGoodsForm
         Dim index As Integer = ListBox1.SelectedIndex
         If index >= 0 Then
             Dim stock As stockInfoStructure
-            ' The code comes from the product selected in the combo. Index -1 makes PutStock send
+            ' The code comes from the selected stock row. Index -1 makes PutStock send
             ' the delete command.
-            stock.goodsCode = goodsInfo(ComboBox1.SelectedIndex).goodsCode
+            stock.goodsCode = stockInfo(index).goodsCode
             stock.quantity = 0
             stock.goodsInfoIndex = -1
             If PutStock(stock) = 0 Then
@@ -245,7 +248,7 @@ Public Class NonGoodsForm
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         ListBox1.SelectedIndex = -1
         Dim goodsInfoIndex As Integer = ComboBox1.SelectedIndex
-        If goodsInfoIndex >= 0 Then
+        If goodsInfoIndex >= 0 AndAlso Not stockInfo Is Nothing Then
             For ii As Integer = 0 To stockInfo.Length - 1
                 If goodsInfoIndex = stockInfo(ii).goodsInfoIndex Then
                     ListBox1.SelectedIndex = ii
