@@ -13,7 +13,7 @@ Public Class OrderCheckedForm
     Public Overloads Sub Show()
         Try
             MyBase.Show()
-            If ActiveForm.Equals(Me) = False Then
+            If ActiveForm Is Nothing OrElse ActiveForm.Equals(Me) = False Then
                 Me.Activate() ' アクティブ化
                 If Me.WindowState = FormWindowState.Minimized Then
                     Me.WindowState = FormWindowState.Normal ' 最小化されている時の処理
