@@ -32,6 +32,7 @@ Public Class OutSlipInputForm
         With OutSlipInputForm
             .DigitTextBox1.Value = slipCode.ToString
             .DigitTextBox2.Value = amount.ToString
+            .DigitTextBox3.Value = ""
             '----- 客先名クリア -----
             .Label3.Text = ""
             ' Label3 was just cleared, so OK refuses until a lookup fills it again.
@@ -172,8 +173,6 @@ Public Class OutSlipInputForm
     Private Sub OKButton()
         Dim receive As Double = 0.0
 
-        okFlag = 1
-
         ' Label3 shows the name plus " 様", so removing its last two characters must give the
         ' looked-up name. For example, "Tanaka 様" (8 chars) becomes "Tanaka". This keeps OK from
         ' going on until Enter in the slip box has found a slip. The length check keeps Substring
@@ -214,6 +213,8 @@ Public Class OutSlipInputForm
 
                     Dim errMsg As String = Nothing
                     Dim ret As Integer
+
+                    okFlag = 1
 
                     ret = OposIF.OpenCashDrawer(errMsg)
 
