@@ -359,24 +359,26 @@ Public Class POSMenuForm
         If val1 = -10 Then
             SetSubDisplayFlag(_subDisplayFlag Or 2)
 
-            RemoveHandler TouchForm.UserTouch, AddressOf UserTouch2
+            RemoveHandler SubDisplayForm.UserTouch, AddressOf UserTouch2
         End If
     End Sub
 
     ''' <summary>タッチフォームを動作に戻します
     ''' </summary>
     Public Shared Sub ShowTouchForm()
-        If POSMenuForm.InvokeRequired Then
-            POSMenuForm.Invoke(New MethodInvoker(AddressOf ShowTouchForm))
+        Dim menuForm As POSMenuForm = DirectCast(_parent1, POSMenuForm)
+        If menuForm.InvokeRequired Then
+            menuForm.Invoke(New MethodInvoker(AddressOf ShowTouchForm))
         ElseIf (_touchFlag And 4) = 0 Then
-            POSMenuForm.SetTouchFlag(_touchFlag Or 4)
+            menuForm.SetTouchFlag(_touchFlag Or 4)
         End If
     End Sub
     Public Shared Sub ShowSubDisplayForm()
-        If POSMenuForm.InvokeRequired Then
-            POSMenuForm.Invoke(New MethodInvoker(AddressOf ShowTouchForm))
+        Dim menuForm As POSMenuForm = DirectCast(_parent2, POSMenuForm)
+        If menuForm.InvokeRequired Then
+            menuForm.Invoke(New MethodInvoker(AddressOf ShowSubDisplayForm))
         ElseIf (_subDisplayFlag And 4) = 0 Then
-            POSMenuForm.SetSubDisplayFlag(_subDisplayFlag Or 4)
+            menuForm.SetSubDisplayFlag(_subDisplayFlag Or 4)
         End If
     End Sub
 
@@ -551,9 +553,9 @@ Public Class POSMenuForm
 
     '↑↑↑↑↑==============================================================================
 
-    Private _topForm As Form
+    Private Shared _topForm As Form
 
-    Public ReadOnly Property TopForm As Form
+    Public Shared ReadOnly Property TopForm As Form
         Get
             Return _topForm
         End Get
@@ -567,7 +569,7 @@ Public Class POSMenuForm
         ElseIf _topForm Is RegisterForm2 AndAlso RegisterForm2.WindowState <> FormWindowState.Minimized Then
             RegisterForm2.BringToFront()
             RegisterForm2.Activate()
-        ElseIf _topForm Is PartnerRegisterForm AndAlso PartnerRegisterForm.WindowState = FormWindowState.Minimized Then
+        ElseIf _topForm Is PartnerRegisterForm AndAlso PartnerRegisterForm.WindowState <> FormWindowState.Minimized Then
             If PartnerRegisterForm.Visible Then
                 PartnerRegisterForm.BringToFront()
                 PartnerRegisterForm.Activate()
