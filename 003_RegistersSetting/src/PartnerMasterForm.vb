@@ -16,6 +16,7 @@ Public Class PartnerMasterForm
     Private Shared editStoreCode As Integer = 0
     Private Shared editRegCode As Integer = 0
     Private partnerCodeType As Integer = 0
+    Private isEditMode As Boolean = False
 
     Private WithEvents clsTextBoxFuri As Furigana
 
@@ -72,6 +73,7 @@ Public Class PartnerMasterForm
             TaxCalcBox.SelectedIndex = -1
             TaxConfigBox.SelectedIndex = -1
         End If
+        If clsTextBoxFuri Is Nothing Then clsTextBoxFuri = New Furigana(NameBox)
         If code > 0.0 Then
             NameBox.Select()
             NameBox.Focus()
@@ -98,8 +100,6 @@ Public Class PartnerMasterForm
             code = 0.0
             codeName = ""
         End If
-
-        clsTextBoxFuri = New Furigana(NameBox)
     End Sub
 
     Protected Overrides Sub LoadInit()
@@ -147,11 +147,13 @@ Public Class PartnerMasterForm
                 TitleColor = SystemColors.ControlText
                 ' F10 follows the lock and is enabled only in edit mode.
                 PutF10Enabled(True)     'within set initial
+                isEditMode = True
             Else
                 WriteStatusBar("読取モード - " & editStoreCode & "-" & editRegCode & _
                                 "(" & retVersion & "," & retSetEdit & ")", Color.Red, 2)
                 TitleColor = Color.Red
                 PutF10Enabled(False)     'within set initial
+                isEditMode = False
                 MsgBoxForm.ShowBox(Me, "読み取りモード", "参照などの読み取りはできますが" & vbCrLf & "登録などの更新作業はできません。" & _
                                     vbCrLf & vbCrLf & "＊サーバにて「編集モード移行 F4」で解除できます。", "了解", 1, 0)
             End If
@@ -221,11 +223,13 @@ Public Class PartnerMasterForm
                 WriteStatusBar("編集モード", Color.Black, 2)
                 TitleColor = SystemColors.ControlText
                 PutF10Enabled(True)     'within set initial
+                isEditMode = True
             Else
                 WriteStatusBar("読取モード - " & editStoreCode & "-" & editRegCode & _
                                 "(" & retVersion & "," & retSetEdit & ")", Color.Red, 2)
                 TitleColor = Color.Red
                 PutF10Enabled(False)     'within set initial
+                isEditMode = False
             End If
             ' This message appears whether or not the lock was obtained. The status bar and title
             ' colour carry the actual result.
@@ -467,7 +471,7 @@ Public Class PartnerMasterForm
             End If
         ElseIf type = 14 Then   '初期税種
             If ShiftKey = False Then
-                PutPartner()
+                If isEditMode Then PutPartner()
             Else
                 TaxCalcBox.Select()
                 TaxCalcBox.Focus()
@@ -618,7 +622,7 @@ Public Class PartnerMasterForm
 
             Dim res As Integer = 0
             If partnerCodeType = 1 Then
-                res = DB.PutCustomerInfo(Config.GetStoreNo, code, partnerName, nameKana, post, address1, address2, address3, _
+                res = DB.PutCustomerInfo(GetStoreCodeFromComboBox(), code, partnerName, nameKana, post, address1, address2, address3, _
                                               phoneNumber, fax, email, payDay, postName, printPost, "", "", "", 1, _
                                               roundingType, taxCalcType)
             Else
