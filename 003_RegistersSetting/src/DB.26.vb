@@ -435,8 +435,8 @@ Partial Public Class DB
                                             item(i)(1) = itemRows(i)("SupplierGoodsCode").ToString()
                                             item(i)(2) = itemRows(i)("GoodsName").ToString()
                                             item(i)(3) = itemRows(i)("GoodsPrice").ToString()
-                                            ' Quantity, case quantity and amount are converted to
-                                            ' Integer. A null quantity or amount throws, and the
+                                            ' Quantity and case quantity are converted to Integer,
+                                            ' the amount is returned as stored. A null quantity throws, and the
                                             ' whole call then returns 14083. A null case quantity
                                             ' is returned as "0".
                                             item(i)(4) = CType(itemRows(i)("GoodsQuantity"), Integer).ToString()
@@ -445,7 +445,7 @@ Partial Public Class DB
                                             Else
                                                 item(i)(5) = "0"
                                             End If
-                                            item(i)(6) = CType(itemRows(i)("GoodsAmount"), Integer).ToString()
+                                            item(i)(6) = itemRows(i)("GoodsAmount").ToString()
                                             item(i)(7) = itemRows(i)("SectionCode").ToString()
                                             item(i)(8) = itemRows(i)("SectionName").ToString()
                                             item(i)(9) = itemRows(i)("UnitAmount").ToString()

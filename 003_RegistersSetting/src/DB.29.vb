@@ -414,11 +414,11 @@ Partial Public Class DB
                             '2011.03.02 ?e?? ????
                             item(i)(2) = itemList(i)("GoodsName").ToString
                             item(i)(3) = itemList(i)("GoodsPrice").ToString
-                            ' CInt rounds quantities and amounts to whole numbers with halves to
-                            ' even, so 2.5 is returned as "2".
+                            ' CInt rounds quantities to whole numbers with halves to even, so 2.5
+                            ' is returned as "2". Amounts are returned as stored.
                             item(i)(4) = CInt(itemList(i)("GoodsQuantity")).ToString
                             If itemList(i)("GoodsCaseQuantity") IsNot DBNull.Value Then item(i)(5) = CInt(itemList(i)("GoodsCaseQuantity")).ToString Else item(i)(5) = "0"
-                            item(i)(6) = CInt(itemList(i)("GoodsAmount")).ToString
+                            item(i)(6) = itemList(i)("GoodsAmount").ToString
                             'v1.8.2?@+8
                             item(i)(7) = itemList(i)("SectionCode").ToString
                             item(i)(8) = itemList(i)("SectionName").ToString

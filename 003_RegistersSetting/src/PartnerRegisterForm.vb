@@ -229,7 +229,7 @@ Public Class PartnerRegisterForm
                 ElseIf ((e.Shift AndAlso e.KeyCode = Keys.OemSemicolon) OrElse e.KeyCode = Keys.Multiply) Then
                     If partnerCodeType = 1 Then
                         SetSpecialPrice()
-                    ElseIf partnerCodeType = 1 Then
+                    ElseIf partnerCodeType = 2 Then
                         SetSpecialPrice()
                     End If
                 End If
@@ -339,7 +339,6 @@ SetPartnerCode:
                     GoodsCodeBox.Select()
                     GoodsCodeBox.Focus()
                     GoodsNameBox.Text = add.goodsName
-                    PriceBox.Value = add.goodsPrice.ToString
                     QuantityBox.Value = add.goodsQuantity.ToString
                     If add.goodsCaseQuantity <> 0 Then
                         RadioButton1.Checked = False
@@ -348,6 +347,7 @@ SetPartnerCode:
                         RadioButton1.Checked = True
                         RadioButton2.Checked = False
                     End If
+                    PriceBox.Value = add.goodsPrice.ToString
                     If add.taxConfig >= 0 AndAlso add.taxConfig < 3 Then
                         TaxConfigBox.SelectedIndex = add.taxConfig
                     Else
@@ -755,7 +755,7 @@ SetData:
                                     json2(i)(14) = item(i).costPrice2.ToString
                                     json2(i)(15) = item(i).netCostPriceTaxConfig.ToString
                                     If item(i).costPrice2 <> 0 Then
-                                        json2(i)(16) = item(i).netCostPriceTaxConfig.ToString
+                                        json2(i)(16) = item(i).netCostPrice2TaxConfig.ToString
                                     Else
                                         json2(i)(16) = "-1"
                                     End If
@@ -774,7 +774,7 @@ SetData:
                                     End If
                                     If item(i).costCasePrice2 <> 0 Then
                                         json2(i)(14) = item(i).costCasePrice2.ToString
-                                        json2(i)(16) = item(i).netCostPriceTaxConfig.ToString
+                                        json2(i)(16) = item(i).netCostPrice2TaxConfig.ToString
                                     Else
                                         If item(i).costPrice2 <> 0 Then
                                             If item(i).caseAmount > 0 Then
@@ -782,7 +782,7 @@ SetData:
                                             Else
                                                 json2(i)(14) = item(i).costPrice2.ToString
                                             End If
-                                            json2(i)(16) = item(i).netCostPriceTaxConfig.ToString
+                                            json2(i)(16) = item(i).netCostPrice2TaxConfig.ToString
                                         Else
                                             json2(i)(14) = "0"
                                             json2(i)(16) = "-1"
@@ -1079,9 +1079,8 @@ SetData:
                             If item(i).goodsCaseQuantity > 0 Then
                                 item(i).goodsQuantity = item(i).goodsCaseQuantity
                             End If
-                            ' CInt rounds the stored amount to a whole number using banker's
-                            ' rounding.
-                            item(i).goodsAmount = CInt(detail(i)(6))
+                            ' The stored amount is read as saved, keeping any decimal places.
+                            item(i).goodsAmount = CDbl(detail(i)(6))
                             item(i).sectionCode = CInt(detail(i)(7))
                             item(i).sectionName = detail(i)(8)
                             item(i).caseAmount = CInt(detail(i)(9))
@@ -1724,7 +1723,7 @@ SetData:
 
             If selectedRowIndex > 0 AndAlso selectedRowIndex <= item.Length Then
                 item(selectedRowIndex - 1) = add
-                WriteTableRow(add, selectedRowIndex)
+                WriteTableRow(item(selectedRowIndex - 1), selectedRowIndex)
             Else
                 If Not item Is Nothing AndAlso item.Length > 0 Then
                     ReDim Preserve item(item.Length)
@@ -2137,7 +2136,7 @@ SetData:
                 add.netCostPriceTaxConfig = selectTaxConfig
             End If
             Dim cost As Double = 0
-            CalcNetCost(cost, add.setType, quantity, caseQuantity, add.caseAmount, selectTaxConfig, add.costPrice, add.netCostPriceTaxConfig, add.costPrice2, add.netCostPriceTaxConfig, add.costCasePrice, add.netCostPriceTaxConfig, add.costCasePrice2, add.netCostPriceTaxConfig)
+            CalcNetCost(cost, add.setType, quantity, caseQuantity, add.caseAmount, selectTaxConfig, add.costPrice, add.netCostPriceTaxConfig, add.costPrice2, add.netCostPrice2TaxConfig, add.costCasePrice, add.netCostPriceTaxConfig, add.costCasePrice2, add.netCostPrice2TaxConfig)
             Dim gen As Double = 0
             Dim ritu As Double = 0
             ' With no price, profit and rate stay 0. Example: 10 at 120 with a cost of 900 gives
@@ -2171,7 +2170,7 @@ SetData:
         Dim specialCharge As Integer = 0
         If partnerCodeType = 1 AndAlso Not line.goodsType = 8 Then
             Dim cost As Double = 0
-            CalcNetCost(cost, line.setType, line.goodsQuantity, line.goodsCaseQuantity, line.caseAmount, line.taxConfig, line.costPrice, line.netCostPriceTaxConfig, line.costPrice2, line.netCostPriceTaxConfig, line.costCasePrice, line.netCostPriceTaxConfig, line.costCasePrice2, line.netCostPriceTaxConfig)
+            CalcNetCost(cost, line.setType, line.goodsQuantity, line.goodsCaseQuantity, line.caseAmount, line.taxConfig, line.costPrice, line.netCostPriceTaxConfig, line.costPrice2, line.netCostPrice2TaxConfig, line.costCasePrice, line.netCostPriceTaxConfig, line.costCasePrice2, line.netCostPrice2TaxConfig)
 
             If Not line.goodsAmount = 0 Then
                 If line.goodsType = 5 Then
@@ -2280,7 +2279,7 @@ SetData:
         Dim ri As Integer = Me.RegisterGoodsTable1.SelectedRow
         If ri > 0 Then
 
-            If Not Me.rowIndex = ri Then
+            If Not Me.rowIndex = ri AndAlso ri <= item.Length Then
                 add = item(ri - 1)
                 If partnerCodeType = 1 Then
                     GoodsCodeBox.Text = add.goodsCode.ToString
@@ -2303,7 +2302,6 @@ SetData:
                     GoodsNameBox.Focus()
                 End If
                 GoodsNameBox.Text = add.goodsName
-                PriceBox.Value = add.goodsPrice.ToString
                 QuantityBox.Value = add.goodsQuantity.ToString
                 If add.goodsCaseQuantity <> 0 Then
                     RadioButton1.Checked = False
@@ -2312,6 +2310,7 @@ SetData:
                     RadioButton1.Checked = True
                     RadioButton2.Checked = False
                 End If
+                PriceBox.Value = add.goodsPrice.ToString
                 If add.taxConfig >= 0 AndAlso add.taxConfig < 3 Then
                     TaxConfigBox.SelectedIndex = add.taxConfig
                 Else
