@@ -295,7 +295,7 @@ Public Partial Class PriceLookUpForm
         ' Case mode lasts for a single lookup: the flag is reset once the item is built.
         If caseFlag Then
             goodsItem.goodsCaseQuantity = goodsItem.goodsQuantity
-            caseFlag = 0
+            SetCase(False)
         End If
 
         If (dr IsNot Nothing) AndAlso (dr.Item("GoodsType") IsNot System.DBNull.Value) Then
