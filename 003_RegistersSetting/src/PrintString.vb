@@ -461,6 +461,12 @@ Public Class PrintString
                     AndAlso rd(i)("Notes") IsNot DBNull.Value _
                     AndAlso rd(i)("Notes").ToString.TrimEnd.Length > 0 Then
 
+                        If bill.line1 Is Nothing Then
+                            ReDim bill.line1(-1)
+                        End If
+                        If bill.line2 Is Nothing Then
+                            ReDim bill.line2(-1)
+                        End If
                         ReDim Preserve bill.line1(bill.line1.Length)
                         bill.line1(bill.line1.Length - 1) = "                 備考     " & rd(i)("Notes").ToString.TrimEnd
 
