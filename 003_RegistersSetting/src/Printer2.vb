@@ -428,6 +428,7 @@ Public Class Printer2
             ' Blocks the owner's thread until the dialog is closed, and the print thread waits in
             ' Invoke until then.
             prv.ShowDialog(owner)
+            prv.Dispose()
         End If
 
     End Sub
@@ -735,10 +736,10 @@ Public Class Printer2
             e.Graphics.DrawString("仕　入　支　払　一　覧　表", New Font("ＭＳ ゴシック", 12), Brushes.Black, 326, 90)
         End If
 
-        e.Graphics.DrawString("2011/2/26", New Font("ＭＳ ゴシック", 9), Brushes.Black, 930, 92)
+        e.Graphics.DrawString(Now.ToString("yyyy/M/d"), New Font("ＭＳ ゴシック", 9), Brushes.Black, 930, 92)
         e.Graphics.DrawString(Config.GetOutSaleSlip4(), New Font("ＭＳ ゴシック", 11), Brushes.Black, 50, 115)
-        e.Graphics.DrawString(bill((page - 1)).terminalDay.ToString("M月d日") & "締", New Font("ＭＳ ゴシック", 10), Brushes.Black, 500, 115)
-        e.Graphics.DrawString(bill((page - 1)).printDay.ToString("yyyy年M月d日"), New Font("ＭＳ ゴシック", 10), Brushes.Black, 650, 115)
+        e.Graphics.DrawString(bill(((page - 1) * 25)).terminalDay.ToString("M月d日") & "締", New Font("ＭＳ ゴシック", 10), Brushes.Black, 500, 115)
+        e.Graphics.DrawString(bill(((page - 1) * 25)).printDay.ToString("yyyy年M月d日"), New Font("ＭＳ ゴシック", 10), Brushes.Black, 650, 115)
 
         If bill(((page - 1) * 25)).codeType = 1 Then
             e.Graphics.DrawString("  コード    　　　取引先名" & vbCrLf & _
