@@ -44,7 +44,7 @@ Alias "RtlMoveMemory" (ByRef Destination As JOB_INFO_1, ByRef Source As IntPtr, 
     <VBFixedString(64)> Public strJobInfo1Document As String
     <VBFixedString(64)> Public strJobInfo1UserNameBuffer As String
 
-    Public Declare Auto Function lstrcpy Lib "Kernel32.Lib" Alias "lstrcpyA" (<Out(), MarshalAs(UnmanagedType.LPStr)> ByVal lpString1 As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString2 As String) As Long
+    Public Declare Auto Function lstrcpy Lib "kernel32.dll" Alias "lstrcpyA" (<Out(), MarshalAs(UnmanagedType.LPStr)> ByVal lpString1 As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString2 As String) As Long
 
     Public Const JOB_STATUS_PAUSED As Long = &H1
     Public Const JOB_STATUS_ERROR As Long = &H2
@@ -228,10 +228,13 @@ Alias "RtlMoveMemory" (ByRef Destination As JOB_INFO_1, ByRef Source As IntPtr, 
                                 ' Data_to_Deserial takes a 1-based record number, hence nx + 1.
                                 JobInfo2(nx) = Data_to_Deserial(GetJobBuf, GetType(JOB_INFO_2), nx + 1)
                                 IDJub = JobInfo2(JobNo).PrinterJobId
-                                rCode = SetJob2(pHandle, IDJub, NumJub, JobInfo2(JobNo), JOB_CONTROL_CANCEL)
+                                ' Level 0 sends only the command, so the record's pointers are not read.
+                                If Not SetJob2(pHandle, IDJub, 0, JobInfo2(JobNo), JOB_CONTROL_CANCEL) Then Throw New Win32Exception(Marshal.GetLastWin32Error())
                             Next
                         Catch ex As Exception
                             Debug.Print(ex.ToString)
+                            ClosePrinter(pHandle)
+                            Throw
                         End Try
                     End If
                 Else
@@ -247,8 +250,9 @@ Alias "RtlMoveMemory" (ByRef Destination As JOB_INFO_1, ByRef Source As IntPtr, 
     End Sub
     Public Shared Function Pointer_to_String(ByVal Add As Long) As String
         Dim X As Long
-        Dim DummyChar As String = New String(vbNullChar, 512)
-        X = lstrcpy(DummyChar, Add.ToString())
+        Dim Source As String = Marshal.PtrToStringAnsi(New IntPtr(Add))
+        Dim DummyChar As String = New String(vbNullChar, Math.Max(512, Len(Source) + 1))
+        X = lstrcpy(DummyChar, Source)
         If InStr(1, DummyChar, vbNullChar) = 0 Then
             Pointer_to_String = ""
         Else
