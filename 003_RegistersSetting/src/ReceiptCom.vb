@@ -284,7 +284,7 @@ Public Class ReceiptCom
                 ' (dd/MM/yyyy HH:mm:ss), so the result does not depend on the terminal's culture.
                 ' The run starts from 0 to 300 seconds after that time: for 03:00:00, a pass at
                 ' 03:04:59 starts it and one at 03:05:01 does not.
-                Dim span As TimeSpan = Now.Subtract(Date.ParseExact(Date.Today.ToString("dd/MM/yyyy ") & time.TimeOfDay.ToString, "G", New System.Globalization.CultureInfo("fr-FR", False)))
+                Dim span As TimeSpan = Now.Subtract(Date.ParseExact(Date.Today.ToString("dd/MM/yyyy ", New System.Globalization.CultureInfo("fr-FR", False)) & time.TimeOfDay.ToString, "G", New System.Globalization.CultureInfo("fr-FR", False)))
                 totalSecond = span.TotalSeconds
                 If totalSecond >= 0 AndAlso totalSecond <= 300 Then
                     ' 実行中表示
