@@ -432,6 +432,10 @@ Partial Public Class Register
 
                     ' In incremental mode the row at FilledRow is cleared before the new item is
                     ' written, and the subtotal discount row is written again at 470.
+                    subtotalDiscountNonTaxSum = 0
+                    subtotalDiscountOutTaxSum = 0
+                    subtotalDiscountInTaxSum = 0
+
                     If subtotalDiscount.goodsCode <> 0 Then
                         RegisterGoodsTable1.ClearRowText(RegisterGoodsTable1.FilledRow)
                     End If
