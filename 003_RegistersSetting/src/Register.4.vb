@@ -55,9 +55,9 @@ Partial Public Class Register
                 amount = MyString.PadLeft("@" & goods.goodsPrice.ToString("#,0") & "円" & opt, 20)
             ElseIf goodsType = 2 Then 'まとめ引き
                 If isTrial = True Then
-                    subtotal = "ﾏﾄﾒﾋﾞｷ" & MyString.PadLeft(goods.goodsAmount.ToString("#,0"), 13) & "ｺﾞｳｹｲ" & MyString.PadLeft("".PadRight(cashTotal.ToString("#,0").Length, "*"c), 15)
+                    subtotal = "ﾏﾄﾒﾋﾞｷ" & MyString.PadLeft(goods.goodsAmount.ToString("#,0"), 14) & "ｺﾞｳｹｲ" & MyString.PadLeft("".PadRight(cashTotal.ToString("#,0").Length, "*"c), 15)
                 Else
-                    subtotal = "ﾏﾄﾒﾋﾞｷ" & MyString.PadLeft(goods.goodsAmount.ToString("#,0"), 13) & "ｺﾞｳｹｲ" & MyString.PadLeft(cashTotal.ToString("#,0"), 15)
+                    subtotal = "ﾏﾄﾒﾋﾞｷ" & MyString.PadLeft(goods.goodsAmount.ToString("#,0"), 14) & "ｺﾞｳｹｲ" & MyString.PadLeft(cashTotal.ToString("#,0"), 15)
                 End If
                 name = "まとめ引き"
                 price = MyString.PadLeft(goods.goodsAmount.ToString("#,0") & "円", 20)
