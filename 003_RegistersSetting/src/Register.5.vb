@@ -85,11 +85,11 @@ Partial Public Class Register
                         ' Here the line still carries the mail price but the email does not
                         ' qualify. The price is chosen again from the remaining tiers, with pro
                         ' included only when the customer is pro.
-                        If goods.goodsPriceProMember < goods.goodsPriceMember _
+                        If (goods.goodsPriceMember = 0 OrElse goods.goodsPriceProMember <= goods.goodsPriceMember) _
                             AndAlso goods.goodsPriceProMember < goods.goodsPriceNonMember Then
                             goods.goodsPrice = goods.goodsPriceProMember
                             goods.nonPoint = goods.pointProMember
-                        ElseIf goods.goodsPriceMember < goods.goodsPriceProMember _
+                        ElseIf goods.goodsPriceMember <> 0 AndAlso goods.goodsPriceMember < goods.goodsPriceProMember _
                             AndAlso goods.goodsPriceMember < goods.goodsPriceNonMember Then
                             goods.goodsPrice = goods.goodsPriceMember
                             goods.nonPoint = goods.pointMember
