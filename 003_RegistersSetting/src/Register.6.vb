@@ -114,7 +114,7 @@ Partial Public Class Register
 					DisplayOrder(goodsInfo, 1, True, False)
 				End If
 
-				If rowNo >= 0 AndAlso rowNo < tableItem.Length Then
+				If rowNo >= 0 AndAlso tableItem IsNot Nothing AndAlso rowNo < tableItem.Length Then
 
 					If tableItem(rowNo).type = 1 Then
 						goodsInfo = goodsItem(tableItem(rowNo).index)
@@ -291,6 +291,7 @@ Partial Public Class Register
 					If tableItem(rowNo).type = 1 Then
 						Dim goodsInfo As goodsItemStructure
 						goodsInfo = goodsItem(tableItem(rowNo).index)
+						Dim goodsIndex As Integer = tableItem(rowNo).index
 
 						' An item with no discount yet opens the form in percent mode.
 						If goodsInfo.discountAmount = 0 Then
@@ -328,9 +329,9 @@ Partial Public Class Register
 									DisplayOrder(blankItem, 1, True, False)
 								End If
 
-								If .ShowForm(goodsInfo, goodsInfo.discountType, touchKey) = 0 Then
+								If goodsItem IsNot Nothing AndAlso goodsIndex < goodsItem.Length AndAlso .ShowForm(goodsInfo, goodsInfo.discountType, touchKey) = 0 Then
 
-									goodsItem(tableItem(rowNo).index) = goodsInfo
+									goodsItem(goodsIndex) = goodsInfo
 									Dim mmtFlag As Integer
 									mmtFlag = 1
 									CalcMmt(goodsInfo, goodsInfo, mmtFlag, False)
@@ -470,16 +471,31 @@ Partial Public Class Register
 							creditItem(selectedIndex).goodsName = DB.CREDIT_NAME2
 
 						End If
-						creditItem(selectedIndex).goodsAmount = -paymentAmount
-
-
-						If tableItem Is Nothing Then
-							ReDim tableItem(0)
-						Else
-							ReDim Preserve tableItem(tableItem.Length)
+						Dim creditRowFound As Boolean = False
+						If tableItem IsNot Nothing Then
+							Dim creditRow As Integer
+							For creditRow = 0 To tableItem.Length - 1
+								If tableItem(creditRow).type = 5 AndAlso tableItem(creditRow).index = selectedIndex Then
+									creditRowFound = True
+								End If
+							Next
 						End If
-						tableItem(tableItem.Length - 1).type = 5
-						tableItem(tableItem.Length - 1).index = selectedIndex
+						If creditRowFound Then
+							creditItem(selectedIndex).goodsAmount -= paymentAmount
+						Else
+							creditItem(selectedIndex).goodsAmount = -paymentAmount
+						End If
+
+
+						If Not creditRowFound Then
+							If tableItem Is Nothing Then
+								ReDim tableItem(0)
+							Else
+								ReDim Preserve tableItem(tableItem.Length)
+							End If
+							tableItem(tableItem.Length - 1).type = 5
+							tableItem(tableItem.Length - 1).index = selectedIndex
+						End If
 						DisplayOrder(creditItem(selectedIndex), 5, True, False)
 
 					ElseIf (selectedIndex = 3 AndAlso giftCardQuantity <> 0) OrElse selectedIndex = 4 Then
