@@ -115,6 +115,9 @@ Partial Public Class Register
 
             receiptSlipInfo = New String() {ifOpeMode.ToString(), "0", "0", User.GetCurrentUserNameForReceipt() & "（" & User.GetCurrentUserId() & "）", (sumTotal * moneySign).ToString, (sumTotal * moneySign).ToString, "0", "0", "0", "0", "0", "0", "0"}
 
+            ' With nothing rung up there is no slip to record.
+            If goodsItem Is Nothing Then Exit Sub
+
             Dim j As Integer
             receiptGoodsInfo = Nothing
             For j = 0 To goodsItem.Length - 1
@@ -289,8 +292,8 @@ Partial Public Class Register
             ' Mode 1 records every amount with its sign reversed.
             moneySign = IIf(opeModeFlag = 1, -1, 1)
 
-            ' This negates the field itself. In mode 1 every pass through here flips its sign
-            ' again, including a pass that later exits early on errFlag or a failed slip write.
+            ' This negates the field itself. A pass that later exits early on errFlag or a
+            ' failed slip write restores its sign before leaving.
             point = point * moneySign
 
 
@@ -430,6 +433,7 @@ Partial Public Class Register
             ' The tender is cleared, so the cashier must enter the payment again.
             If errFlag Then
                 totalModeFlag = 1
+                point = point * moneySign
                 SetLabel(ReceiptMoneyLabel, "")
                 SetMyLabelText(subTotalLabel5, ReceiptMoneyLabel.Text)
                 SetLabel(ChangeLabel, "")
@@ -450,7 +454,7 @@ Partial Public Class Register
             End If
 
             ' The drawer opens before the slip is written. If the write below fails, check exits
-            ' with totalModeFlag still 2, so the next call only reaches errCheck.
+            ' with totalModeFlag 1, so the sale can be totaled again.
             If stopCheck = False AndAlso opeModeFlag <> OpeModeType.Moving Then
 
 
@@ -464,6 +468,8 @@ Partial Public Class Register
             SetLabel(RegTimeLabel, Now.ToString("HH") + vbCrLf + Now.ToString("mm") + vbCrLf + Now.ToString("ss"))
 
             If DB.PutReceiptSlip(trainingMode, Config.GetStoreNo, Config.GetTerminalNo, receiptSlipCode, receiptDate, receiptSlipInfo, goodsInfo, treatmentGiftInfo, stopCheck) <> 0 Then
+                totalModeFlag = 1
+                point = point * moneySign
                 Exit Sub
             End If
             ' Points are added only after the slip is stored, and never in training mode or on a
