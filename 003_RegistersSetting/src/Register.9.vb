@@ -423,8 +423,8 @@ Partial Public Class Register
 
     '小計割引処理
     Private Sub SubTotal5perOff()
-        ' actionType 1 stores the value under DB.SUBTOTAL_DISCOUNT_CODE with the name 小計値引.
-        SetOff(1, 5)
+        ' actionType 2 stores the value under DB.SUBTOTAL_DISCOUNT_PERCENT_CODE with the name 小計割引5%.
+        SetOff(2, 5)
     End Sub
 
     '値引き処理のため追加
