@@ -156,6 +156,8 @@ Partial Public Class Register
 
         Dim dbret As Integer = RegisterString.WriteReceiptDetail(trainingMode, -1, -1, receiptSlipCode, type, memberCode, memberName, memberEmail, memberPro, memberPoint, memberDisenabled, memberLastBuyDay, memberLastTotal, memberLastRegi, memberPhone, msg1, msg, pontaError, errLines, Config.GetBuyPointNonMemberFlag, False)
         If dbret <> 0 Then
+            MsgBoxForm.ShowBox(Me.f, "レシートプリンタエラー", "レシートデータの作成に失敗しました", "了解", 1, 0)
+            Return
         End If
 
 
@@ -232,6 +234,8 @@ Partial Public Class Register
         ' their item lines use sign -1.
         Dim reslt As Integer = RegisterString.WriteReceiptDetailItem(item, Me.sumTotal * CInt(IIf(Me.opeModeFlag = 1 OrElse Me.opeModeFlag = 3 OrElse Me.opeModeFlag = 4, -1, 1)), (Me.goodsTotalInTax + Me.goodsTotalOutTax + Me.bottleReturnTotalInTax + Me.bottleReturnTotalOutTax) * CInt(IIf(Me.opeModeFlag = 1 OrElse Me.opeModeFlag = 3 OrElse Me.opeModeFlag = 4, -1, 1)), regiMsg2)
         If reslt <> 0 Then
+            MsgBoxForm.ShowBox(Me.f, "レシートプリンタエラー", "レシートデータの作成に失敗しました", "了解", 1, 0)
+            Return
         End If
 
         '中止の場合はこれを追加後挿入
