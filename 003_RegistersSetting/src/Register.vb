@@ -198,6 +198,7 @@ Partial Public Class Register
     Private CaseLabel As MyLabel1 = Nothing
     Private NonReceiptLabel As Label = Nothing
     Private InputTextBox As TextBox = Nothing
+    Private inputTextBoxRetry As Boolean = False
     Private TouchCallLabel As ButtonLabel = Nothing
     Private ButtonLabelGiftPresent As ButtonLabel = Nothing
     Private subTotalPanel As Panel = Nothing
@@ -428,7 +429,14 @@ Partial Public Class Register
         Catch ex As Exception
 
             '例外発生時は再試行'
-            SetInputTextBox(text)
+            If Not inputTextBoxRetry Then
+                inputTextBoxRetry = True
+                Try
+                    SetInputTextBox(text)
+                Finally
+                    inputTextBoxRetry = False
+                End Try
+            End If
 
         End Try
 
