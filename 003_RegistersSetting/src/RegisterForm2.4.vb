@@ -18,11 +18,12 @@ End Class
 
 Public Class RegisterSound
     ''' <summary>
-    ''' The worker threads take no arguments; they read these shared fields when they run, and each
-    ''' call overwrites them.
+    ''' The worker threads take no arguments; each thread sets these shared fields under soundLock
+    ''' just before it reads them.
     ''' </summary>
     Private Shared filePathPi As String = Nothing
     Private Shared keyChar As String = Nothing
+    Private Shared ReadOnly soundLock As New Object()
 
     ''' <summary>
     ''' テンキー音声
@@ -35,10 +36,14 @@ Public Class RegisterSound
         ' not that a sound played.
         Dim ret As Integer = -1
 
-        filePathPi = filePath
-        keyChar = eKeyCahr
         Try
-            Dim th As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf StartThread1))
+            Dim th As New System.Threading.Thread(Sub()
+                                                      SyncLock soundLock
+                                                          filePathPi = filePath
+                                                          keyChar = eKeyCahr
+                                                          StartThread1()
+                                                      End SyncLock
+                                                  End Sub)
 
             th.Name = "RegisterSound1"
             ' A background thread does not keep the application alive at exit.
@@ -58,9 +63,13 @@ Public Class RegisterSound
     Public Shared Function StartPi(ByVal filePath As String) As Integer
         Dim ret As Integer = -1
 
-        filePathPi = filePath
         Try
-            Dim th As New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf StartThread2))
+            Dim th As New System.Threading.Thread(Sub()
+                                                      SyncLock soundLock
+                                                          filePathPi = filePath
+                                                          StartThread2()
+                                                      End SyncLock
+                                                  End Sub)
 
             th.Name = "RegisterSound2"
             th.IsBackground = True
