@@ -664,6 +664,7 @@ Public Class RegisterGoodsRow4
     Private Sub Controls_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         'マウスムーブイベントを発生させ、そのメソッドを呼び出す
         '(フィルタリングしない代わりに何もしない場合のみOnMouseMoveをオーバーライド)
-        Me.OnMouseMove(e)
+        Dim child As Control = DirectCast(sender, Control)
+        Me.OnMouseMove(New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, e.X + child.Left, e.Y + child.Top, e.Delta))
     End Sub
 End Class
