@@ -141,7 +141,7 @@ Public Class RegisterGoodsTable
                 If value < 0 Then Exit Property
                 If value > _filledRow - 1 Then Exit Property
                 ' Row 0 has no control, so only a real row is unhighlighted.
-                If _selectedRow > 0 Then SetSelectedRow(_selectedRow, False)
+                If _selectedRow > 0 Then _registerGoodsRow(_selectedRow - 1).SelectRow = False
                 _selectedRow = value
                 If _selectedRow >= 0 Then SetSelectedRow(_selectedRow, True)
                 RaiseEvent SelectedRowChanged(Me, New System.EventArgs())
@@ -238,6 +238,7 @@ Public Class RegisterGoodsTable
                 _registerGoodsRow(i - 1).GoodsQuantity = 0
                 _registerGoodsRow(i - 1).Amount = 0
                 _registerGoodsRow(i - 1).Tax = RegisterGoodsRow.TaxType.none
+                _registerGoodsRow(i - 1).VisibleContent = False
             Next
             _filledRow = 1
 
@@ -546,11 +547,11 @@ Public Class RegisterGoodsTable
         If _scrollFlag Then
             Dim selectPosition As Integer
             Dim maxPosition As Integer
-            Dim scrollHeight As Integer
+            Dim scrollHeight As Double
             Dim scrollfig As Integer
             Dim mvcnt As Integer
             maxPosition = RowLength - VisibleRow + 1
-            scrollHeight = CInt(Int(VScrollBarBaseLabel.Height / (RowLength - 1)))
+            scrollHeight = VScrollBarBaseLabel.Height / (RowLength - 1)
             ' Percent of the way into the current step, e.g. a 200-pixel track and RowLength 9
             ' give 25-pixel steps, and a drag of 30 pixels gives 20.
             scrollfig = System.Math.Abs(CInt(((e.Y - _scrollBaseY) Mod scrollHeight) / scrollHeight * 100))
