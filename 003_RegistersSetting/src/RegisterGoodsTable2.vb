@@ -225,7 +225,7 @@ Public Class RegisterGoodsTable2
             End If
 
             If _selectedRow > 0 Then
-                Call SetSelectedRow(_selectedRow, False)
+                _registerGoodsRow(_selectedRow - 1).SelectRow = False
             End If
 
             _selectedRow = value
@@ -337,9 +337,9 @@ Public Class RegisterGoodsTable2
         Dim ret As Integer = 0
 
         ' number is 1-based and must be at least 1, or the array index goes negative and throws.
-        ' Numbers up to _filledRow are written, including the next free row. Larger numbers are
-        ' ignored.
-        If number <= _filledRow Then
+        ' Numbers up to _filledRow are written, including the next free row while the array holds
+        ' it. Larger numbers are ignored.
+        If number <= _filledRow AndAlso number <= _registerGoodsRow.Length Then
             _registerGoodsRow(number - 1).Attribute = attribute
             _registerGoodsRow(number - 1).GoodsName = goodsName
             _registerGoodsRow(number - 1).Capacity = capacity
@@ -368,11 +368,15 @@ Public Class RegisterGoodsTable2
         ' included.
         If _filledRow > 1 Then
 
-            ' SetRow calls SetScroll only when the row count changes, so the panel is also moved
-            ' to the top by hand. Rows stay allocated and only their contents are blanked.
+            SelectedRow = 0
+
+            ' SetRow calls SetScroll only when the row count changes, so SetScroll is also called
+            ' here to move the panel and thumb to the top. Rows stay allocated and only their
+            ' contents are blanked.
             _currentPosition = 0
             Call SetRow()
             TableBasePanel.Top = 0
+            Call SetScroll()
 
             For i = 1 To _filledRow - 1
                 ' Number 0 marks the row as unused, so clicking it clears the selection.
@@ -421,8 +425,8 @@ Public Class RegisterGoodsTable2
 
     Public Function GetProfit(ByVal number As Integer) As Double
         Dim profit As Double = 0
-        ' number must be at least 1. Anything above _filledRow returns 0.
-        If number <= _filledRow Then
+        ' number must be at least 1. Anything above _filledRow or past the last row returns 0.
+        If number <= _filledRow AndAlso number <= _registerGoodsRow.Length Then
             profit = _registerGoodsRow(number - 1).Profit
         End If
         Return profit
@@ -793,7 +797,7 @@ Public Class RegisterGoodsTable2
         If _scrollFlag Then
 
             Dim currentPosiotionMax As Integer = RowLength - VisibleRow + 1
-            Dim NumArea As Integer = CInt(Int(VScrollBarBaseLabel.Height / (RowLength - 1)))
+            Dim NumArea As Integer = Math.Max(1, CInt(Int(VScrollBarBaseLabel.Height / (RowLength - 1))))
             ' Percentage of a partial step left over after whole steps. For example, a 355 px
             ' track with RowLength 10 gives NumArea = Int(355 / 9) = 39. A 50 px drag leaves 11
             ' px, so MoveNum is 28 and the view moves Fix(50 / 39) = 1 row. Integer Mod by zero
@@ -836,8 +840,8 @@ Public Class RegisterGoodsTable2
                 Label1.Top = VScrollBarValueLabel.Top
                 Label1.Height = VScrollBarValueLabel.Height
 
-                Label2.Left = VScrollBarValueLabel.Left
-                Label2.Top = VScrollBarValueLabel.Top - 1
+                Label2.Left = VScrollBarValueLabel.Left - 1
+                Label2.Top = VScrollBarValueLabel.Top
                 Label2.Width = VScrollBarValueLabel.Width
 
                 Label3.Left = VScrollBarValueLabel.Left + 1
