@@ -125,7 +125,7 @@ Public Class RegisterGoodsTable3
             If Value < 0 Then Return
             If Value > _filledRow - 1 Then Return
             ' Only data rows are deselected, since the title has no entry in _registerGoodsRow.
-            If _selectedRow > 0 Then Me.SetSelectedRow(_selectedRow, False)
+            If _selectedRow > 0 Then _registerGoodsRow(_selectedRow - 1).SelectRow = False
             _selectedRow = Value
             If _selectedRow >= 0 Then Me.SetSelectedRow(_selectedRow, True)
             RaiseEvent SelectedRowChanged(Me, New EventArgs())
@@ -387,12 +387,12 @@ Public Class RegisterGoodsTable3
     End Function
     ''' <summary>
     ''' number is a 1-based data row number. Values up to _filledRow are accepted, so the row just
-    ''' after the filled ones can be written, which the appending overload relies on. Larger numbers
-    ''' are ignored.
+    ''' after the filled ones can be written, which the appending overload relies on. Larger numbers,
+    ''' and a number with no row yet, are ignored.
     ''' </summary>
     Public Function WriteRowText(ByVal number As Integer, ByVal goodsName As String, ByVal capacity As Double, ByVal caseAmount As Integer, ByVal tax As RegisterGoodsRow3.TaxType, ByVal goodsPrice As Double, ByVal profit As Double, ByVal profitRate As Double, ByVal caseGoodsPrice As Double, ByVal caseProfit As Double, ByVal caseProfitRate As Double) As Integer
         Dim returnValue As Integer = 0
-        If number <= _filledRow Then
+        If number <= _filledRow AndAlso number <= _registerGoodsRow.Length Then
             Dim longRow As RegisterGoodsRow3 = Me._registerGoodsRow(number - 1)
             longRow.[GoodsName] = goodsName
             longRow.[Capacity] = capacity
@@ -416,9 +416,10 @@ Public Class RegisterGoodsTable3
         Dim returnValue As Integer = 0
         If _filledRow > 1 Then
             ' The next SetScroll clamps 0 to 1. SetRow only scrolls when the row count changed, so
-            ' the panel is moved to the top here directly.
+            ' SetScroll is called here directly and the panel is moved to the top.
             _currentPosition = 0
             Me.SetRow()
+            Me.SetScroll()
             Me.TableBasePanel.Top = 0
 
             Dim rowIdx As Integer
@@ -427,6 +428,7 @@ Public Class RegisterGoodsTable3
                 _registerGoodsRow(rowIdx - 1).[RowNumber] = 0
             Next rowIdx
             _filledRow = 1
+            Me.SelectedRow = 0
         End If
         Return returnValue
     End Function
@@ -509,8 +511,8 @@ Public Class RegisterGoodsTable3
         If _scrollFlag Then
             Dim maxPosition As Integer = Me.RowLength - Me.VisibleRow + 1
 
-            ' Pixels per position, e.g. Int(355 / 19) = 18.
-            Dim scrollOdd As Integer = CInt(Int(Me.VScrollBarBaseLabel.Height / (Me.RowLength - 1)))
+            ' Pixels per position, at least 1, e.g. Int(355 / 19) = 18.
+            Dim scrollOdd As Integer = Math.Max(1, CInt(Int(Me.VScrollBarBaseLabel.Height / (Me.RowLength - 1))))
             Dim addPosition As Integer
             ' This is how far the drag is into the current step, in percent. No move happens while
             ' the offset is within 10% of a whole step.
