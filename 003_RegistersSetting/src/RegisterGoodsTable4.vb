@@ -111,7 +111,7 @@ Public Class RegisterGoodsTable4
             If value > _filledRow - 1 Then Return
 
             ' The title row has no highlight, so there is nothing to clear for 0.
-            If _selectedRow > 0 Then SetSelectedRow(_selectedRow, False)
+            If _selectedRow > 0 Then _registerGoodsRow(_selectedRow - 1).SelectRow = False
             _selectedRow = value
             If _selectedRow >= 0 Then SetSelectedRow(_selectedRow, True)
             RaiseEvent SelectedRowChanged(Me, New System.EventArgs)
@@ -151,7 +151,7 @@ Public Class RegisterGoodsTable4
 
         ' Row numbers are 1-based. Only filled rows or the next empty one are written. A
         ' printNumber of 0 or less keeps the shown number.
-        If number <= Me._filledRow Then
+        If number <= Me._filledRow AndAlso number <= Me._registerGoodsRow.Length Then
             If printNumber > 0 AndAlso printNumber <> Me._registerGoodsRow(number - 1).RowNumber Then
                 Me._registerGoodsRow(number - 1).RowNumber = printNumber
             End If
@@ -182,11 +182,12 @@ Public Class RegisterGoodsTable4
         ' Rows are blanked and numbered 0 but not removed, so RowLength is unchanged; afterwards
         ' no row counts as filled.
         If Me._filledRow > 1 Then
-            Me._currentPosition = 0
+            Me.SelectedRow = 0
+            Me._currentPosition = 1
             SetRow()
-            ' SetRow only rescrolls when the row count changes, so the content is put back at the
+            ' SetRow only rescrolls when the row count changes, so the view is put back at the
             ' top directly.
-            Me.TableBasePanel.Top = 0
+            SetScroll()
             For I = 1 To Me._filledRow - 1
                 Me.WriteRowText(I, I, "", 0, 0, 0, 0, 0, 0, False, 0, 0, #12:00:00 AM#, 0)
                 Me._registerGoodsRow(I - 1).RowNumber = 0
@@ -473,7 +474,7 @@ Public Class RegisterGoodsTable4
             Dim move As Integer
             Dim b As Integer
             ' Pixels per scroll position, e.g. Int(349 / 11) = 31 for RowLength 12.
-            scrollSize = CInt(Int(VScrollBarBaseLabel.Height / (_rowLength - 1)))
+            scrollSize = Math.Max(1, CInt(Int(VScrollBarBaseLabel.Height / (_rowLength - 1))))
             ' b is how far the drag sits into the current step, as a percent of one step. The view
             ' moves only when that is 10 to 90 percent, so a drag resting near a step boundary
             ' moves nothing. With 31 px steps, a 40 px drag gives 9 of 31 px, 29 percent, and
