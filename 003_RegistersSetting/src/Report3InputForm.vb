@@ -1398,7 +1398,7 @@ Public Class Report3InputForm
 
                     If iTarget = 2 Then
                         ' 受払
-                        If (currentPos + drsGoods.Length - 1) Mod pageItemCount = 0 Then
+                        If (currentPos + drsGoods.Length) Mod pageItemCount = 0 Then
                             ReDim Preserve code5(currentPos + drsGoods.Length - 1)
                         Else
                             ReDim Preserve code5(currentPos + drsGoods.Length - 1 + (pageItemCount - 1) - (currentPos + drsGoods.Length - 1) Mod pageItemCount)
@@ -1417,10 +1417,9 @@ Public Class Report3InputForm
                     End If
 
                     ' Goods rows are read and the section totals recomputed from live stock and
-                    ' sales only when GetReport returns nonzero. Otherwise allAmount and
-                    ' allAmount1 keep whatever GetReport left in them, and in receipt mode the
-                    ' padded slots for this section stay empty.
-                    If DB.GetReport(Config.GetStoreNo, listSection(i0), dayFrom, dayTo, allAmount, allAmount1) <> 0 Then
+                    ' sales in receipt mode, or when GetReport returns nonzero. Otherwise
+                    ' allAmount and allAmount1 keep whatever GetReport left in them.
+                    If iTarget = 2 OrElse DB.GetReport(Config.GetStoreNo, listSection(i0), dayFrom, dayTo, allAmount, allAmount1) <> 0 Then
 
                         itemList.AddRange(drsGoods)
 
@@ -1610,7 +1609,7 @@ Public Class Report3InputForm
             title0(1) = dayFrom.ToString("yyyy/MM/dd") & "～" & dayTo.ToString("yyyy/MM/dd")
             title0(2) = Now.ToString("(yyyy/MM/dd HH:mm)")
 
-            If iTarget = 1 Then
+            If iTarget = 1 AndAlso code5.Length > 0 Then
 
                 ' The spare last slot reserved per section becomes the grand total line "計".
                 name5(name5.Length - 1) = "計"
