@@ -660,7 +660,7 @@ Public Class Report4InputForm
                     guestSections.Length = sectionID.Length Then
 
                     '部門出力
-                    length = CInt(Math.Ceiling(dtSectionData.Length / 3))
+                    length = If(dtSectionData Is Nothing, 0, CInt(Math.Ceiling(dtSectionData.Length / 3)))
 
                     For jj As Integer = 0 To length - 1
 
@@ -733,7 +733,7 @@ Public Class Report4InputForm
                 Else
 
                     '部門出力
-                    length = CInt(Math.Ceiling(dtSectionData.Length / 3))
+                    length = If(dtSectionData Is Nothing, 0, CInt(Math.Ceiling(dtSectionData.Length / 3)))
 
                     For jj As Integer = 0 To length - 1
 
