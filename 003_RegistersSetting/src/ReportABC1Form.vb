@@ -53,10 +53,10 @@ Partial Public Class ReportABC1Form
     Protected Overrides Sub Form_KeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
 
         Select Case e.KeyCode
-            ' The F12 key closes through Me.Close. The confirmation prompt is only in
-            ' F12Button_Click, which the close button reaches.
+            ' The F12 key closes through F12Button_Click, the same path the close button takes,
+            ' so it shows the confirmation prompt.
             Case Keys.F12
-                Me.Close()
+                F12Button_Click()
         End Select
 
     End Sub
@@ -97,7 +97,7 @@ Partial Public Class ReportABC1Form
     ''' </summary>
     Private Sub F4Closed(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Me.Cursor = Cursors.Hand
+        Me.Cursor = Cursors.Default
         ' Detach before anything else so that a later F4 press, which attaches the handler again,
         ' does not make this method run twice for one close.
         RemoveHandler Report5InputForm.ClosedForm, AddressOf F4Closed
