@@ -71,6 +71,7 @@ Public Class ReprintReceiptForm
                 .ButtonLabel1.LTextFontSize = 9
                 .ButtonLabel1.Size = New Size(19, 15)
                 .ButtonLabel1.Location = New Drawing.Point(524, 42)
+                .ButtonLabel2.LTextFontSize = 9
                 .ButtonLabel2.Size = New Size(19, 15)
                 .ButtonLabel2.Location = New Drawing.Point(524, 58)
                 .ClientSize = New Size(562, 335)
