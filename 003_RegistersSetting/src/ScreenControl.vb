@@ -33,7 +33,7 @@ Public Class ScreenControl
 	' 無操作時間の設定
 	Public Shared Sub SetNonTouchTime(Optional ByVal time As Long = 0)
 		' The default 0 restarts the count.
-		_nonTouchTime = time
+		Interlocked.Exchange(_nonTouchTime, time)
 	End Sub
 
 	' 無操作時間経過情報
@@ -52,7 +52,7 @@ Public Class ScreenControl
 				btn1Str = "max"
 			End If
 			' ロック画面表示
-			ScreenForm.ShowScreen(_owner, btn1Str, Config.GetUnlockPassword, ".\..\img\Screen.bmp")
+			ScreenForm.ShowScreen(_owner, btn1Str, Config.GetUnlockPassword, _imgPath)
 			If POSMenuForm.IsRegisterOpen Then
 				ScreenForm.SetActive(POSMenuForm)
 			Else
@@ -78,8 +78,7 @@ Public Class ScreenControl
 	Private Shared Sub SetScreen(ByVal passTime As Integer, ByVal timeToScreen As Long)
 		SyncLock _syncObject
 			If timeToScreen > 0 AndAlso ScreenForm.IsAlive = False Then
-				_nonTouchTime += passTime
-				If _nonTouchTime > timeToScreen Then
+				If Interlocked.Add(_nonTouchTime, passTime) > timeToScreen Then
 					Call ShowScreen()
 				End If
 			End If
