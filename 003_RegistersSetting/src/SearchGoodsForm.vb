@@ -174,10 +174,13 @@ Public NotInheritable Class SearchGoodsForm
             If (e.State And DrawItemState.Selected) <> DrawItemState.Selected Then
                 Select Case strW
                     Case 1
+                        br.Dispose()
                         br = New SolidBrush(ListBox1.ForeColor)
                     Case 5
+                        br.Dispose()
                         br = New SolidBrush(Color.Blue)
                     Case 8
+                        br.Dispose()
                         br = New SolidBrush(Color.Green)
                     Case Else
 
