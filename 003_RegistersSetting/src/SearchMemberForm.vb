@@ -72,9 +72,6 @@ Public Class SearchMemberForm
         ' before each show.
         SearchMemberForm.okFlag = 0
         SearchMemberForm.searchFlag = 0
-        ' This clears the caller's ByRef variable before it is copied, so the dialog always starts
-        ' with memberDisenabled False, even when it is cancelled.
-        memberDisenabled = False
 
         SearchMemberForm.trainingMode = trainingMode
         SearchMemberForm.ownerRegFlag = ownerRegFlag
@@ -548,7 +545,7 @@ Public Class SearchMemberForm
     ''' If these conditions are not met, the dialog stays open.
     ''' </summary>
     Private Sub OKButton()
-        If ownerRegFlag AndAlso memberCode > 0 AndAlso Not memberDisenabled Then
+        If ownerRegFlag AndAlso InputTextBox.Enabled AndAlso memberCode > 0 AndAlso Not memberDisenabled Then
             okFlag = 1
             Me.Close()
         End If
@@ -648,7 +645,7 @@ Public Class SearchMemberForm
 
     ''' <summary>
     ''' Re-runs a member-number search for the current memberCode, then restores the user's input
-    ''' and search mode. It returns 0 on every path.
+    ''' and search mode. It returns 1 when the re-fetch fails, otherwise 0.
     ''' </summary>
     Private Function RegetMemberInfo() As Integer
         Dim result As Integer = 0
@@ -680,6 +677,9 @@ Public Class SearchMemberForm
                 System.Threading.Thread.Sleep(500)
                 Application.DoEvents()
             Loop
+            If Label1.Text = "検索失敗" Then
+                result = 1
+            End If
             ' Selecting a radio button here can fire CheckedChanged. Setting searchFlag afterwards
             ' fixes the mode either way.
             If selectSearchFlg = 1 Then
@@ -794,8 +794,8 @@ Public Class SearchMemberForm
     ''' <param name="path">開くファイルのパス</param>
     Private Sub StartFile(ByVal path As String)
         ' Opens the file with its associated application and blocks the UI thread until that
-        ' process exits. Process.Start returns Nothing when no new process is started. The
-        ' exception that follows is caught, and the method returns without waiting.
+        ' process exits. Process.Start returns Nothing when no new process is started, and the
+        ' method then returns without waiting.
         Dim process As System.Diagnostics.Process = Nothing
         Try
             If path IsNot Nothing AndAlso path.Length > 0 AndAlso IO.File.Exists(path) Then
@@ -803,9 +803,12 @@ Public Class SearchMemberForm
                 process = System.Diagnostics.Process.Start(path)
 
                 'プロセスが終わるまで待つ
-                process.WaitForExit()
+                If process IsNot Nothing Then
+                    process.WaitForExit()
+                End If
             End If
         Catch ex As Exception
+            MsgBoxForm.ShowBox(Me, "会員カード印刷", ex.Message, "了解", 1, 0)
         Finally
             If process IsNot Nothing Then
                 'プロセスを閉じる
