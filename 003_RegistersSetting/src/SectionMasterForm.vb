@@ -55,6 +55,8 @@ Public Class SectionMasterForm
         '選択されているか調べ、色を決定する
         drawBrush = New SolidBrush(SystemColors.Control)
         txtBrush = New SolidBrush(SystemColors.ControlText)
+        drawBrush.Dispose()
+        txtBrush.Dispose()
 
         ' The selected tab is drawn blue with gold text. Other tabs use the system control
         ' colours.
@@ -77,6 +79,7 @@ Public Class SectionMasterForm
         stringFormat.LineAlignment = StringAlignment.Center
         e.Graphics.DrawString(tabPage1, e.Font, txtBrush, bounds, stringFormat)
         txtBrush.Dispose()
+        stringFormat.Dispose()
     End Sub
 
     Protected Overrides Sub LoadInit()
