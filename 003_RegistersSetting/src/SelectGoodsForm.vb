@@ -105,6 +105,8 @@ Public NotInheritable Class SelectGoodsForm
                     AndAlso goodsType = 1 Then
                 '計算済で、発生条件が同じ場合には再計算しない
                 '判定は商品売上から呼ばれた場合に限る
+                SelectGoodsForm.partnerCode = partnerCode
+                SelectGoodsForm.partnerCodeType = partnerCodeType
                 SelectGoodsForm.goodsType = goodsType
                 ' ChangeSize and AddListBox1Items branch on the shared goodsType, so it must be
                 ' set before either runs.
@@ -449,6 +451,7 @@ ShowList:
                 'まず色を変更
                 Select Case detailNo
                     Case 1
+                        brush.Dispose()
                         brush = New SolidBrush(ListBox1.ForeColor)
                     Case 2
                         'Goods
@@ -458,6 +461,7 @@ ShowList:
                         'CaseAmount
                     Case 5
                         '空瓶
+                        brush.Dispose()
                         brush = New SolidBrush(Color.Blue)
                     Case 6
                         'PriceLog1
@@ -465,9 +469,11 @@ ShowList:
                         'PriceLog2
                     Case 8
                         '金種
+                        brush.Dispose()
                         brush = New SolidBrush(Color.Brown)
                 End Select
             Else
+                brush.Dispose()
                 brush = New SolidBrush(e.ForeColor)
             End If
             'テキスト描画
@@ -575,7 +581,9 @@ ShowList:
             ' and 0, and clicking another header sets its own bit. For example, 1 becomes 0, and 0
             ' becomes 1.
             searchType = (Not searchType) And 1
-            Array.Sort(item1, New GoodsLogComparerGoodsCode(searchType))
+            If item1 IsNot Nothing Then
+                Array.Sort(item1, New GoodsLogComparerGoodsCode(searchType))
+            End If
             Config.SetSearchType(searchType)
             AddListBox1Items()
             ListBox1.Select()
@@ -601,7 +609,9 @@ ShowList:
         If ListBox1.Items IsNot Nothing AndAlso ListBox1.Items.Count > 0 Then
             ListBox1.Items.Clear()
             searchType = (Not searchType) And 4
-            Array.Sort(item1, New GoodsLogComparerGoodsName(searchType))
+            If item1 IsNot Nothing Then
+                Array.Sort(item1, New GoodsLogComparerGoodsName(searchType))
+            End If
             Config.SetSearchType(searchType)
             AddListBox1Items()
             ListBox1.Select()
