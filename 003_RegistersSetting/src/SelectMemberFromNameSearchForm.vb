@@ -29,6 +29,9 @@ Public Class SelectMemberFromNameSearchForm
     ''' </summary>
     Private Shared editFlag As Integer = 0
 
+    ''' <summary>Name text read on the UI thread for the running search.</summary>
+    Private searchNameText As String = ""
+
     ''' <summary>会員名で検索し、選択された会員の情報を返します</summary>
     Public Shared Function ShowForm( _
                          ByVal owner As System.Windows.Forms.Form, _
@@ -243,6 +246,8 @@ Public Class SelectMemberFromNameSearchForm
         ' Whitespace-only input starts no search and keeps the current list.
         If NameBox.Text.TrimStart().TrimEnd().Length > 0 Then
             ListBox1.Items.Clear()
+            ' SearchOK and SearchNG enable the box again, so only one search runs at a time.
+            NameBox.Enabled = False
             SearchStart()
         End If
     End Sub
@@ -264,6 +269,7 @@ Public Class SelectMemberFromNameSearchForm
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf SearchOn))
         Else
+            searchNameText = NameBox.Text.TrimStart().TrimEnd()
             Label2.Visible = True
             Label2.Text = "検索中"
         End If
@@ -319,7 +325,7 @@ Public Class SelectMemberFromNameSearchForm
     Private Sub Search()
 
         SearchOn()
-        Dim tmpStr As String = NameBox.Text.TrimStart().TrimEnd()
+        Dim tmpStr As String = searchNameText
 
         If tmpStr.Length > 0 Then
             '検索文字列
