@@ -141,6 +141,8 @@ Public NotInheritable Class SelectPartnerForm
                     ' the code alone. Code 123 gives "       123", which parses to 123.
                     temp = _instance.ListBox1.SelectedItem.ToString.Substring(0, 10)
                     Integer.TryParse(temp, partnerCode)
+                    Dim k As Integer = If(listIndex Is Nothing, -1, Array.IndexOf(listIndex, CDbl(partnerCode)))
+                    If k >= 0 Then selectedIndex = k
                 End If
             End If
             ' A zero code counts as no selection and returns 1 even after OK. If no row was read,
@@ -183,10 +185,11 @@ Public NotInheritable Class SelectPartnerForm
             ' 有効なList項目の先頭文字列と比較
             If Integer.TryParse(listKey, intKey) AndAlso intKey > 0 AndAlso Not listIndex Is Nothing AndAlso listIndex.Length > 0 Then
                 Dim i As Integer
-                For i = 0 To listIndex.Length - 1
+                Dim code As Double
+                For i = 0 To ListBox1.Items.Count - 1
                     ' The whole typed number must equal a code. A code of 12 is not found by
                     ' typing 1.
-                    If listIndex(i) = intKey Then
+                    If Double.TryParse(ListBox1.Items(i).ToString.Substring(0, 10), code) AndAlso code = intKey Then
                         ListBox1.SelectedIndex = i
                         Exit For
                     End If
@@ -432,9 +435,9 @@ Public NotInheritable Class SelectPartnerForm
                         End If
 
                         If partnerCodeType = 1 Then
-                            ListBox1.Items.Add(tmp(cnt)("CustomerCode").ToString.PadLeft(10) & " | " & PadRight(tmp(cnt)("Name").ToString, 20))
+                            ListBox1.Items.Add(tmp(cnt)("CustomerCode").ToString.PadLeft(10) & " | " & PadRight(tmp(cnt)("Name").ToString, 40) & payday)
                         Else
-                            ListBox1.Items.Add(tmp(cnt)("SupplierCode").ToString.PadLeft(10) & " | " & PadRight(tmp(cnt)("Name").ToString, 20))
+                            ListBox1.Items.Add(tmp(cnt)("SupplierCode").ToString.PadLeft(10) & " | " & PadRight(tmp(cnt)("Name").ToString, 40) & payday)
                         End If
                     Next
                 End If
