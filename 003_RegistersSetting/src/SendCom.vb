@@ -172,6 +172,10 @@ Public Class SendCom
                             ' still runs. The method returns 0 only through that step.
                             result = 1
 
+                        Else
+
+                            result = 1
+
                         End If
 
                     End If
