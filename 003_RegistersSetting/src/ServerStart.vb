@@ -127,8 +127,8 @@ Public Class ServerStart
         Try
             listener.BeginAcceptTcpClient(AddressOf Me.AcceptCallback, listener)
         Catch ex As Exception
-            ' A failed re-arm is retried at once, with no delay or limit.
-            BeginAcceptListener()
+            ' A failed re-arm is logged and not retried; the listener is stopped or gone.
+            MyLog.WriteLog("受入:エラー", MyLog.LogType.ComUp)
         End Try
     End Sub
 
