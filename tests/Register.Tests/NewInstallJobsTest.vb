@@ -100,6 +100,12 @@ Public Class NewInstallJobsTest
         WaitFor(Function() tile.Text.Contains("[0000000001]"))
         Assert.Contains("男2女1", tile.Text)
         Assert.Equal(screen.Controls.Find("ColorLabel3", True)(0).BackColor, tile.BackColor)
+
+        ' its PUT_ORDER of a dish that is no goods of the master, then the register reads the order back
+        Assert.Equal(0, DB.PutOrderSlip({"3", customer, "2", "1", "0", "3", "clerk", "500", "", ""}, {New String() {"777", "お通し", "500", "1", "500"}}))
+        Dim order As String()() = Nothing
+        Assert.Equal(0, DB.GetOrder(CInt(customer), order))
+        Assert.Equal({"777", "0", "0"}, {order.Single()(0), order(0)(5), order(0)(6)})
         screen.Close()
     End Sub
 
