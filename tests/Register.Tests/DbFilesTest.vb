@@ -43,6 +43,21 @@ Public Class DbFilesTest
     End Sub
 
     <Fact>
+    Public Sub SetPartsSavedFromAPartsSetListKeepTheSetsOtherParts()
+        NewRunFolder()
+        Assert.Equal(0, DB.OpenGoodsMaster(".\..\data\db\goods.mdb"))
+        ' The set screen stores a set under store 0; the goods screen reads it under the register's store.
+        Assert.Equal(0, DB.PutGoodsSet(0, 9001, {1001, 1002}, {1, 2}))
+        ' A part's set list adds the set for a new part, and saves it again for a part already in it.
+        Assert.Equal(0, DB.PutGoodsSet2(0, 1003, {9001}, {3}, {1}))
+        Assert.Equal(0, DB.PutGoodsSet2(0, 1002, {9001}, {2}, {1}))
+        Dim parts As Double() = Nothing, amounts As Integer() = Nothing
+        Assert.Equal(0, DB.GetPartsGoodsBySetGoodsCode(1, 9001, parts, amounts))
+        Assert.Equal({1001.0, 1002.0, 1003.0}, parts)
+        Assert.Equal({1, 2, 3}, amounts)
+    End Sub
+
+    <Fact>
     Public Sub ReceiptSavedAndClosedMovesToTheReceiptFile()
         NewRunFolder()
         Assert.Equal(0, DB.reopenDB())
