@@ -76,6 +76,10 @@ Public Class SalesJobsTest
         answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox2", "1", "DigitTextBox2_PressEnter"))
         Press("4900000000017", Keys.Tab)
         Assert.Equal("4900000000017|800.0|3", Rows("goodsE.mdb", "select JANCode1,Price,SectionCode from EasyRegGoodsCodeMaster"))
+        ' Each further unknown code takes the next free code below the ones taken.
+        Assert.Equal(0, DB.PutEasyRegGoodsInfo(-1, "B", 500, 0, 4900000000024, 3, 2))
+        Assert.Equal(0, DB.PutEasyRegGoodsInfo(-1, "C", 600, 0, 4900000000031, 3, 2))
+        Assert.Equal("3", Rows("goodsE.mdb", "select count(distinct GoodsCode) from EasyRegGoodsCodeMaster"))
     End Sub
 
     <Fact>
