@@ -107,6 +107,21 @@ Public Class SalesJobsTest
     End Sub
 
     <Fact>
+    Public Sub TwoPaymentsByTheSameCardAreBothRecorded()
+        Open()
+        Press(Jan, Keys.Tab)
+        For Each amount In {"100", "50"}
+            answers.Steps.Enqueue(Sub(d)
+                              DirectCast(d.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+                              Enter(d, "DigitTextBox1", amount, "DigitTextBox1_PressEnter")
+                          End Sub)
+            Press("", Keys.F7)
+        Next
+        Press("150", Keys.F10)
+        Assert.Equal("300.0|150.0|150.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Accept,Credit1 from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
     Public Sub PriceCheckShowsTheGoodsAndItsPrice()
         Open()
         Dim shown As String = Nothing
