@@ -122,6 +122,18 @@ Public Class SalesJobsTest
     End Sub
 
     <Fact>
+    Public Sub SubtotalDiscountIsTakenOnceWhenMoreGoodsFollow()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("", Keys.F9)
+        answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "50", "DigitTextBox1_PressEnter"))
+        Press("", Keys.F6)
+        Press(Jan, Keys.Tab)
+        Press("550", Keys.F10)
+        Assert.Equal("550.0|0.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
     Public Sub PriceCheckShowsTheGoodsAndItsPrice()
         Open()
         Dim shown As String = Nothing
