@@ -93,6 +93,20 @@ Public Class ReportJobsTest
     End Sub
 
     <Fact>
+    Public Sub MonthlyReportCsvIsWrittenWithoutAnySection()
+        Sqlite(Path.Combine(run, "data", "db", "master.mdb"), "delete from SectionMaster;")
+        Assert.Equal(0, DB.reopenDB())
+        Dim report As New Report4InputForm()
+        report.ShowForm(form)
+        DirectCast(report.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
+        answers.SecondButton.Add("csv出力しますか")
+        Invoke(report, "F9Button_Click")
+        report.Dispose()
+        Dim csv As String = Directory.GetFiles(run, "*月報.csv", SearchOption.AllDirectories).Single()
+        Assert.Contains(Today.ToString("yyyy/M/d") & ",", File.ReadAllText(csv, Encoding.GetEncoding("shift_jis")))
+    End Sub
+
+    <Fact>
     Public Sub ElectronicJournalOfTodayPrintsTheSettledReceipt()
         Settle()
         Upload("receipt.mdb", "receiptSumChecked.mdb")
