@@ -48,4 +48,18 @@ Public Class MasterReportJobsTest
         again.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub LiquorReportOfASectionWithoutGoodsSaysThereAreNone()
+        Dim liquor As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetLiquorSectionInfoNewDR(liquor))
+        liquor("SectionCode") = 3
+        liquor("SectionName") = "ビール"
+        DB.PutLiquorSectionInfo({liquor})
+        Dim report As New Report3InputForm()
+        report.ShowForm(Nothing)
+        Invoke(report, "F10Button_Click")
+        report.Dispose()
+        Assert.Contains("条件の商品がありません", answers.Prompts)
+    End Sub
+
 End Class
