@@ -62,4 +62,31 @@ Partial Public Class MasterReportJobsTest
         form.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub PriceDeletedFromACustomersGoodsListIsThatCustomers()
+        ' Customers 1 and 2 hold a price for goods 1; customer 2's bottle list is opened in between.
+        AddBeerSection()
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "BEER", "", 1234, 12000, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Sqlite(Path.Combine(run, "data", "db", "customer.mdb"), "insert into CustomerPriceMaster (StoreCode, CustomerCode, GoodsCode, Price) values (1, 1, 1, 1200), (1, 2, 1, 1100);")
+        Assert.Equal(0, DB.reopenDB())
+        Dim owner As New CustomerPriceMasterForm()
+        answers.SecondButton.Add("削除しますか")
+        answers.Steps.Enqueue(Sub(f) f.Close())
+        answers.Steps.Enqueue(Sub(f) f.Close())
+        answers.Steps.Enqueue(Sub(f) f.BeginInvoke(Sub()
+                                                        DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox).SelectedIndex = 0
+                                                        Invoke(f, "F8Button_Click")
+                                                        f.Close()
+                                                    End Sub))
+        Dim goodsCode As Double, day As Date, tmpIn As Boolean
+        SelectGoodsForm.ShowForm(owner, 1, 1, 1, goodsCode, day, tmpIn, -1)
+        SelectGoodsForm.ShowForm(owner, 2, 1, 5, goodsCode, day, tmpIn, -2)
+        SelectGoodsForm.ShowForm(owner, 1, 1, 1, goodsCode, day, tmpIn, -1)
+        Dim prices As Data.DataRow() = Nothing, goods As Data.DataRow() = Nothing
+        Assert.NotEqual(0, DB.GetCustomerPriceList(Nothing, 1, 1, 0, False, prices, goods))
+        Assert.Equal(0, DB.GetCustomerPriceList(Nothing, 1, 2, 0, False, prices, goods))
+        owner.Dispose()
+    End Sub
+
 End Class
