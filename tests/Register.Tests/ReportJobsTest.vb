@@ -79,6 +79,18 @@ Public Class ReportJobsTest
     End Sub
 
     <Fact>
+    Public Sub SettleKeyOfTheChosenDatePrintOnlyPrints()
+        Settle()
+        Dim before As Integer = Printed().Length
+        answers.Steps.Enqueue(Sub(d)
+                          Invoke(d, "F1Button_Click")
+                          Invoke(d, "F5Button_Click")
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(3), 3)
+        Assert.Contains("点検", Printed().Substring(before))
+    End Sub
+
+    <Fact>
     Public Sub MonthlyReportCsvHoldsTheDayOfTheSettledSale()
         Settle()
         Upload("receipt.mdb", "receiptSumChecked.mdb")
