@@ -133,8 +133,10 @@ Public Class MailSendTests
 
     <Fact>
     Sub M3_SelectedMembersComeFromSelectMdbAndUnknownCodesAreSkipped()
-        Sql("mailSend/select.mdb", "INSERT INTO MemberCode (MemberCode) VALUES (2), (99);")
         Open()
+        Click(main, "Button2", DialogResult.Yes)
+        Assert.Equal(0, List.Items.Count)
+        Sql("mailSend/select.mdb", "INSERT INTO MemberCode (MemberCode) VALUES (2), (99);")
         Click(main, "Button2", DialogResult.Yes)
         Assert.Equal(1, List.Items.Count)
         Assert.StartsWith("  |2|鈴木", CStr(List.Items(0)))
@@ -166,6 +168,10 @@ Public Class MailSendTests
             Assert.Equal("1|お知らせ|本日特売です", Sql("mailSend/mailSend.mdb", "SELECT CAST(MailNumber AS INT), Subject, Body1 FROM MailSend;").Trim())
             Assert.Equal("1|1|山田|yamada@example.com|済|1" & vbLf & "1|2|鈴木|suzuki@example.com|済|2" & vbLf & "1|7||guest@example.com|済|3",
                          Sql("mailSend/mailSend.mdb", "SELECT CAST(MailNumber AS INT), CAST(MemberCode AS INT), MemberName, Email, CheckState, Idx FROM ToAddress ORDER BY Idx;").Trim())
+            ' A second send to the same rows replaces their one-character status.
+            Click(main, "Button5", DialogResult.Yes)
+            Pump(Function() Sql("mailSend/mailSend.mdb", "SELECT count(*) FROM ToAddress;").Trim() = "6")
+            Assert.All(List.Items.Cast(Of String), Sub(s) Assert.StartsWith("済|", s))
         Finally
             smtp.Stop()
         End Try
