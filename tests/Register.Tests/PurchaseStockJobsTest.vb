@@ -40,6 +40,31 @@ Public Class PurchaseStockJobsTest
     End Sub
 
     <Fact>
+    Public Sub PurchaseLineSelectedAgainKeepsItsTypedPrice()
+        ' the supplier's own cost of goods 1 is 200; the clerk types 180
+        Assert.Equal(0, DB.PutSupplierCost(1, 1, 1, 200, True, 0, False, 1))
+        Dim screen As New PartnerRegisterForm()
+        screen.ShowForm(2)
+        SetBox(screen, "PartnerCodeBox", "1")
+        Invoke(screen, "PartnerCodeBox_PressEnter")
+        DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+        SetBox(screen, "GoodsCodeBox", "1")
+        Invoke(screen, "InputBox_KeyPress", 3)
+        SetBox(screen, "QuantityBox", "10")
+        SetBox(screen, "PriceBox", "180")
+        Invoke(screen, "InputBox_KeyPress", 8)
+        ' row 1 selected again and committed as it is (Enter on the tax box), then the slip saved
+        CallByName(screen.Controls.Find("RegisterGoodsTable1", True)(0), "SelectedRow", CallType.Let, 1)
+        Invoke(screen, "InputBox_KeyPress", 8)
+        Invoke(screen, "F10Button_Click")
+        screen.Dispose()
+        Dim header As String() = Nothing
+        Dim items As String()() = Nothing
+        Assert.Equal(0, DB.GetSupplySlip(1, 1, 1, header, items))
+        Assert.Equal({"1800"}, items.Select(Function(i) i(6)))
+    End Sub
+
+    <Fact>
     Public Sub StockTakeTypedOnTheStockScreenIsStored()
         answers.SecondButton.AddRange({"日付はよろしいですか", "登録しますか"})
         Dim report As New Report2InputForm()
