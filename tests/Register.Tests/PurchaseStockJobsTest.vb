@@ -89,6 +89,27 @@ Public Class PurchaseStockJobsTest
     End Sub
 
     <Fact>
+    Public Sub StockTakeCountTypedAgainOnTheLastRowReplacesTheFirst()
+        answers.SecondButton.AddRange({"日付はよろしいですか", "登録しますか"})
+        Dim report As New Report2InputForm()
+        report.ShowForm(New Form())
+        DirectCast(report.Controls.Find("RadioButton4", True)(0), RadioButton).Checked = True
+        Invoke(report, "F9Button_Click")
+        Dim screen As InputStockMasterForm = Application.OpenForms.OfType(Of InputStockMasterForm)().Single()
+        ' goods 1 is the only row, so the last: the clerk corrects the count typed there
+        For Each count As String In {"8", "9"}
+            SetBox(screen, "StockBox", count)
+            Invoke(screen, "StockBox_PressEnter")
+        Next
+        Invoke(screen, "F10Button_Click")
+        screen.Dispose()
+        report.Dispose()
+        Dim row As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetStock(1, 1, row))
+        Assert.Equal(9.0, CDbl(row("InputStock")))
+    End Sub
+
+    <Fact>
     Public Sub PaymentListCloseCarriesThePurchasesOver()
         EnterPurchaseSlip()
         answers.SecondButton.AddRange({"締めますか", "締日"})
