@@ -62,4 +62,12 @@ Public Class MasterReportJobsTest
         Assert.Contains("条件の商品がありません", answers.Prompts)
     End Sub
 
+    <Fact>
+    Public Sub SetComponentCodeOfNoGoodsIsLeftWithoutAName()
+        Dim setForm As Form = DirectCast(GetType(GoodsSetForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        SetBox(setForm, "DigitTextBox2", "99")
+        Invoke(setForm, "DigitTextBox2_PressEnter")
+        Assert.Equal("", setForm.Controls.Find("TextBox2", True)(0).Text)
+    End Sub
+
 End Class
