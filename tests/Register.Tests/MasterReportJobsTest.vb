@@ -63,6 +63,18 @@ Public Class MasterReportJobsTest
     End Sub
 
     <Fact>
+    Public Sub GoodsMasterStartsNoSaveOnASpaceOnAGoodsTypeButton()
+        Dim screen As New GoodsMasterForm()
+        screen.ShowForm(New Form())
+        SetBox(screen, "DigitTextBox1", "5")
+        screen.Controls.Find("TextBox1", True)(0).Text = "sake"
+        answers.Prompts.Clear()
+        Invoke(screen, "RadioButton1_KeyPress", screen.Controls.Find("RadioButton2", True)(0), New KeyPressEventArgs(" "c))
+        Assert.Empty(answers.Prompts)
+        screen.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub SetComponentCodeOfNoGoodsIsLeftWithoutAName()
         Dim setForm As Form = DirectCast(GetType(GoodsSetForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
         SetBox(setForm, "DigitTextBox2", "99")
