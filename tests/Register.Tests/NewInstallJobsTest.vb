@@ -101,6 +101,11 @@ Public Class NewInstallJobsTest
         Assert.Contains("男2女1", tile.Text)
         Assert.Equal(screen.Controls.Find("ColorLabel3", True)(0).BackColor, tile.BackColor)
 
+        ' a slip of that party with no goods lines yet reaches the order list
+        Assert.Equal(0, DB.PutOrderSlip({"3", customer, "2", "1", "0", "3", "clerk", "0", "", ""}, Nothing))
+        Dim orders As ListBox = DirectCast(screen.Controls.Find("OrderListBox", True)(0), ListBox)
+        WaitFor(Function() orders.Items.Count > 0)
+        Assert.StartsWith("0000000001|", orders.Items(0).ToString())
         ' its PUT_ORDER of a dish that is no goods of the master, then the register reads the order back
         Assert.Equal(0, DB.PutOrderSlip({"3", customer, "2", "1", "0", "3", "clerk", "500", "", ""}, {New String() {"777", "お通し", "500", "1", "500"}}))
         Dim order As String()() = Nothing
