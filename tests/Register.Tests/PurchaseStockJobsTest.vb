@@ -15,15 +15,15 @@ Public Class PurchaseStockJobsTest
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
     End Sub
 
-    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200, typed and saved (F10) as the clerk does.</summary>
-    Private Sub EnterPurchaseSlip()
+    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200 (or the quantity and price given), typed and saved (F10) as the clerk does.</summary>
+    Private Sub EnterPurchaseSlip(Optional quantity As String = "10", Optional price As String = "200")
         Dim screen As New PartnerRegisterForm()
         screen.ShowForm(2)
         SetBox(screen, "PartnerCodeBox", "1")
         Invoke(screen, "PartnerCodeBox_PressEnter")
         ' With 取引先 off the typed code is the goods code; Enter on the tax box commits the line.
         DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
-        TypeSlipLine(screen, "1", "10", "200")
+        TypeSlipLine(screen, "1", quantity, price)
         screen.Dispose()
     End Sub
 
@@ -37,6 +37,16 @@ Public Class PurchaseStockJobsTest
         Assert.Equal(0, DB.GetSupplySlip(1, 1, slipCode, header, items))
         Assert.Equal({"生ビール"}, items.Select(Function(i) i(2)))
         Assert.Equal({"2000"}, items.Select(Function(i) i(6)))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseSlipOfADecimalPriceIsReadBackWithItsAmountUnrounded()
+        ' 伝票訂正 (F11) reopens a slip from what GetSupplySlip reads back
+        EnterPurchaseSlip("3", "12.5")
+        Dim header As String() = Nothing
+        Dim items As String()() = Nothing
+        Assert.Equal(0, DB.GetSupplySlip(1, 1, 1, header, items))
+        Assert.Equal({"37.5"}, items.Select(Function(i) i(6)))
     End Sub
 
     <Fact>
