@@ -48,4 +48,38 @@ Public Class MasterReportJobsTest
         again.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub LiquorReportOfASectionWithoutGoodsSaysThereAreNone()
+        Dim liquor As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetLiquorSectionInfoNewDR(liquor))
+        liquor("SectionCode") = 3
+        liquor("SectionName") = "ビール"
+        DB.PutLiquorSectionInfo({liquor})
+        Dim report As New Report3InputForm()
+        report.ShowForm(Nothing)
+        Invoke(report, "F10Button_Click")
+        report.Dispose()
+        Assert.Contains("条件の商品がありません", answers.Prompts)
+    End Sub
+
+    <Fact>
+    Public Sub GoodsMasterStartsNoSaveOnASpaceOnAGoodsTypeButton()
+        Dim screen As New GoodsMasterForm()
+        screen.ShowForm(New Form())
+        SetBox(screen, "DigitTextBox1", "5")
+        screen.Controls.Find("TextBox1", True)(0).Text = "sake"
+        answers.Prompts.Clear()
+        Invoke(screen, "RadioButton1_KeyPress", screen.Controls.Find("RadioButton2", True)(0), New KeyPressEventArgs(" "c))
+        Assert.Empty(answers.Prompts)
+        screen.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub SetComponentCodeOfNoGoodsIsLeftWithoutAName()
+        Dim setForm As Form = DirectCast(GetType(GoodsSetForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        SetBox(setForm, "DigitTextBox2", "99")
+        Invoke(setForm, "DigitTextBox2_PressEnter")
+        Assert.Equal("", setForm.Controls.Find("TextBox2", True)(0).Text)
+    End Sub
+
 End Class

@@ -15,15 +15,15 @@ Public Class PurchaseStockJobsTest
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
     End Sub
 
-    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200, typed and saved (F10) as the clerk does.</summary>
-    Private Sub EnterPurchaseSlip()
+    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200 (or the quantity and price given), typed and saved (F10) as the clerk does.</summary>
+    Private Sub EnterPurchaseSlip(Optional quantity As String = "10", Optional price As String = "200")
         Dim screen As New PartnerRegisterForm()
         screen.ShowForm(2)
         SetBox(screen, "PartnerCodeBox", "1")
         Invoke(screen, "PartnerCodeBox_PressEnter")
         ' With 取引先 off the typed code is the goods code; Enter on the tax box commits the line.
         DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
-        TypeSlipLine(screen, "1", "10", "200")
+        TypeSlipLine(screen, "1", quantity, price)
         screen.Dispose()
     End Sub
 
@@ -37,6 +37,41 @@ Public Class PurchaseStockJobsTest
         Assert.Equal(0, DB.GetSupplySlip(1, 1, slipCode, header, items))
         Assert.Equal({"生ビール"}, items.Select(Function(i) i(2)))
         Assert.Equal({"2000"}, items.Select(Function(i) i(6)))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseSlipOfADecimalPriceIsReadBackWithItsAmountUnrounded()
+        ' 伝票訂正 (F11) reopens a slip from what GetSupplySlip reads back
+        EnterPurchaseSlip("3", "12.5")
+        Dim header As String() = Nothing
+        Dim items As String()() = Nothing
+        Assert.Equal(0, DB.GetSupplySlip(1, 1, 1, header, items))
+        Assert.Equal({"37.5"}, items.Select(Function(i) i(6)))
+    End Sub
+
+    <Fact>
+    Public Sub PurchaseLineSelectedAgainKeepsItsTypedPrice()
+        ' the supplier's own cost of goods 1 is 200; the clerk types 180
+        Assert.Equal(0, DB.PutSupplierCost(1, 1, 1, 200, True, 0, False, 1))
+        Dim screen As New PartnerRegisterForm()
+        screen.ShowForm(2)
+        SetBox(screen, "PartnerCodeBox", "1")
+        Invoke(screen, "PartnerCodeBox_PressEnter")
+        DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+        SetBox(screen, "GoodsCodeBox", "1")
+        Invoke(screen, "InputBox_KeyPress", 3)
+        SetBox(screen, "QuantityBox", "10")
+        SetBox(screen, "PriceBox", "180")
+        Invoke(screen, "InputBox_KeyPress", 8)
+        ' row 1 selected again and committed as it is (Enter on the tax box), then the slip saved
+        CallByName(screen.Controls.Find("RegisterGoodsTable1", True)(0), "SelectedRow", CallType.Let, 1)
+        Invoke(screen, "InputBox_KeyPress", 8)
+        Invoke(screen, "F10Button_Click")
+        screen.Dispose()
+        Dim header As String() = Nothing
+        Dim items As String()() = Nothing
+        Assert.Equal(0, DB.GetSupplySlip(1, 1, 1, header, items))
+        Assert.Equal({"1800"}, items.Select(Function(i) i(6)))
     End Sub
 
     <Fact>
@@ -61,6 +96,27 @@ Public Class PurchaseStockJobsTest
         Dim row As Data.DataRow = Nothing
         Assert.Equal(0, DB.GetStock(1, 1, row))
         Assert.Equal(8.0, CDbl(row("InputStock")))
+    End Sub
+
+    <Fact>
+    Public Sub StockTakeCountTypedAgainOnTheLastRowReplacesTheFirst()
+        answers.SecondButton.AddRange({"日付はよろしいですか", "登録しますか"})
+        Dim report As New Report2InputForm()
+        report.ShowForm(New Form())
+        DirectCast(report.Controls.Find("RadioButton4", True)(0), RadioButton).Checked = True
+        Invoke(report, "F9Button_Click")
+        Dim screen As InputStockMasterForm = Application.OpenForms.OfType(Of InputStockMasterForm)().Single()
+        ' goods 1 is the only row, so the last: the clerk corrects the count typed there
+        For Each count As String In {"8", "9"}
+            SetBox(screen, "StockBox", count)
+            Invoke(screen, "StockBox_PressEnter")
+        Next
+        Invoke(screen, "F10Button_Click")
+        screen.Dispose()
+        report.Dispose()
+        Dim row As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetStock(1, 1, row))
+        Assert.Equal(9.0, CDbl(row("InputStock")))
     End Sub
 
     <Fact>

@@ -79,6 +79,18 @@ Public Class ReportJobsTest
     End Sub
 
     <Fact>
+    Public Sub SettleKeyOfTheChosenDatePrintOnlyPrints()
+        Settle()
+        Dim before As Integer = Printed().Length
+        answers.Steps.Enqueue(Sub(d)
+                          Invoke(d, "F1Button_Click")
+                          Invoke(d, "F5Button_Click")
+                      End Sub)
+        CheckSalesForm.ShowForm(form, DB.receiptPath(3), 3)
+        Assert.Contains("点検", Printed().Substring(before))
+    End Sub
+
+    <Fact>
     Public Sub MonthlyReportCsvHoldsTheDayOfTheSettledSale()
         Settle()
         Upload("receipt.mdb", "receiptSumChecked.mdb")
@@ -90,6 +102,20 @@ Public Class ReportJobsTest
         report.Dispose()
         Dim csv As String = Directory.GetFiles(run, "*月報.csv", SearchOption.AllDirectories).Single()
         Assert.Contains(Today.ToString("yyyy/M/d") & ",300,1,1,", File.ReadAllText(csv, Encoding.GetEncoding("shift_jis")))
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyReportCsvIsWrittenWithoutAnySection()
+        Sqlite(Path.Combine(run, "data", "db", "master.mdb"), "delete from SectionMaster;")
+        Assert.Equal(0, DB.reopenDB())
+        Dim report As New Report4InputForm()
+        report.ShowForm(form)
+        DirectCast(report.Controls.Find("RadioButton2", True)(0), RadioButton).Checked = True
+        answers.SecondButton.Add("csv出力しますか")
+        Invoke(report, "F9Button_Click")
+        report.Dispose()
+        Dim csv As String = Directory.GetFiles(run, "*月報.csv", SearchOption.AllDirectories).Single()
+        Assert.Contains(Today.ToString("yyyy/M/d") & ",", File.ReadAllText(csv, Encoding.GetEncoding("shift_jis")))
     End Sub
 
     <Fact>

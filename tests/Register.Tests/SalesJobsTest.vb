@@ -76,6 +76,10 @@ Public Class SalesJobsTest
         answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox2", "1", "DigitTextBox2_PressEnter"))
         Press("4900000000017", Keys.Tab)
         Assert.Equal("4900000000017|800.0|3", Rows("goodsE.mdb", "select JANCode1,Price,SectionCode from EasyRegGoodsCodeMaster"))
+        ' Each further unknown code takes the next free code below the ones taken.
+        Assert.Equal(0, DB.PutEasyRegGoodsInfo(-1, "B", 500, 0, 4900000000024, 3, 2))
+        Assert.Equal(0, DB.PutEasyRegGoodsInfo(-1, "C", 600, 0, 4900000000031, 3, 2))
+        Assert.Equal("3", Rows("goodsE.mdb", "select count(distinct GoodsCode) from EasyRegGoodsCodeMaster"))
     End Sub
 
     <Fact>
@@ -100,6 +104,33 @@ Public Class SalesJobsTest
         Press("200", Keys.F10)
         Assert.Equal("300.0|200.0|100.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Accept,Credit1 from ReceiptSlipMaster"))
         Assert.Contains("クレジットカード", Printed())
+    End Sub
+
+    <Fact>
+    Public Sub TwoPaymentsByTheSameCardAreBothRecorded()
+        Open()
+        Press(Jan, Keys.Tab)
+        For Each amount In {"100", "50"}
+            answers.Steps.Enqueue(Sub(d)
+                              DirectCast(d.Controls.Find("RadioButton1", True)(0), RadioButton).Checked = True
+                              Enter(d, "DigitTextBox1", amount, "DigitTextBox1_PressEnter")
+                          End Sub)
+            Press("", Keys.F7)
+        Next
+        Press("150", Keys.F10)
+        Assert.Equal("300.0|150.0|150.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Accept,Credit1 from ReceiptSlipMaster"))
+    End Sub
+
+    <Fact>
+    Public Sub SubtotalDiscountIsTakenOnceWhenMoreGoodsFollow()
+        Open()
+        Press(Jan, Keys.Tab)
+        Press("", Keys.F9)
+        answers.Steps.Enqueue(Sub(d) Enter(d, "DigitTextBox1", "50", "DigitTextBox1_PressEnter"))
+        Press("", Keys.F6)
+        Press(Jan, Keys.Tab)
+        Press("550", Keys.F10)
+        Assert.Equal("550.0|0.0", Rows("receiptUnchecked.mdb", "select SalesTotal,Charge from ReceiptSlipMaster"))
     End Sub
 
     <Fact>
