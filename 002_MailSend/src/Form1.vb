@@ -949,41 +949,7 @@ Public Class Form1
             SyncLock syncObject
                 sendFlag = 2
                 If sendLength > 0 AndAlso sendLength = sendCompletedLength Then
-                    If _mailSendDataSet IsNot Nothing Then
-                        Dim updateFlag As Boolean = False
-                        Dim row As DataRow = Nothing
-                        For j As Integer = 0 To user.Length - 1
-                            If Not user(j).check = "  " Then
-                                row = _mailSendDataSet.Tables("ToAddress").NewRow()
-                                _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
-
-                                row.Item("MailNumber") = sendingNumber
-                                row.Item("MemberCode") = user(j).code.TrimEnd
-                                row.Item("MemberName") = user(j).name
-                                row.Item("Email") = user(j).mail
-                                row.Item("CheckState") = user(j).check
-                                row.Item("Idx") = j + 1
-
-                                updateFlag = True
-                            End If
-                        Next
-                        If updateFlag Then
-                            Try
-                                ''テーブルを更新
-                                Dim ocb As New OleDbCommandBuilder()
-                                ocb.DataAdapter = _mailAddressAdapter
-
-                                ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
-                            Catch excpt As Exception
-                                MsgBox(excpt.Message)
-                            End Try
-                        End If
-
-                        Button5.Enabled = True
-                        Button6.Enabled = False
-                        Button1.Enabled = True : Button2.Enabled = True
-                    End If
-                    sendFlag = 3
+                    FinishBatch()
                 End If
             End SyncLock
         End If
@@ -1062,44 +1028,53 @@ Public Class Form1
             '全件完了で宛先履歴を保存
             sendCompletedLength += 1
             If sendFlag = 2 AndAlso sendLength = sendCompletedLength Then
-                If _mailSendDataSet IsNot Nothing Then
-                    Dim updateFlag As Boolean = False
-                    Dim row As DataRow = Nothing
-                    For j As Integer = 0 To user.Length - 1
-                        If Not user(j).check = "  " Then
-                            row = _mailSendDataSet.Tables("ToAddress").NewRow()
-                            _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
-
-                            row.Item("MailNumber") = sendingNumber
-                            row.Item("MemberCode") = user(j).code.TrimEnd
-                            row.Item("MemberName") = user(j).name
-                            row.Item("Email") = user(j).mail
-                            row.Item("CheckState") = user(j).check
-                            ' Idx here stores the 1-based position.
-                            row.Item("Idx") = j + 1
-
-                            updateFlag = True
-                        End If
-                    Next
-                    If updateFlag Then
-                        Try
-                            ''テーブルを更新
-                            Dim ocb As New OleDbCommandBuilder()
-                            ocb.DataAdapter = _mailAddressAdapter
-
-                            ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
-                        Catch excpt As Exception
-                            MsgBox(excpt.Message)
-                        End Try
-                    End If
-
-                    Button5.Enabled = True
-                    Button6.Enabled = False
-                    Button1.Enabled = True : Button2.Enabled = True
-                End If
-                sendFlag = 3
+                FinishBatch()
             End If
         End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Ends a batch whose sends have all finished: saves the recipient history and turns the
+    ''' buttons back. Called under syncObject, by the last completion or by send() when every
+    ''' completion came before its loop ended.
+    ''' </summary>
+    Private Sub FinishBatch()
+        If _mailSendDataSet IsNot Nothing Then
+            Dim updateFlag As Boolean = False
+            Dim row As DataRow = Nothing
+            For j As Integer = 0 To user.Length - 1
+                If Not user(j).check = "  " Then
+                    row = _mailSendDataSet.Tables("ToAddress").NewRow()
+                    _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
+
+                    row.Item("MailNumber") = sendingNumber
+                    row.Item("MemberCode") = user(j).code.TrimEnd
+                    row.Item("MemberName") = user(j).name
+                    row.Item("Email") = user(j).mail
+                    row.Item("CheckState") = user(j).check
+                    ' Idx here stores the 1-based position.
+                    row.Item("Idx") = j + 1
+
+                    updateFlag = True
+                End If
+            Next
+            If updateFlag Then
+                Try
+                    ''テーブルを更新
+                    Dim ocb As New OleDbCommandBuilder()
+                    ocb.DataAdapter = _mailAddressAdapter
+
+                    ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
+                Catch excpt As Exception
+                    MsgBox(excpt.Message)
+                End Try
+            End If
+
+            Button5.Enabled = True
+            Button6.Enabled = False
+            Button1.Enabled = True : Button2.Enabled = True
+        End If
+        sendFlag = 3
     End Sub
 
     'メモ
