@@ -506,15 +506,7 @@ Public Class MyServer
                         End If
                     Catch ex As Exception
                         MyLog.WriteLog("MyServer:PUT_CHECKEDRECEIPTMASTER:NG:Exception," & ex.Message & "," & cmds(1) & "," & cmds(2), MyLog.LogType.Add)
-                        Try
-                            If temp IsNot Nothing AndAlso System.IO.File.Exists(temp & ".oldtemp") Then
-                                '失敗した場合元のデータに復元する処理
-                                System.IO.File.Copy(temp & ".oldtemp", temp, True)
-                                System.IO.File.Delete(temp & ".oldtemp")
-                            End If
-                        Catch ex2 As Exception
-                            MyLog.WriteLog("MyServer:PUT_CHECKEDRECEIPTMASTER:NG:Restore," & ex2.Message, MyLog.LogType.Add)
-                        End Try
+                        RestoreOldTemp(temp, "PUT_CHECKEDRECEIPTMASTER")
                     Finally
                         receiveReceiptFlag = 0
                     End Try
@@ -579,15 +571,7 @@ Public Class MyServer
                         End If
                     Catch ex As Exception
                         MyLog.WriteLog("MyServer:PUT_UNCHECKEDRECEIPTMASTER:NG:Exception," & ex.Message & "," & cmds(1) & "," & cmds(2), MyLog.LogType.Add)
-                        Try
-                            If temp IsNot Nothing AndAlso System.IO.File.Exists(temp & ".oldtemp") Then
-                                '失敗した場合元のデータに復元する処理
-                                System.IO.File.Copy(temp & ".oldtemp", temp, True)
-                                System.IO.File.Delete(temp & ".oldtemp")
-                            End If
-                        Catch ex2 As Exception
-                            MyLog.WriteLog("MyServer:PUT_UNCHECKEDRECEIPTMASTER:NG:Restore," & ex2.Message, MyLog.LogType.Add)
-                        End Try
+                        RestoreOldTemp(temp, "PUT_UNCHECKEDRECEIPTMASTER")
                     Finally
                         receiveReceiptFlag = 0
                     End Try
@@ -684,6 +668,22 @@ Public Class MyServer
             '------------------------------------------------------------------
             snd = "OK"
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Puts the receipt master back from its .oldtemp copy after a failed PUT command, and logs a
+    ''' failed restore under that command's name.
+    ''' </summary>
+    Private Shared Sub RestoreOldTemp(ByVal temp As String, ByVal command As String)
+        Try
+            If temp IsNot Nothing AndAlso System.IO.File.Exists(temp & ".oldtemp") Then
+                '失敗した場合元のデータに復元する処理
+                System.IO.File.Copy(temp & ".oldtemp", temp, True)
+                System.IO.File.Delete(temp & ".oldtemp")
+            End If
+        Catch ex As Exception
+            MyLog.WriteLog("MyServer:" & command & ":NG:Restore," & ex.Message, MyLog.LogType.Add)
+        End Try
     End Sub
 
     Private Shared syncReceiveReceipt = New Object
