@@ -496,9 +496,6 @@ Public Class CampaignMasterForm
                     ListBox1.Visible = False
                     ListBox1.Items.Clear()
 
-                    If campaignItemDR Is Nothing Then
-                        campaignItemDR = New DataRow() {}
-                    End If
                     If Not campaignItemDR Is Nothing Then
                         ' Length + 3 as the upper bound gives Length + 4 slots. The title goes at
                         ' 0, the period at 1, the column header at 3 and item i at i + 4. Index 2

@@ -530,10 +530,7 @@ Public Class ChangePriceMasterForm
 
                     Label3.Text = ""
 
-                    If changePriceItemDR Is Nothing Then
-                        changePriceItemDR = New DataRow() {}
-                    End If
-                    If changePriceItemDR.Length > 0 OrElse Not changePriceDR Is Nothing Then
+                    If Not changePriceItemDR Is Nothing Then
 
                         ''印字
                         ReDim printLine(changePriceItemDR.Length + 3)
