@@ -484,10 +484,6 @@ Partial Public Class Register
 							creditItem(selectedIndex).goodsAmount -= paymentAmount
 						Else
 							creditItem(selectedIndex).goodsAmount = -paymentAmount
-						End If
-
-
-						If Not creditRowFound Then
 							If tableItem Is Nothing Then
 								ReDim tableItem(0)
 							Else
