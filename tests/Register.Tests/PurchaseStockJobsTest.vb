@@ -15,14 +15,20 @@ Public Class PurchaseStockJobsTest
         Assert.Equal(0, DB.AddGoodsInfo(1, "生ビール", "", 300, 0, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 1, "", "", 0, 1, 0, clash))
     End Sub
 
-    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200 (or the quantity and price given), typed and saved (F10) as the clerk does.</summary>
-    Private Sub EnterPurchaseSlip(Optional quantity As String = "10", Optional price As String = "200")
+    ''' <summary>The purchase screen with supplier 1 entered and 取引先 off, as the clerk opens it.</summary>
+    Private Function OpenPurchaseScreen() As PartnerRegisterForm
         Dim screen As New PartnerRegisterForm()
         screen.ShowForm(2)
         SetBox(screen, "PartnerCodeBox", "1")
         Invoke(screen, "PartnerCodeBox_PressEnter")
         ' With 取引先 off the typed code is the goods code; Enter on the tax box commits the line.
         DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+        Return screen
+    End Function
+
+    ''' <summary>A purchase slip of supplier 1 with 10 of goods 1 at 200 (or the quantity and price given), typed and saved (F10) as the clerk does.</summary>
+    Private Sub EnterPurchaseSlip(Optional quantity As String = "10", Optional price As String = "200")
+        Dim screen As PartnerRegisterForm = OpenPurchaseScreen()
         TypeSlipLine(screen, "1", quantity, price)
         screen.Dispose()
     End Sub
@@ -53,11 +59,7 @@ Public Class PurchaseStockJobsTest
     Public Sub PurchaseLineSelectedAgainKeepsItsTypedPrice()
         ' the supplier's own cost of goods 1 is 200; the clerk types 180
         Assert.Equal(0, DB.PutSupplierCost(1, 1, 1, 200, True, 0, False, 1))
-        Dim screen As New PartnerRegisterForm()
-        screen.ShowForm(2)
-        SetBox(screen, "PartnerCodeBox", "1")
-        Invoke(screen, "PartnerCodeBox_PressEnter")
-        DirectCast(screen.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = False
+        Dim screen As PartnerRegisterForm = OpenPurchaseScreen()
         SetBox(screen, "GoodsCodeBox", "1")
         Invoke(screen, "InputBox_KeyPress", 3)
         SetBox(screen, "QuantityBox", "10")
