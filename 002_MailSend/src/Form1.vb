@@ -104,41 +104,11 @@ Public Class Form1
                     Application.DoEvents() : Threading.Thread.Sleep(100)
                 Next
                 Application.DoEvents()
-                Dim row As DataRow = Nothing
-                Dim updateFlag As Boolean
                 SyncLock syncObject
                     ' Checked again under the lock because the callbacks during the wait may have
                     ' finished the batch and already saved the history.
                     If sendingNumber > 0 AndAlso sendLength > sendCompletedLength Then
-                        updateFlag = False : row = Nothing
-                        For i As Integer = 0 To user.Length - 1
-                            ' Every row that took part in the batch is saved, whatever its final
-                            ' status. Unselected rows ("  ") are left out.
-                            If Not user(i).check = "  " Then
-                                row = _mailSendDataSet.Tables("ToAddress").NewRow()
-                                _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
-
-                                row.Item("MailNumber") = sendingNumber
-                                row.Item("MemberCode") = user(i).code.TrimEnd
-                                row.Item("MemberName") = user(i).name
-                                row.Item("Email") = user(i).mail
-                                row.Item("CheckState") = user(i).check
-                                row.Item("Idx") = i + 1
-
-                                updateFlag = True
-                            End If
-                        Next
-                        If updateFlag Then
-                            Try
-                                ''テーブルを更新
-                                Dim ocb As New OleDbCommandBuilder()
-                                ocb.DataAdapter = _mailAddressAdapter
-
-                                ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
-                            Catch excpt As Exception
-                                MsgBox(excpt.Message)
-                            End Try
-                        End If
+                        SaveHistory()
                     End If
                 End SyncLock
             End If
@@ -1040,41 +1010,51 @@ Public Class Form1
     ''' </summary>
     Private Sub FinishBatch()
         If _mailSendDataSet IsNot Nothing Then
-            Dim updateFlag As Boolean = False
-            Dim row As DataRow = Nothing
-            For j As Integer = 0 To user.Length - 1
-                If Not user(j).check = "  " Then
-                    row = _mailSendDataSet.Tables("ToAddress").NewRow()
-                    _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
-
-                    row.Item("MailNumber") = sendingNumber
-                    row.Item("MemberCode") = user(j).code.TrimEnd
-                    row.Item("MemberName") = user(j).name
-                    row.Item("Email") = user(j).mail
-                    row.Item("CheckState") = user(j).check
-                    ' Idx here stores the 1-based position.
-                    row.Item("Idx") = j + 1
-
-                    updateFlag = True
-                End If
-            Next
-            If updateFlag Then
-                Try
-                    ''テーブルを更新
-                    Dim ocb As New OleDbCommandBuilder()
-                    ocb.DataAdapter = _mailAddressAdapter
-
-                    ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
-                Catch excpt As Exception
-                    MsgBox(excpt.Message)
-                End Try
-            End If
+            SaveHistory()
 
             Button5.Enabled = True
             Button6.Enabled = False
             Button1.Enabled = True : Button2.Enabled = True
         End If
         sendFlag = 3
+    End Sub
+
+    ''' <summary>
+    ''' Saves the batch's recipients to the ToAddress history, at the end of a batch or when the
+    ''' form closes with sends still pending.
+    ''' </summary>
+    Private Sub SaveHistory()
+        Dim updateFlag As Boolean = False
+        Dim row As DataRow = Nothing
+        For j As Integer = 0 To user.Length - 1
+            ' Every row that took part in the batch is saved, whatever its final status.
+            ' Unselected rows ("  ") are left out.
+            If Not user(j).check = "  " Then
+                row = _mailSendDataSet.Tables("ToAddress").NewRow()
+                _mailSendDataSet.Tables("ToAddress").Rows.Add(row)
+
+                row.Item("MailNumber") = sendingNumber
+                row.Item("MemberCode") = user(j).code.TrimEnd
+                row.Item("MemberName") = user(j).name
+                row.Item("Email") = user(j).mail
+                row.Item("CheckState") = user(j).check
+                ' Idx here stores the 1-based position.
+                row.Item("Idx") = j + 1
+
+                updateFlag = True
+            End If
+        Next
+        If updateFlag Then
+            Try
+                ''テーブルを更新
+                Dim ocb As New OleDbCommandBuilder()
+                ocb.DataAdapter = _mailAddressAdapter
+
+                ocb.DataAdapter.Update(_mailSendDataSet, "ToAddress")
+            Catch excpt As Exception
+                MsgBox(excpt.Message)
+            End Try
+        End If
     End Sub
 
     'メモ
