@@ -133,6 +133,8 @@ Partial Public Class SetPreForm
 
             If ret = 0 Then
 
+                okFlag = 1
+
                 MsgBoxForm.ShowBox(Me, "登録", "登録完了しました！", "了解", 0, 0)
 
             Else
@@ -256,6 +258,8 @@ Partial Public Class SetPreForm
             Me.SetListBox()
 
             If ret = 0 Then
+
+                okFlag = 1
 
                 MsgBoxForm.ShowBox(Me, "削除", "削除完了しました！", "了解", 0, 0)
 
