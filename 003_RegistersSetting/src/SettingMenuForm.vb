@@ -590,8 +590,8 @@ Public Class SettingMenuForm
     ''' <summary>
     ''' Saves the whole row array. On success, the version for versionType is stamped with the save
     ''' time as yyyyMMddHHmmss. The rows are then read back so touchPanelDR matches the stored data,
-    ''' and touchDR is cleared because it pointed into the old array. The register screens are
-    ''' refreshed only if the read-back succeeds.
+    ''' and touchDR is found again among them for page and btnNo, since it pointed into the old
+    ''' array. The register screens are refreshed only if the read-back succeeds.
     ''' </summary>
     Protected Overrides Sub F10Button_Click()
 
@@ -606,6 +606,14 @@ Public Class SettingMenuForm
             MsgBoxForm.ShowBox(Me, "登録", "登録完了", "了解", 0, 0)
             touchDR = Nothing
             If DB.GetTouchPanel(touchPanelDR) = 0 Then
+                If Not touchPanelDR Is Nothing Then
+                    For Each rd As DataRow In touchPanelDR
+                        If CInt(rd("Page")) = page AndAlso _
+                                CInt(rd("Num")) = btnNo Then
+                            touchDR = rd
+                        End If
+                    Next
+                End If
                 '登録画面更新
                 TouchForm.UpdateForm()
 
@@ -1229,6 +1237,7 @@ Public Class SettingMenuForm
                     ' array. Only the first matching row is moved.
                     rd("Page") = 0
                     rd("Num") = 0
+                    touchDR = Nothing
 
                     buttonLabels(btnNo - 1).LText = ""
                     buttonLabels(btnNo - 1).ButtonBackColor = 0

@@ -676,6 +676,14 @@ Public Partial Class SettingTouchForm
             ' kept. The register screens are refreshed only when the reload succeeds.
             touchDR = Nothing
             If DB.GetTouchPanel(touchPanelDR) = 0 Then
+                If touchPanelDR IsNot Nothing Then
+                    For Each dr As DataRow In touchPanelDR
+                        If CInt(dr("Page")) = page _
+                            AndAlso CInt(dr("Num")) = btnNo Then
+                            touchDR = dr
+                        End If
+                    Next
+                End If
                 ' レジ画面設定画面(タッチパネル)
                 TouchForm.UpdateForm()
                 ' レジ画面登録画面(タッチパネル)
@@ -1431,6 +1439,7 @@ Public Partial Class SettingTouchForm
                     ' Page 1 or more.
                     dr("Page") = 0
                     dr("Num") = 0
+                    touchDR = Nothing
                     buttonLabels(btnNo - 1).LText = ""
                     buttonLabels(btnNo - 1).ButtonBackColor = 0
                     ButtonTextBox.Text = ""
