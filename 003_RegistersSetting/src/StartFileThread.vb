@@ -25,15 +25,15 @@ Public Class StartFileThread
     Public Sub Start(ByVal strFileName As String)
         V_strFileName = strFileName
         Dim objTh As Thread
-        Dim objTs As New ThreadStart(AddressOf ThreadFunc)
+        Dim objTs As New ThreadStart(Sub() ThreadFunc(strFileName))
         objTh = New Thread(objTs)
         objTh.Start()
     End Sub
 
-    Private Sub ThreadFunc()
+    Private Sub ThreadFunc(ByVal strFileName As String)
         Dim intRet As Integer = 0
         Try
-            intRet = M_StartFile(V_strFileName)
+            intRet = M_StartFile(strFileName)
 
         Catch ex As Exception
             intRet = -1
