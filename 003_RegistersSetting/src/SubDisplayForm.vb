@@ -70,6 +70,7 @@ Public NotInheritable Class SubDisplayForm
     Protected Shared Sub SetForm()
         If (_instance Is Nothing OrElse _instance.IsDisposed) Then
             _instance = New SubDisplayForm()
+            showFlag = 0
         End If
     End Sub
 
@@ -391,12 +392,11 @@ Public NotInheritable Class SubDisplayForm
         ShowForm = 1
 
         SubDisplayForm.appPath = appPath
-        _instance.monitor = 2
-
         okFlag = 0
         _parent = parent
 
         SetForm()
+        _instance.monitor = 2
 
         With _instance
 
@@ -529,7 +529,7 @@ Public NotInheritable Class SubDisplayForm
     Dim cnt As Integer = 0
     Dim mousePoint As Point
     Private Sub Timer1_Tick(sender As System.Object, e As System.EventArgs) Handles Timer1.Tick
-        Dim targetPID As Integer
+        Static targetPID As Integer = 0
         Static targetHandle As IntPtr = IntPtr.Zero
         Static ownThreadId As Integer = GetWindowThreadProcessId(Me.Handle, Nothing)
         Static _isFirstTick As Integer = 1
@@ -565,6 +565,9 @@ Public NotInheritable Class SubDisplayForm
                 ' call hand the focus back.
                 If targetWindowHandle <> targetHandle Then
                     'thread attach
+                    If targetPID <> 0 Then
+                        AttachThreadInput(ownThreadId, targetPID, False)
+                    End If
 
                     targetPID = GetWindowThreadProcessId(targetWindowHandle, Nothing)
                     AttachThreadInput(ownThreadId, targetPID, True)
@@ -698,6 +701,12 @@ Public NotInheritable Class SubDisplayForm
             _instance.Invoke(New PlayVideoInvoker(AddressOf PlayVideo), filePath)
         Else
             Try
+                If mc IsNot Nothing Then
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(mc)
+                    mc = Nothing
+                    vw = Nothing
+                    mevtx = Nothing
+                End If
                 'FilgraphManagerオブジェクトの作成
                 mc = New QuartzTypeLib.FilgraphManager()
 
@@ -823,6 +832,7 @@ Public NotInheritable Class SubDisplayForm
                 Application.DoEvents()
 
             Catch ex As Exception
+                playFlag = 2
             End Try
         End If
     End Sub
@@ -843,9 +853,17 @@ Public NotInheritable Class SubDisplayForm
                 End If
 
                 Dim fs = New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim img As Image = Nothing
+                Try
+                    Using src As Image = Bitmap.FromStream(fs)
+                        img = New Bitmap(src)
+                    End Using
+                Finally
+                    fs.Close()
+                End Try
 
-                Dim sw As Integer = Bitmap.FromStream(fs).Width()
-                Dim sh As Integer = Bitmap.FromStream(fs).Height()
+                Dim sw As Integer = img.Width()
+                Dim sh As Integer = img.Height()
                 .SizeMode = PictureBoxSizeMode.StretchImage
 
                 Dim pos As Integer
@@ -878,8 +896,7 @@ Public NotInheritable Class SubDisplayForm
                     End If
                 End If
 
-                .Image = Bitmap.FromStream(fs)
-                fs.Close()
+                .Image = img
                 Dim bsecond As Integer = Config.GetSubDisplaySecond()
                 If bsecond < 1 Then
                     bsecond = 1
@@ -897,6 +914,21 @@ Public NotInheritable Class SubDisplayForm
                     End If
                 Next
             End With
+        End If
+    End Sub
+    Private Sub ShowStillImage(ByVal filePath As String)
+        If _instance.InvokeRequired Then
+            _instance.Invoke(New PlayPictureInvoker(AddressOf ShowStillImage), filePath)
+        Else
+            _instance.PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
+            Dim fs = New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
+            Try
+                Using src As Image = Bitmap.FromStream(fs)
+                    _instance.PictureBox1.Image = New Bitmap(src)
+                End Using
+            Finally
+                fs.Close()
+            End Try
         End If
     End Sub
     Private Delegate Sub SetLocationInvoker(ByVal location As Point, ByVal sz As Size)
@@ -995,14 +1027,9 @@ Public NotInheritable Class SubDisplayForm
                         ' false.
                         If bAvail AndAlso defaultPhotoFile IsNot Nothing AndAlso defaultPhotoFile.Length > 1 AndAlso _
                                 My.Computer.FileSystem.FileExists(defaultPhotoFile) Then
-                            _instance.PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
-
-                            Dim fs = New System.IO.FileStream(defaultPhotoFile, IO.FileMode.Open, IO.FileAccess.Read)
-
-                            _instance.PictureBox1.Image = Bitmap.FromStream(fs)
-                            fs.Close()
-                            ' 1000 steps of 100 ms hold the image for about 100 s. This wait does
-                            ' not check threadFlag, so a hide is noticed only after it ends.
+                            ShowStillImage(defaultPhotoFile)
+                            ' 1000 steps of 100 ms hold the image for about 100 s. The wait ends
+                            ' early once a hide sets threadFlag above 1.
                             For timeCounter = 1 To 1000
                                 Try
                                     System.Windows.Forms.Application.DoEvents()
@@ -1011,15 +1038,11 @@ Public NotInheritable Class SubDisplayForm
                                 Catch ex As Exception
 
                                 End Try
+                                If threadFlag > 1 Then Exit Do
                             Next
                         ElseIf bAvail AndAlso backgroundPhotoFile IsNot Nothing AndAlso backgroundPhotoFile.Length > 1 AndAlso _
                                 My.Computer.FileSystem.FileExists(backgroundPhotoFile) Then
-                            _instance.PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
-
-                            Dim fs = New System.IO.FileStream(backgroundPhotoFile, IO.FileMode.Open, IO.FileAccess.Read)
-
-                            _instance.PictureBox1.Image = Bitmap.FromStream(fs)
-                            fs.Close()
+                            ShowStillImage(backgroundPhotoFile)
                             For timeCounter = 1 To 1000
                                 Try
                                     System.Windows.Forms.Application.DoEvents()
@@ -1028,6 +1051,7 @@ Public NotInheritable Class SubDisplayForm
                                 Catch ex As Exception
 
                                 End Try
+                                If threadFlag > 1 Then Exit Do
                             Next
                         Else
 
@@ -1068,6 +1092,7 @@ Public NotInheritable Class SubDisplayForm
                                         Catch ex As Exception
 
                                         End Try
+                                        If threadFlag > 1 Then Exit Do
                                     Next
                                 End If
                             End If
