@@ -45,6 +45,7 @@ Public Class TableMonitor
     Public Shared Sub Start(tableLabel() As Label, colorLabel() As Label)
         TableMonitor.tableLabel = tableLabel
         TableMonitor.colorLabel = colorLabel
+        exitFlag = 0
 
         '//テーブル状態取得用スレッドの作成/開始
         Dim th As New Threading.Thread(
@@ -63,8 +64,7 @@ Public Class TableMonitor
 
         Dim waitCount As Integer = 0
         ' Waits at most 300 × 100 ms = 30 seconds for the thread to set 2. DoEvents keeps the UI
-        ' thread processing messages, so a pending label.Invoke from the thread can finish instead
-        ' of blocking it.
+        ' thread processing messages, so tile updates posted by the thread are still handled.
         While (exitFlag = 1) AndAlso (waitCount < 300)
             waitCount = waitCount + 1
             Threading.Thread.Sleep(100)
@@ -199,7 +199,6 @@ Public Class TableMonitor
         ' The first request is made 3 seconds after Start. After that it runs about every 3
         ' seconds plus the request time.
         Threading.Thread.Sleep(3000)
-        exitFlag = 0
         Dim errorCount As Integer = 0
 
         Do While exitFlag = 0
@@ -274,7 +273,10 @@ Public Class TableMonitor
                                 ' repaints them from the empty or partial data. A non-empty reply
                                 ' without the OK header changes no count, so it repaints whenever
                                 ' the count is 0.
-                                DrawTableInfo()
+                                Try
+                                    DrawTableInfo()
+                                Catch
+                                End Try
                             End If
 
                             ' Every further failure raises the count to 3, which does not repaint,
@@ -420,8 +422,8 @@ Public Class TableMonitor
     Private Shared Sub SetTableState(ByVal label As Label, ByVal text As String, ByVal bc As Color)
 
         If label.InvokeRequired Then
-            ' Invoke waits for the UI thread while syncObject is still held.
-            label.Invoke(New SetTableStateInvoker(AddressOf SetTableState), label, text, bc)
+            ' BeginInvoke posts the update to the UI thread without waiting while syncObject is held.
+            label.BeginInvoke(New SetTableStateInvoker(AddressOf SetTableState), label, text, bc)
         Else
             label.Text = text
             label.BackColor = bc
