@@ -356,7 +356,7 @@ Public Class TaxMasterForm
                 ' Reads taxDR by the list index directly, which holds only while the list is
                 ' rebuilt from taxDR in the same order.
                 DateTimePicker1.Value = taxDR(idx).Item("StartPeriod")
-                DigitTextBox1.Value = ListBox1.Items(idx).ToString.Substring(21, 19).TrimEnd
+                DigitTextBox1.Value = ListBox1.Items(idx).ToString.Substring(23).TrimEnd
             End If
         End If
 
@@ -544,7 +544,7 @@ Public Class TaxMasterForm
                 ' "8.00%". Each list position i maps to taxDR(i), and the selection handler relies
                 ' on that order.
                 ListBox1.Items.Add(CDate(taxDR(i).Item("StartPeriod")).ToString("yyyy/MM/dd(ddd) HH:mm").PadLeft(20) & " | " & MyString.PadRight((CDbl(taxDR(i).Item("TaxPercent")) * 100D).ToString("0.00") & "%", 20))
-                listIndex(i) = i
+                listIndex(i) = i + 1
             Next
 
             ListBox1.Select()
