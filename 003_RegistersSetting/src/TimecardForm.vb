@@ -79,7 +79,7 @@ Public Class TimecardForm
                             ' 2021 becomes 28 Feb 2021.
                             deleteDay = New Date(deleteDay.Year, deleteDay.Month, Date.DaysInMonth(deleteDay.Year, deleteDay.Month))
 
-                            If DateTimePicker1.Value >= registeredDay AndAlso DateTimePicker1.Value <= deleteDay Then
+                            If DateTimePicker1.Value >= registeredDay AndAlso DateTimePicker1.Value.Date <= deleteDay Then
                                 ' The item text is the zero-padded code, a space, then the name.
                                 ' SetTimeCard reads the first four characters back as the user
                                 ' code, so codes must fit in four digits.
@@ -105,7 +105,7 @@ Public Class TimecardForm
                             Dim deleteDay As Date = CDate(drowList(ii)("DeleteDay"))
                             deleteDay = New Date(deleteDay.Year, deleteDay.Month, Date.DaysInMonth(deleteDay.Year, deleteDay.Month))
 
-                            If DateTimePicker1.Value <= deleteDay Then
+                            If DateTimePicker1.Value.Date <= deleteDay Then
                                 .ComboBox1.Items.Add(CInt(drowList(ii)("UserCode")).ToString("0000") & " " & drowList(ii)("UserName").ToString)
                             End If
 
