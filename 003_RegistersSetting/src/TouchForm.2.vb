@@ -40,6 +40,7 @@ Partial Public NotInheritable Class TouchForm
         ' Close disposes a form shown with Show, so after Escape a fresh one is built here.
         If _instance Is Nothing OrElse _instance.IsDisposed() Then
             _instance = New TouchForm
+            showFlag = 0
         End If
     End Sub
 
@@ -206,7 +207,6 @@ Partial Public NotInheritable Class TouchForm
     Public Shared Function ShowForm(ByVal parent As Form) As Integer
         Dim retc As Integer = 1
 
-        _instance.monitor = 1
         okFlag = 0
 
         _parent = parent
@@ -214,6 +214,7 @@ Partial Public NotInheritable Class TouchForm
         ' SetForm may replace a disposed instance, so the arrays below are rebound on every call
         ' to the current form's controls.
         SetForm()
+        _instance.monitor = 1
 
         With _instance
             .pageTab = 1
@@ -430,7 +431,7 @@ Partial Public NotInheritable Class TouchForm
         ElseIf (m.Msg = &HA1 AndAlso m.WParam.ToInt32 = 2) OrElse _
                (m.Msg = &HA3 AndAlso m.WParam.ToInt32 = 2) OrElse _
                (m.Msg = &HA4 AndAlso m.WParam.ToInt32 = 2) Then
-            ' nop
+            Return
 
         Else
             If m.Msg = &H112 Then
@@ -440,8 +441,8 @@ Partial Public NotInheritable Class TouchForm
 
         End If
 
-        ' Every message except &H21 reaches the base handler. Caption presses (&HA1, &HA3, &HA4
-        ' with wParam 2, HTCAPTION) get here without resetting the non-touch time.
+        ' Every message except &H21 and caption presses (&HA1, &HA3, &HA4 with wParam 2,
+        ' HTCAPTION) reaches the base handler.
         MyBase.WndProc(m)
     End Sub
 
