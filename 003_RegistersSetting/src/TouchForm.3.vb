@@ -20,6 +20,7 @@ Partial Public NotInheritable Class TouchForm
         ' Zero until a foreground window other than this panel has been seen, so nothing is
         ' restored before then.
         Static targetLastWindowhandle As IntPtr = IntPtr.Zero ' ダミーのウィンドウハンドル
+        Static attachedThread As Integer = 0
         Static firstFlag As Integer = 1
 
         ' The first tick does the one-time start-up and skips reading the foreground window;
@@ -57,10 +58,14 @@ Partial Public NotInheritable Class TouchForm
 
                 ' アプリケーションごとに、
                 ' スレッドを結び付ける（スイッチバック対策）
-                AttachThreadInput(myThread, _
-                    GetWindowThreadProcessId( _
+                If attachedThread <> 0 Then
+                    AttachThreadInput(myThread, attachedThread, False)
+                End If
+                attachedThread = GetWindowThreadProcessId( _
                         targetWindowHandle, _
-                        0), _
+                        0)
+                AttachThreadInput(myThread, _
+                    attachedThread, _
                     True)
                 targetLastWindowhandle = targetWindowHandle
             End If
