@@ -30,48 +30,48 @@ Public Class TouchPanelShortcutKeyConfigForm
 
             Dim buttnType As Integer = 0
             buttnType = Config.GetButtonType(1)
-            ' Stored codes run over the full list, 0 to 20. Codes 0 to 15 are the same in every
-            ' list. Higher codes move down by num. For example, with both features off, num is 2
+            ' Stored codes run over the full list, 0 to 20. Codes 0 to 16 keep their index.
+            ' Higher codes move down by num. For example, with both features off, num is 2
             ' and stored code 18 (会員) becomes index 16. A negative code shows the blank entry.
-            .ComboBox1.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox1.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(2)
-            .ComboBox2.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox2.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(3)
-            .ComboBox3.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox3.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(4)
-            .ComboBox4.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox4.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(5)
-            .ComboBox5.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox5.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(6)
-            .ComboBox6.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox6.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(7)
-            .ComboBox7.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox7.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(8)
-            .ComboBox8.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox8.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(9)
-            .ComboBox9.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox9.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(10)
-            .ComboBox10.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox10.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(11)
-            .ComboBox11.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox11.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(12)
-            .ComboBox12.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox12.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(13)
-            .ComboBox13.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox13.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(14)
-            .ComboBox14.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox14.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(15)
-            .ComboBox15.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox15.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(16)
-            .ComboBox16.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox16.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(17)
-            .ComboBox17.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox17.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(18)
-            .ComboBox18.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox18.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(19)
-            .ComboBox19.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox19.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             buttnType = Config.GetButtonType(20)
-            .ComboBox20.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 15, buttnType - num, buttnType))
+            .ComboBox20.SelectedIndex = IIf(buttnType < 0, 0, IIf(buttnType > 16, buttnType - num, buttnType))
             .TextBox1.Text = Config.GetButtonText(1)
             .TextBox2.Text = Config.GetButtonText(2)
             .TextBox3.Text = Config.GetButtonText(3)
@@ -119,6 +119,28 @@ Public Class TouchPanelShortcutKeyConfigForm
                 .TextBox18.Visible = False
                 .TextBox19.Visible = False
                 .TextBox20.Visible = False
+            Else
+                .KeyLabel14.Visible = True
+                .KeyLabel15.Visible = True
+                .KeyLabel16.Visible = True
+                .KeyLabel17.Visible = True
+                .KeyLabel18.Visible = True
+                .KeyLabel19.Visible = True
+                .KeyLabel20.Visible = True
+                .ComboBox14.Visible = True
+                .ComboBox15.Visible = True
+                .ComboBox16.Visible = True
+                .ComboBox17.Visible = True
+                .ComboBox18.Visible = True
+                .ComboBox19.Visible = True
+                .ComboBox20.Visible = True
+                .TextBox14.Visible = True
+                .TextBox15.Visible = True
+                .TextBox16.Visible = True
+                .TextBox17.Visible = True
+                .TextBox18.Visible = True
+                .TextBox19.Visible = True
+                .TextBox20.Visible = True
             End If
 
             ' Blocks until the dialog closes. ok is set only by OKButton, just before it calls
@@ -212,7 +234,7 @@ Public Class TouchPanelShortcutKeyConfigForm
             If Not Config.GetMailMemberUse() Then
                 num += 1
             End If
-            If Not DB.ExistsPointChange() Then
+            If Not DB.ExistsPointChange() AndAlso num >= 17 Then
                 num += 1
             End If
         End If
@@ -338,7 +360,7 @@ Public Class TouchPanelShortcutKeyConfigForm
                 num += 1
             End If
             If DB.ExistsPointChange() Then
-                ComboBox17.SelectedIndex = 17
+                ComboBox17.SelectedIndex = 17 - num
                 TextBox17.Text = "クーポン"
             Else
                 ComboBox17.SelectedIndex = 0
