@@ -49,6 +49,7 @@ Public Class UpdateAll
                         Else
                             MsgBoxForm.ShowBox(Nothing, "アップデート", "ダウンロード失敗(1)" & vbCrLf & "-時間を置いて実行をお願いします", "了解", 1, 15)
                         End If
+                        result = -5
                         Return result
                     ElseIf checkdown <> 0 Then
 
