@@ -408,6 +408,11 @@ Public Class UserMasterForm
     Private Sub UpdateData()
         Dim UserCodeNumeric As Double = 0
         If (Double.TryParse(Me.DigitTextBox1.Value, UserCodeNumeric)) AndAlso (UserCodeNumeric > 0) Then
+            Dim RankValue As Byte = 0
+            If (Not Byte.TryParse(Me.DigitTextBox3.Value, RankValue)) Then
+                Me.WriteStatusBar("ランクは0～255で入力してください", Color.Red, 1)
+                Exit Sub
+            End If
             Dim Found As Boolean = False
             If (Not userDR Is Nothing) AndAlso (userDR.Length > 0) Then
                 Dim DR As DataRow
@@ -416,7 +421,7 @@ Public Class UserMasterForm
                         DR("UserName") = Me.TextBox1.Text
                         DR("PasswordText") = Me.DigitTextBox2.Value
                         DR("NameKana") = Me.TextBox2.Text
-                        DR("Rank") = CByte(Me.DigitTextBox3.Value)
+                        DR("Rank") = RankValue
                         If (Me.DateTimePicker1.Checked) Then
                             DR("RegisteredDay") = Me.DateTimePicker1.Value.Date
                         Else
@@ -441,7 +446,7 @@ Public Class UserMasterForm
                     DR("UserName") = Me.TextBox1.Text
                     DR("PasswordText") = Me.DigitTextBox2.Value
                     DR("NameKana") = Me.TextBox2.Text
-                    DR("Rank") = CByte(Me.DigitTextBox3.Value)
+                    DR("Rank") = RankValue
                     If (Me.DateTimePicker1.Checked) Then
                         DR("RegisteredDay") = Me.DateTimePicker1.Value.Date
                     Else
