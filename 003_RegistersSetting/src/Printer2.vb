@@ -777,7 +777,7 @@ Public Class Printer2
             e.Graphics.DrawString(MyString.PadLeft(bill(((page - 1) * 25) + i).emptyContainer.ToString("#,0"), 11), New Font("ＭＳ ゴシック", 9), Brushes.Black, 610, 215 + i * 30)
             e.Graphics.DrawString(MyString.PadLeft(bill(((page - 1) * 25) + i).total.ToString("#,0"), 11), New Font("ＭＳ ゴシック", 9), Brushes.Black, 680, 215 + i * 30)
 
-            e.Graphics.DrawLine(New Pen(Color.Black), 50, 228 + i * 30, 755, 228 + i * 30)
+            e.Graphics.DrawLine(Pens.Black, 50, 228 + i * 30, 755, 228 + i * 30)
 
         Next
 

@@ -351,6 +351,7 @@ Public Class VP880
             owner.Invoke(New ShowpreviewDialog1Invoker(AddressOf ShowPreviewDialog), prv, owner)
         Else
             prv.ShowDialog(owner)
+            prv.Dispose()
         End If
     End Sub
 
@@ -393,6 +394,7 @@ Public Class VP880
             '印刷の実行
             pd.Print()
         End If
+        pd.Dispose()
     End Sub
 
     Private Sub pd_PrintPage(sender As Object, e As System.Drawing.Printing.PrintPageEventArgs)
@@ -543,11 +545,11 @@ Public Class VP880
             e.Graphics.DrawString("仕　入　支　払　一　覧　表", New System.Drawing.Font("ＭＳ ゴシック", 12), Brushes.Black, Single.Parse("326"), Single.Parse("90"))
         End If
 
-        e.Graphics.DrawString("2011/2/26", New System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, Single.Parse("930"), Single.Parse("92"))
+        e.Graphics.DrawString(Now.ToString("yyyy/M/d"), New System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, Single.Parse("930"), Single.Parse("92"))
 
         e.Graphics.DrawString(Config.GetOutSaleSlip4(), New System.Drawing.Font("ＭＳ ゴシック", 11), Brushes.Black, Single.Parse("50"), Single.Parse("115"))
-        e.Graphics.DrawString(Me.bill(Me.page - 1).terminalDay.ToString("M月d日") + "締", New System.Drawing.Font("ＭＳ ゴシック", 10), Brushes.Black, Single.Parse("500"), Single.Parse("115"))
-        e.Graphics.DrawString(Me.bill(Me.page - 1).printDay.ToString("yyyy年M月d日"), New System.Drawing.Font("ＭＳ ゴシック", 10), Brushes.Black, Single.Parse("650"), Single.Parse("115"))
+        e.Graphics.DrawString(Me.bill((Me.page - 1) * 25).terminalDay.ToString("M月d日") + "締", New System.Drawing.Font("ＭＳ ゴシック", 10), Brushes.Black, Single.Parse("500"), Single.Parse("115"))
+        e.Graphics.DrawString(Me.bill((Me.page - 1) * 25).printDay.ToString("yyyy年M月d日"), New System.Drawing.Font("ＭＳ ゴシック", 10), Brushes.Black, Single.Parse("650"), Single.Parse("115"))
 
         If Me.bill((Me.page - 1) * 25).codeType = 1 Then
             e.Graphics.DrawString("  コード    　　　取引先名" + vbCr + vbLf + _
@@ -593,7 +595,7 @@ Public Class VP880
             e.Graphics.DrawString(MyString.PadLeft(Me.bill((Me.page - 1) * 25 + i).emptyContainer.ToString("#,0"), 11), New System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, Single.Parse("610"), Single.Parse(215 + i * 30))
             e.Graphics.DrawString(MyString.PadLeft(Me.bill((Me.page - 1) * 25 + i).total.ToString("#,0"), 11), New System.Drawing.Font("ＭＳ ゴシック", 9), Brushes.Black, Single.Parse("680"), Single.Parse(215 + i * 30))
 
-            e.Graphics.DrawLine(New Pen(Color.Black), 50, 228 + i * 30, 755, 228 + i * 30)
+            e.Graphics.DrawLine(Pens.Black, 50, 228 + i * 30, 755, 228 + i * 30)
 
         Next
 
