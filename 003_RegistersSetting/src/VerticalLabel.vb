@@ -7,7 +7,7 @@ Partial Public Class VerticalLabel
 
 #Region "プロパティ VerticalText"
 
-    Private _text As String
+    Private _text As String = "Text"
     '文字列プロパティ
     <System.ComponentModel.DefaultValue("Text")> _
     Public Property VerticalText() As String
@@ -16,7 +16,7 @@ Partial Public Class VerticalLabel
         End Get
         Set(ByVal value As String)
             Me._text = value
-            Me.SetText()
+            Me.Invalidate()
         End Set
     End Property
 
@@ -34,7 +34,7 @@ Partial Public Class VerticalLabel
         End Get
         Set(ByVal value As Single)
             _textFontSize = value
-            Me.SetText()
+            Me.Invalidate()
         End Set
     End Property
 #End Region
@@ -48,7 +48,7 @@ Partial Public Class VerticalLabel
         End Get
         Set(ByVal value As Single)
             _textX = value
-            Me.SetText()
+            Me.Invalidate()
         End Set
     End Property
 #End Region
@@ -62,32 +62,33 @@ Partial Public Class VerticalLabel
         End Get
         Set(ByVal value As Single)
             _textY = value
-            Me.SetText()
+            Me.Invalidate()
         End Set
     End Property
 #End Region
 
     ''' <summary>
     ''' Draws _text in black at (_textX, _textY) with a new Graphics each time. Every property
-    ''' setter calls it so a change shows at once, and Paint calls it so the text returns after a
-    ''' repaint.
+    ''' setter invalidates the control so a change shows at once, and Paint calls it so the text
+    ''' returns after a repaint.
     ''' </summary>
     Private Sub SetText()
         'Graphicsオブジェクトの作成
-        Dim g As Graphics = Me.CreateGraphics()
-        'Fontオブジェクトの作成
-        Dim f As New Font("ＭＳ ゴシック", _textFontSize)
+        Using g As Graphics = Me.CreateGraphics()
+            'Fontオブジェクトの作成
+            Using f As New Font("ＭＳ ゴシック", _textFontSize)
 
-        'StringFormatオブジェクトの作成
-        Dim sf As New StringFormat()
-        ' DirectionVertical lays the characters out in a column, top to bottom.
-        sf.FormatFlags = StringFormatFlags.DirectionVertical
-        '文字を描く
-        g.DrawString(_text, f, System.Drawing.Brushes.Black, _textX, _textY, sf)
+                'StringFormatオブジェクトの作成
+                Using sf As New StringFormat()
+                    ' DirectionVertical lays the characters out in a column, top to bottom.
+                    sf.FormatFlags = StringFormatFlags.DirectionVertical
+                    '文字を描く
+                    g.DrawString(_text, f, System.Drawing.Brushes.Black, _textX, _textY, sf)
+                End Using
 
-        'リソースを解放する
-        f.Dispose()
-        g.Dispose()
+                'リソースを解放する
+            End Using
+        End Using
     End Sub
 
     Private Sub VerticalLabel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
