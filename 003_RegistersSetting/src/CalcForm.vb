@@ -25,6 +25,7 @@ Public NotInheritable Class CalcForm
     Public Shared Function ShowForm(ByVal parent As System.Windows.Forms.Form, Optional ByVal title As String = "処理中", Optional ByVal buttonVisible As Boolean = True) As Integer
         Dim rc As Integer = 1
         cancelFlag = 0
+        If _instance.IsDisposed Then _instance = New CalcForm()
         With _instance
             .Text = title
             .Label1.Text = ""

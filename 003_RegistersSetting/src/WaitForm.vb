@@ -25,6 +25,8 @@ Public NotInheritable Class WaitForm
         ' The flag is reset on every call, even when the form is already showing.
         cancelFlag = 0
 
+        If _instance.IsDisposed Then _instance = New WaitForm()
+
         With _instance
 
             If Not .Visible Then
