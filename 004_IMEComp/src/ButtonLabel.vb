@@ -148,7 +148,7 @@ Public Class ButtonLabel
     <DefaultValue(False)> _
     Public Property RadioButtonState() As Boolean
         Get
-            Return IIf(_radioButton > 0, True, False)
+            Return IIf((_radioButton And 2) <> 0, True, False)
         End Get
         Set(ByVal Value As Boolean)
             If Value = False Then
