@@ -74,9 +74,11 @@ Public Class ClientCom
         Dim err As String
         Dim res As String = Nothing
         err = Nothing
-        If SendString("ISALIVE", timeout) = 0 AndAlso ReceiveString(res, err, timeout) = 0 AndAlso res = "OK" Then
-            Return True
-        End If
+        SyncLock Me.syncSocketObject
+            If SendString("ISALIVE", timeout) = 0 AndAlso ReceiveString(res, err, timeout) = 0 AndAlso res = "OK" Then
+                Return True
+            End If
+        End SyncLock
         Return False
     End Function
 
