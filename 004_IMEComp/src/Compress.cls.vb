@@ -31,10 +31,10 @@ Public Class Compress
 
         Do
             readLen = defs.Read(buffer, 0, buffer.Length)
-            list.AddRange(buffer)
-        Loop While (readLen = buffer.Length)
+            list.AddRange(New ArraySegment(Of Byte)(buffer, 0, readLen))
+        Loop While (readLen > 0)
 
-        empty = list.GetRange(0, list.Count - buffer.Length + readLen).ToArray()
+        empty = list.GetRange(0, list.Count).ToArray()
         defs.Close()
         ios.Close()
         Return empty
