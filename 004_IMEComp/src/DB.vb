@@ -91,7 +91,7 @@ Public Class DB
 
 	'データベースをオープンする
 	Private Overloads Shared Function openDB() As Integer
-		Dim ret As Integer = 1
+		Dim ret As Integer = 0
 
 		SyncLock syncObject
 			If stockPath IsNot Nothing Then
@@ -336,8 +336,12 @@ Public Class DB
 					' table matches the emptied file.
 					db = New DAO.DBEngine().Workspaces(0).OpenDatabase(stockPath(0))
 
-					db.Execute("DELETE * FROM StockMaster")
-					db.TableDefs.Item("StockMaster").Fields.Refresh()
+					Try
+						db.Execute("DELETE * FROM StockMaster")
+						db.TableDefs.Item("StockMaster").Fields.Refresh()
+					Finally
+						db.Close()
+					End Try
 
 					result = openDB( _
 					 cnString2 + stockPath(0) _
