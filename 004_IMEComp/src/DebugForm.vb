@@ -34,6 +34,7 @@ Public Class DebugForm
 		'プロセスＩＤを取得
 		Static iPId As Integer = GetWindowThreadProcessId(Me.Handle, 0)
 		Static sid_Old As IntPtr = IntPtr.Zero
+		Static attachedTid As Integer = 0
 
 		Static fst As Integer = 1
 
@@ -51,7 +52,11 @@ Public Class DebugForm
 			If targetWindowHandle <> sid_Old Then
 				' Joining input queues with the foreground thread lets SetForegroundWindow work
 				' from this process.
-				AttachThreadInput(iPId, GetWindowThreadProcessId(targetWindowHandle, 0), True)
+				If attachedTid <> 0 Then
+					AttachThreadInput(iPId, attachedTid, False)
+				End If
+				attachedTid = GetWindowThreadProcessId(targetWindowHandle, 0)
+				AttachThreadInput(iPId, attachedTid, True)
 				sid_Old = targetWindowHandle
 			End If
 		End If
@@ -118,7 +123,7 @@ Public Class DebugForm
 			' The window is seldom shown, so without a handle every thread gets here: one at a time.
 			SyncLock _instance
 			If _instance.TextBox1.Text.Length + text.Length > 30000 Then
-				_instance.TextBox1.Text = text + _instance.TextBox1.Text.Substring(0, _instance.TextBox1.Text.Length - text.Length)
+				_instance.TextBox1.Text = text + _instance.TextBox1.Text.Substring(0, Math.Max(0, _instance.TextBox1.Text.Length - text.Length))
 			Else
 				_instance.TextBox1.Text = text + _instance.TextBox1.Text
 			End If
@@ -138,7 +143,7 @@ Public Class DebugForm
 			' The window is seldom shown, so without a handle every thread gets here: one at a time.
 			SyncLock _instance
 			If _instance.TextBox1.Text.Length + text.Length > 30000 Then
-				_instance.TextBox1.Text = text + vbCrLf + _instance.TextBox1.Text.Substring(0, _instance.TextBox1.Text.Length - text.Length)
+				_instance.TextBox1.Text = text + vbCrLf + _instance.TextBox1.Text.Substring(0, Math.Max(0, _instance.TextBox1.Text.Length - text.Length - vbCrLf.Length))
 			Else
 				_instance.TextBox1.Text = text + vbCrLf + _instance.TextBox1.Text
 			End If
