@@ -71,7 +71,7 @@ Public Class MyLog
                 _dbgLog.SetInit(basePath & wkFile, wkSize, wkNum, 0)
                 WriteLog("設定再読", MyLog.LogType.dbg)
             End If
-            ConfigFileIO.ReadWriteBinIniFile("Log", "ErrFileName", ".\..\log\dbg.log", wkFile, (basePath & configPath), password)
+            ConfigFileIO.ReadWriteBinIniFile("Log", "ErrFileName", ".\..\log\err.log", wkFile, (basePath & configPath), password)
             ConfigFileIO.ReadWriteBinIniFile("Log", "ErrFileSize", 1400000, wkSize, (basePath & configPath), password)
             ConfigFileIO.ReadWriteBinIniFile("Log", "ErrFileNum", 999, wkNum, (basePath & configPath), password)
             If (_errLog Is Nothing) Then
@@ -81,7 +81,7 @@ Public Class MyLog
                 _errLog.SetInit(basePath & wkFile, wkSize, wkNum, 0)
                 WriteLog("設定再読", MyLog.LogType.err)
             End If
-            ConfigFileIO.ReadWriteBinIniFile("Log", "OpeFileName", ".\..\log\dbg.log", wkFile, (basePath & configPath), password)
+            ConfigFileIO.ReadWriteBinIniFile("Log", "OpeFileName", ".\..\log\ope.log", wkFile, (basePath & configPath), password)
             ConfigFileIO.ReadWriteBinIniFile("Log", "OpeFileSize", 1400000, wkSize, (basePath & configPath), password)
             ConfigFileIO.ReadWriteBinIniFile("Log", "OpeFileNum", 999, wkNum, (basePath & configPath), password)
             If (_opeLog Is Nothing) Then
