@@ -216,12 +216,17 @@ Public NotInheritable Class MsgBoxForm
         f.Button1.Focus()
 
         If picType = 1 Then
+            f.PictureBox1.Image = Nothing
             f.PictureBox1.Visible = True
             ' The icon is 36 wide at left 12, so the text starts at 36 + 24 = 60, which leaves a
             ' 12 pixel gap.
             f.MessageLabel.Left = f.PictureBox1.Width + 24
             f.Label1.Left = f.PictureBox1.Width + 24
         ElseIf picType = 2 Then
+            f.PictureBox1.Image = Drawing.SystemIcons.Warning.ToBitmap()
+            f.PictureBox1.Visible = True
+            f.MessageLabel.Left = f.PictureBox1.Width + 24
+            f.Label1.Left = f.PictureBox1.Width + 24
         Else
             f.PictureBox1.Visible = False
             f.MessageLabel.Left = 12
