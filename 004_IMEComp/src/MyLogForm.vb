@@ -14,6 +14,7 @@ Public Class MyLogForm
     Private _logFileSizeMax As Long = 1400000
     Private _logFileBackupNum As Integer = 999
     Private _showFlg As Integer
+    Private ReadOnly _writeLock As New Object()
 
     Public Sub New()
         MyBase.New()
@@ -83,15 +84,15 @@ Public Class MyLogForm
         WriteLog = 0
         Try
             Dim log As String
-            SyncLock message
+            SyncLock _writeLock
                 ' Line format: a 14-digit year-to-second stamp, ">", the message, then CRLF.
                 log = Format(DateTime.Now, "yyyyMMddHHmmss") & ">" & message & vbCrLf
                 WriteLog = WriteFile(_logFileName, log)
-                ' Any non-zero flag counts as True.
-                If (_showFlg) Then
-                    Call ShowMessage(log)
-                End If
             End SyncLock
+            ' Any non-zero flag counts as True.
+            If (_showFlg) Then
+                Call ShowMessage(log)
+            End If
         Catch
             WriteLog = 1
         Finally
@@ -151,7 +152,7 @@ Public Class MyLogForm
         dirName = Path.GetDirectoryName(fileName)
         ' A missing log folder is created on write, so the configured folder need not exist
         ' beforehand.
-        If Not (Directory.Exists(dirName)) Then
+        If Not String.IsNullOrEmpty(dirName) AndAlso Not (Directory.Exists(dirName)) Then
             Directory.CreateDirectory(dirName)
         End If
         'ファイルにデータを書く
