@@ -17,7 +17,18 @@ Public Class MyRound
     End Function
     Public Shared Function Round(ByVal value As Double, ByVal flag As Integer, ByVal figures As Integer) As Double
         Dim r As Double = 0.0
-        r = Round(value * Math.Pow(10, figures * -1), flag) / Math.Pow(10, figures * -1)
+        r = RoundDouble(value * Math.Pow(10, figures * -1), flag) / Math.Pow(10, figures * -1)
+        Return r
+    End Function
+    Private Shared Function RoundDouble(ByVal value As Double, ByVal flag As Integer) As Double
+        Dim r As Double = 0.0
+        If flag = 9 Then
+            r = Int(Math.Abs(value) * -1) * (Math.Sign(value) * -1)
+        ElseIf flag = 5 Then
+            r = Fix(value + 0.5 * Math.Sign(value))
+        ElseIf flag = 0 Then
+            r = Fix(value)
+        End If
         Return r
     End Function
 End Class
