@@ -71,12 +71,11 @@ Public Class ESCPOS
         PrintNormal(job, CMD_ESC & "|100uF")
         If item IsNot Nothing Then
             For i As Integer = 0 To item.Length - 1
-                PrintNormal(job, If(item(i) IsNot Nothing AndAlso item(i).IndexOf("合　計") > 0, CMD_ESC & "|3C", "") & item(i) & vbNewLine & CMD_ESC & "|150uF")
+                PrintNormal(job, If(item(i) IsNot Nothing AndAlso item(i).IndexOf("合　計") >= 0, CMD_ESC & "|3C", "") & item(i) & vbNewLine & CMD_ESC & "|150uF")
             Next
         End If
-        ' As POSPrinter does, the last footer1 element is not printed.
         If footer1 IsNot Nothing Then
-            For i As Integer = 0 To footer1.Length - 2
+            For i As Integer = 0 To footer1.Length - 1
                 PrintNormal(job, CMD_ESC & "|N" & CMD_ESC & "|rA" & footer1(i) & vbNewLine)
             Next
         End If

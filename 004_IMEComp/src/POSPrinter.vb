@@ -393,7 +393,7 @@ Public Class POSPrinter
                     .RecLineChars = 42
                     For i = 0 To item.Length - 1
                         If (type And 1) <> 0 Then
-                            If item(i).IndexOf("合　計") > 0 Then
+                            If item(i).IndexOf("合　計") >= 0 Then
                                 .PrintNormal(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, CMD_ESC & "|3C" & item(i) & vbNewLine)
                                 .PrintNormal(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, CMD_ESC & "|150uF")
                             Else
@@ -409,10 +409,9 @@ Public Class POSPrinter
 
                 '   フッタ（１）
                 If Not footer1 Is Nothing AndAlso footer1.Length > 0 Then
-                    If footer1.Length > 1 Then
-                        ' The loop runs to Length - 2, so the last footer1 element is never
-                        ' printed and a single-element array prints nothing.
-                        For i = 0 To footer1.Length - 2
+                    If footer1.Length > 0 Then
+                        ' The loop runs to Length - 1, so every footer1 element is printed.
+                        For i = 0 To footer1.Length - 1
                             If (type And 1) <> 0 Then
                                 .PrintNormal(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, CMD_ESC & "|N" & CMD_ESC & "|rA" & footer1(i) & vbNewLine)
                             End If
@@ -529,9 +528,7 @@ Public Class POSPrinter
                 ' (2) プリンタ排他制御開始
                 .TransactionPrint(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, OPOSPOSPrinter_CCO.OposPrinter.PTR_TP_TRANSACTION)
                 If .ResultCode <> 0 Then
-                    ' Here, and in WriteCoupon, a failed transaction start shows a message box
-                    ' instead of filling errMsg.
-                    MsgBox("プリンタが使用できません。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
+                    errMsg = "プリンタが使用できません。"
                     ret = 5
                     Exit Try
                 End If
@@ -576,7 +573,7 @@ Public Class POSPrinter
                 End If
 
                 ' .RecLineRotation = True  'だとうまくいかなかった
-                If Not .CapRecRight90 OrElse InStr(.RecBarCodeRotationList, "R90") < 0 Then
+                If Not .CapRecRight90 OrElse InStr(.RecBarCodeRotationList, "R90") = 0 Then
                     If (type And 4) = 0 Then
                         .PrintNormal(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, vbNewLine & CMD_ESC & "|150uF")
                         .PrintNormal(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, CMD_ESC & "|cA" & CMD_ESC & "|4C" & CMD_ESC & "|bC" & "  領 収 書  " & vbNewLine)
@@ -772,9 +769,9 @@ Public Class POSPrinter
                     Exit Try
                 End If
 
-                ' The method refuses only when the printer lacks right-90 rotation and its barcode
-                ' rotation list contains "R90". Every other printer goes on to RotatePrint below.
-                If Not .CapRecRight90 AndAlso InStr(.RecBarCodeRotationList, "R90") > 0 Then
+                ' The method refuses when the printer lacks right-90 rotation or its barcode
+                ' rotation list lacks "R90". Every other printer goes on to RotatePrint below.
+                If Not .CapRecRight90 OrElse InStr(.RecBarCodeRotationList, "R90") = 0 Then
                     errMsg = "このプリンタには回転印字機能がないので動作できません。"
                     ret = 6
                     Exit Try
@@ -783,7 +780,7 @@ Public Class POSPrinter
                 ' (2) プリンタ排他制御開始
                 .TransactionPrint(OPOSPOSPrinter_CCO.OposPrinter.PTR_S_RECEIPT, OPOSPOSPrinter_CCO.OposPrinter.PTR_TP_TRANSACTION)
                 If .ResultCode <> 0 Then
-                    MsgBox("プリンタが使用できません。", MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation)
+                    errMsg = "プリンタが使用できません。"
                     ret = 5
                     Exit Try
                 End If
@@ -1400,6 +1397,9 @@ Public Class POSPrinter
                             'Printing Not Implemented for this type of paper.
                             ret = 6
                         End If
+                        errMsg = "プリンタへの出力に失敗しました。"
+                        .ClearOutput()
+                        Exit Try
                     Else
                         ' 改行拡張（必須）
                         .PrintNormal(2, CMD_ESC & "|2B")
