@@ -220,6 +220,7 @@ Public Class ScreenForm
         If _form IsNot Nothing Then
             If _form.InputLabel0.InvokeRequired Then
                 _form.InputLabel0.Invoke(New ShowInputCallBack(AddressOf ShowInput), strInput)
+                Exit Sub
             Else
                 _input = strInput
                 _form.InputLabel0.Text = ""
@@ -297,10 +298,15 @@ Public Class ScreenForm
         End If
         '画像ファイルを読み込む
         Dim fs As New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-        Dim img_width As Integer = System.Drawing.Image.FromStream(fs).Width  '幅取得
-        Dim img_height As Integer = System.Drawing.Image.FromStream(fs).Height 'Height取得
-        Dim img2 As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
-        fs.Close()
+        Dim img2 As System.Drawing.Image = Nothing
+        Try
+            img2 = System.Drawing.Image.FromStream(fs)
+        Catch
+            fs.Close()
+            Throw
+        End Try
+        Dim img_width As Integer = img2.Width  '幅取得
+        Dim img_height As Integer = img2.Height 'Height取得
 
         ' The drawn picture is held to at most 640x480 and never larger than the client area.
         Dim newWidth As Integer = 640
@@ -323,7 +329,7 @@ Public Class ScreenForm
                 '横が長い場合は、縦横比を保って高さを縮めます。
                 newHeight = ((img_height * newWidth) / img_width)
             Else
-                newWidth = ((img_width * Me.Height) / img_height)
+                newWidth = ((img_width * newHeight) / img_height)
             End If
         End If
 
@@ -335,6 +341,7 @@ Public Class ScreenForm
         ' Only the drawn copy in img is kept as the background; img2 and the Graphics are released
         ' here.
         img2.Dispose()
+        fs.Close()
         g.Dispose()
         Me.BackgroundImage = img
     End Sub
