@@ -130,11 +130,9 @@ Public Class SplashForm
             '画像の幅と高さを取得する
             Dim fs As New IO.FileStream( _
                 filePath, IO.FileMode.Open, IO.FileAccess.Read)
-            Dim imgWidthOrg As Integer = Image.FromStream(fs).Width '元の幅
-            Dim imgHeightOrg As Integer = Image.FromStream(fs).Height '元の高さ
-
             Dim img As Image = Image.FromStream(fs)
-            fs.Close()
+            Dim imgWidthOrg As Integer = img.Width '元の幅
+            Dim imgHeightOrg As Integer = img.Height '元の高さ
 
             Dim imgHeight As Integer = bmp.Height
             Dim imgWidth As Integer = bmp.Width
@@ -158,6 +156,7 @@ Public Class SplashForm
             g.DrawImage(img, left, top, imgWidth, imgHeight)
 
             img.Dispose()
+            fs.Close()
 
             g.Dispose()
 
@@ -189,6 +188,7 @@ Public Class SplashForm
         If _form.MessageLabel.InvokeRequired Then
             _form.MessageLabel.Invoke( _
                 New ShowMessageCallBack(AddressOf SplashForm.ShowMessage), New Object() {strMessage})
+            Exit Sub
         Else
             _form.MessageLabel.Text = strMessage
         End If
@@ -331,6 +331,7 @@ Public Class SplashForm
     Private _resizingFlag As Boolean = False
 
     Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+        MyBase.OnResize(e)
         If Me.WindowState = FormWindowState.Maximized Then Return
 
         If _initializedComponentFlag = False Then Return
