@@ -119,8 +119,12 @@ Public Class Tmp1Form
     Const WM_GRAPHNOTIFY As Integer = &H8001
     <System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.LinkDemand, Flags:=System.Security.Permissions.SecurityPermissionFlag.UnmanagedCode)> _
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.Msg = &H84 And m.Result.ToInt32 = 1 Then
-            m.Result = New System.IntPtr(2)
+        If m.Msg = &H84 Then
+            MyBase.WndProc(m)
+            If m.Result.ToInt32 = 1 Then
+                m.Result = New System.IntPtr(2)
+            End If
+            Return
         ElseIf m.Msg = WM_GRAPHNOTIFY Then
             If mevtx Is Nothing = False Then
 
@@ -164,7 +168,14 @@ Public Class Tmp1Form
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         With Me.PictureBox1
+            If .Image Is Nothing = False AndAlso .Image.Size = .Size Then
+                Exit Sub
+            End If
+            Dim oldImage As Image = .Image
             .Image = New Bitmap(.Width, .Height)
+            If oldImage Is Nothing = False Then
+                oldImage.Dispose()
+            End If
         End With
         Dim g As Graphics = Graphics.FromImage(Me.PictureBox1.Image)
 
