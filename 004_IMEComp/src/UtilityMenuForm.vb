@@ -7,6 +7,7 @@ Public Class UtilityMenuForm
     Private Shared _password As String = Nothing
 
     Private Shared _form As Form = Nothing
+    Private Shared _argsRead As Boolean = False
 
     ''' <summary>
     ''' Unparsed or absent version parts stay 0.
@@ -26,8 +27,8 @@ Public Class UtilityMenuForm
         _path = path
         _password = password
 
-        ' Each new instance parses the command line again and runs StartUtility again, so a menu
-        ' number given at launch is acted on once more. It may also overwrite the path and
+        ' Only the first instance parses the command line and runs StartUtility, so a menu
+        ' number given at launch is acted on once. That first instance may overwrite the path and
         ' password passed to this method.
         If (_form Is Nothing OrElse (Not _form Is Nothing AndAlso _form.IsDisposed)) Then
             _form = New UtilityMenuForm
@@ -48,6 +49,11 @@ Public Class UtilityMenuForm
 
     Public Sub New()
         InitializeComponent()
+
+        If (_argsRead) Then
+            Return
+        End If
+        _argsRead = True
 
         Dim cmds As String() = System.Environment.GetCommandLineArgs
 
@@ -195,7 +201,11 @@ Public Class UtilityMenuForm
     End Sub
 
     Private Sub MeClose()
-        Me.Close()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf MeClose))
+        Else
+            Me.Close()
+        End If
     End Sub
 
     Private Sub StartUtility(ByVal menuNo As String)
@@ -229,11 +239,11 @@ Public Class UtilityMenuForm
         Dim rtn As Boolean = False
         If (_newMajorVersion < majorVersion) Then
             ' 終了版が未更新対象版より小さい場合は未対応
-        ElseIf (_newMinorVersion < minorVersion) Then
+        ElseIf (_newMajorVersion = majorVersion) AndAlso (_newMinorVersion < minorVersion) Then
             ' 終了版が未更新対象版より小さい場合は未対応
-        ElseIf (_newMajorRevision < majorRevision) Then
+        ElseIf (_newMajorVersion = majorVersion) AndAlso (_newMinorVersion = minorVersion) AndAlso (_newMajorRevision < majorRevision) Then
             ' 終了版が未更新対象版より小さい場合は未対応
-        ElseIf (_newMinorRevision < minorRevision) Then
+        ElseIf (_newMajorVersion = majorVersion) AndAlso (_newMinorVersion = minorVersion) AndAlso (_newMajorRevision = majorRevision) AndAlso (_newMinorRevision < minorRevision) Then
             ' 終了版が未更新対象版より小さい場合は未対応
         Else
             If (_preMajorVersion < majorVersion) Then

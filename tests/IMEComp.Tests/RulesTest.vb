@@ -36,10 +36,10 @@ Public Class RulesTest
         Assert.True(CBool(Invoke("CheckVR", 0, 1, 0, 62)))
         Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 60)))
         Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 76)))
-        ' each part of new is compared on its own, so 0.2.0.10 is below step 0.1.0.44
+        ' new is compared part by part from the first, as pre is, so 0.2.0.10 is above step 0.1.0.44
         SetVersion("pre", 0, 0, 0, 0)
         SetVersion("new", 0, 2, 0, 10)
-        Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 44)))
+        Assert.True(CBool(Invoke("CheckVR", 0, 1, 0, 44)))
     End Sub
 
     <Fact>
