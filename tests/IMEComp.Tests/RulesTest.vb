@@ -5,7 +5,7 @@ Imports System.Text
 ' Mono's forms share one X11 driver: no two tests show forms at the same time (the message-box test's timer answers any box).
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes.</summary>
+''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes, debug log.</summary>
 Public Class RulesTest
 
     Private Shared Function Invoke(name As String, ParamArray args() As Object) As Object
@@ -114,5 +114,18 @@ Public Class RulesTest
         Assert.Equal(60, heights.Count)
         Assert.All(heights, Sub(h) Assert.Equal(heights(0), h))
         Assert.Empty(layoutFaults)
+    End Sub
+
+    <Fact>
+    Public Sub DebugLogKeepsItsLengthOnceFull()
+        ' 3000 lines of 10 characters and a line break: the newest stays on top, and the box does not grow past 30000
+        DebugForm.ClearText()
+        For i As Integer = 1 To 3000
+            DebugForm.AddTextLine("line " & i.ToString("00000"))
+        Next
+        Dim form = DirectCast(GetType(DebugForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        Dim text As String = form.Controls.Find("TextBox1", True)(0).Text
+        Assert.StartsWith("line 03000" & vbCrLf & "line 02999" & vbCrLf, text)
+        Assert.InRange(text.Length, 29990, 30000)
     End Sub
 End Class
