@@ -114,4 +114,26 @@ Public Class NewInstallJobsTest
         screen.Close()
     End Sub
 
+    <Fact>
+    Public Sub J64_RightClickOnATableWhileTheScreenWasBusyIsAnswered()
+        Dim screen As New MainForm()
+        screen.Show()
+        Dim tile As Label = DirectCast(screen.Controls.Find("Table3", True)(0), Label)
+        WaitFor(Function() tile.Text.Contains("予約無し"))
+        Assert.Equal(0, DB.PutOrderCustomerInfo("0", "2", "1", "0", "clerk", "0", {3}))
+        ' the screen is busy past the next poll, which finds table 3 taken, and then the clerk's
+        ' right click on it is handled; a right click still waiting after 15 seconds is stopped
+        Threading.Thread.Sleep(5000)
+        Dim screenThread As Threading.Thread = Threading.Thread.CurrentThread
+        Dim answered As New Threading.ManualResetEvent(False)
+        Dim watch As New Threading.Thread(Sub() If Not answered.WaitOne(15000) Then screenThread.Interrupt())
+        watch.Start()
+        TableMonitor.RightClick(tile, screen)
+        answered.Set()
+        Assert.Contains("選択してください", answers.Prompts)
+        WaitFor(Function() tile.Text.Contains("[0000000001]"))
+        Assert.Contains("[0000000001]", tile.Text)
+        screen.Close()
+    End Sub
+
 End Class
