@@ -82,6 +82,12 @@ Public Class RulesTest
     End Sub
 
     <Fact>
+    Public Sub MyRoundRoundsACaseCostBeyondTheIntegerRange()
+        ' a case of 24 at a unit cost of 100,000 yen, rounded to thousandths as the price masters do
+        Assert.Equal(2400000.0, MyRound.Round(100000.0 * 24, 5, -3))
+    End Sub
+
+    <Fact>
     Public Sub MessageBoxesKeepTheirButtonHeightBoxAfterBox()
         ' one-, two- and three-button boxes in turn, with texts of other lengths, each answered with its first button as it shows;
         ' the button heights are read then, and each row is checked: 6 pixels between buttons, the last one inside the box
