@@ -178,8 +178,8 @@ Public Class CreateTable
         End If
         ' Names are bracketed, so table and column names may contain spaces.
         Dim sql As String = "ALTER TABLE [" & tableName & "] ADD COLUMN [" & column & "] BIT"
+        Dim db As dao.Database = Nothing
         Try
-            Dim db As dao.Database
             db = New dao.DBEngine().Workspaces(0).OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
             db.Execute(sql)
             ' Refresh makes the column added by the SQL visible in TableDefs before its properties
@@ -229,6 +229,9 @@ Public Class CreateTable
         Catch ex As Exception
             MsgBox("失敗 位置" & vbCrLf & ex.Message & vbCrLf & path & vbCrLf & sql)
         Finally
+            If Not db Is Nothing Then
+                db.Close()
+            End If
         End Try
     End Sub
 
@@ -239,8 +242,8 @@ Public Class CreateTable
             MsgBox("失敗 位置 パスか問合分がない")
             Return
         End If
+        Dim db As dao.Database = Nothing
         Try
-            Dim db As dao.Database
             db = New dao.DBEngine().Workspaces(0).OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
             ' Any SQL is accepted. The table and column arguments only drive the refresh and
             ' repositioning that follow.
@@ -263,6 +266,9 @@ Public Class CreateTable
         Catch ex As Exception
             MsgBox("失敗 位置" & vbCrLf & ex.Message & vbCrLf & path & vbCrLf & query)
         Finally
+            If Not db Is Nothing Then
+                db.Close()
+            End If
         End Try
     End Sub
 
@@ -281,9 +287,13 @@ Public Class CreateTable
         End If
         ' Access
         Dim db As dao.Database = New dao.DBEngine().Workspaces(0).OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
-        db.TableDefs.Item(tableName).Fields(column).OrdinalPosition = pos
-        db.TableDefs.Item(tableName).Fields.Refresh()
-        MsgBox("完了 位置")
+        Try
+            db.TableDefs.Item(tableName).Fields(column).OrdinalPosition = pos
+            db.TableDefs.Item(tableName).Fields.Refresh()
+            MsgBox("完了 位置")
+        Finally
+            db.Close()
+        End Try
     End Sub
 
 
@@ -308,14 +318,18 @@ Public Class CreateTable
         strQuery = ""
 
         db = workspace.OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
-        strQuery = commandText
+        Try
+            strQuery = commandText
 
-        db.Execute(strQuery)
-        db.TableDefs.Item(tableName).Fields.Refresh()
-        db.TableDefs.Item(tableName).Fields(column).OrdinalPosition = pos
-        db.TableDefs.Item(tableName).Fields.Refresh()
+            db.Execute(strQuery)
+            db.TableDefs.Item(tableName).Fields.Refresh()
+            db.TableDefs.Item(tableName).Fields(column).OrdinalPosition = pos
+            db.TableDefs.Item(tableName).Fields.Refresh()
 
-        MsgBox("完了 位置")
+            MsgBox("完了 位置")
+        Finally
+            db.Close()
+        End Try
     End Sub
 
     Public Sub CreateTable20110404(ByVal path As String, ByVal commandText As String, ByVal tableName As String)
@@ -381,11 +395,11 @@ Public Class CreateTable
 
 
     Public Sub modfy20130920()
+        Dim db As dao.Database = Nothing
         Try
             ' Relative to the process working directory, not to the executable's folder.
             Dim path As String = ".\..\data\db\outstore.mdb"
             Dim tableName As String = "OutStoreSlipMaster"
-            Dim db As dao.Database
             db = New dao.DBEngine().Workspaces(0).OpenDatabase(path, False, False, ";pwd=YOUR_DB_PASSWORD")
 
             ' UnicodeCompressionの設定
@@ -411,6 +425,8 @@ Public Class CreateTable
                 prop = Nothing
             End If
             db.TableDefs(tableName).Fields.Refresh()
+            db.Close()
+            db = Nothing
 
 
             ' 既存データの空白が入っているため、スペースを引く
@@ -472,7 +488,9 @@ Public Class CreateTable
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-
+            If Not db Is Nothing Then
+                db.Close()
+            End If
         End Try
     End Sub
 
