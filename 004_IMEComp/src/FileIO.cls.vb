@@ -46,12 +46,15 @@ Public Class FileIO
         Else
             Dim fsSource As FileStream = New FileStream(filePatn, FileMode.Open, FileAccess.Read)
             Dim zstmDec As GZipStream = New GZipStream(fsSource, CompressionMode.Decompress)
-            '展開したデータを読み込む
-            Dim msDst As MemoryStream = New MemoryStream()
-            zstmDec.CopyTo(msDst)
-            byData = msDst.ToArray()
-            zstmDec.Close()
-            fsSource.Close()
+            Try
+                '展開したデータを読み込む
+                Dim msDst As MemoryStream = New MemoryStream()
+                zstmDec.CopyTo(msDst)
+                byData = msDst.ToArray()
+            Finally
+                zstmDec.Close()
+                fsSource.Close()
+            End Try
             Return byData
         End If
 
@@ -129,10 +132,12 @@ Public Class FileIO
             Dim bin_enc As Byte() = Encrypt.EncryptBuffer(bin_u8, password)
 
             Dim dir As String = IO.Path.GetDirectoryName(path)
-            If Not System.IO.Directory.Exists(dir) Then
+            If Not String.IsNullOrEmpty(dir) AndAlso Not System.IO.Directory.Exists(dir) Then
                 System.IO.Directory.CreateDirectory(dir)
             End If
-            WriteFile(path, bin_enc, False)
+            If WriteFile(path, bin_enc, False) <> 0 Then
+                result = 1
+            End If
 
         Catch ex As Exception
             result = 1
