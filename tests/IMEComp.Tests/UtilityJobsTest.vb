@@ -96,6 +96,23 @@ Public Class UtilityJobsTest
     End Sub
 
     <Fact>
+    Public Sub U4_LinesLoggedFromSeveralThreadsAtOnceAllReachTheFile()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "u4_" & Guid.NewGuid().ToString("N"), "com.log")
+        Dim log As New MyLogForm(file)
+
+        ' as the server's connection threads log each their own line
+        Dim threads As Threading.Thread() = Enumerable.Range(0, 8).Select(Function(t) New Threading.Thread(
+            Sub()
+                For i As Integer = 1 To 100
+                    log.WriteLog("received " & t & "-" & i)
+                Next
+            End Sub)).ToArray()
+        Array.ForEach(threads, Sub(thread) thread.Start())
+        Array.ForEach(threads, Sub(thread) thread.Join())
+        Assert.Equal(800, IO.File.ReadAllLines(file).Length)
+    End Sub
+
+    <Fact>
     Public Sub U5_Menu6ReturnsAndMenu8OpensTmp1Form()
         Dim menu As New UtilityMenuForm()
         menu.Show()
