@@ -32,4 +32,27 @@ Public Class TouchScreensTest
         register.Close()
     End Sub
 
+    <Fact>
+    Public Sub AKeyRenamedAfterTheTouchMasterIsSavedKeepsItsGoods()
+        Dim goods As DataRow = Nothing
+        Assert.Equal(0, DB.GetTouchPanelNewDR(goods))
+        goods("Page") = 1 : goods("Num") = 1 : goods("Name") = "生ビール" : goods("CodeType") = 1 : goods("Code") = 4901234567894
+        Assert.Equal(0, DB.PutTouchPanel({goods}))
+
+        Dim master As New SettingTouchForm()
+        master.ShowForm(Nothing, 1)
+        Invoke(master, "F10Button_Click")
+        master.Controls.Find("ButtonTextBox", True)(0).Text = "生"
+        Invoke(master, "InputBox_KeyPress", 1)
+        Invoke(master, "F10Button_Click")
+        master.Dispose()
+
+        Dim rows As DataRow() = Nothing
+        Assert.Equal(0, DB.GetTouchPanel(rows))
+        Dim key As DataRow = rows.Single(Function(r) CInt(r("Page")) = 1 AndAlso CInt(r("Num")) = 1)
+        Assert.Equal("生", key("Name").ToString())
+        Assert.Equal(4901234567894.0, CDbl(key("Code")))
+        Assert.Equal(1, CInt(key("CodeType")))
+    End Sub
+
 End Class
