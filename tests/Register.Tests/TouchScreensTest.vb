@@ -55,4 +55,15 @@ Public Class TouchScreensTest
         Assert.Equal(1, CInt(key("CodeType")))
     End Sub
 
+    <Fact>
+    Public Sub AMailMemberKeyStaysOneWhenTheTouchKeySettingsAreSaved()
+        ' Mail members on and no coupon (a new install has no point change).
+        Config.SetMailMemberUse(True)
+        Config.SetButtonType(16, 16)
+        answers.SecondButton.Add("登録しますか")
+        answers.Steps.Enqueue(Sub(d) d.BeginInvoke(Sub() Invoke(d, "OKButton")))
+        Assert.Equal(0, TouchPanelShortcutKeyConfigForm.ShowForm(Nothing, 0))
+        Assert.Equal(16, Config.GetButtonType(16))
+    End Sub
+
 End Class
