@@ -82,4 +82,20 @@ Public Class MasterReportJobsTest
         Assert.Equal("", setForm.Controls.Find("TextBox2", True)(0).Text)
     End Sub
 
+    <Fact>
+    Public Sub StaffEntryWithoutARankIsKeptUntilARankIsTyped()
+        Dim form As New UserMasterForm()
+        form.ShowForm(New Form())
+        SetBox(form, "DigitTextBox1", "5")
+        form.Controls.Find("TextBox1", True)(0).Text = "taro"
+        SetBox(form, "DigitTextBox3", "")
+        Dim list = DirectCast(form.Controls.Find("ListBox1", True)(0), ListBox)
+        Invoke(form, "InputBox_KeyPress", 10)
+        Assert.Empty(list.Items)
+        SetBox(form, "DigitTextBox3", "1")
+        Invoke(form, "InputBox_KeyPress", 10)
+        Assert.Equal("5", list.Items.Cast(Of Object).Single().ToString().Substring(0, 10).Trim())
+        form.Dispose()
+    End Sub
+
 End Class
