@@ -124,4 +124,23 @@ Public Class UtilityJobsTest
         DirectCast(menu.Controls("Button8"), Button).PerformClick()
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
     End Sub
+
+    <Fact>
+    Public Sub U5_Tmp1FormPaintsItsPictureAndThenRests()
+        Using form As New Tmp1Form()
+            Dim picture As Control = form.Controls("PictureBox1")
+            Dim paints As Integer = 0
+            ' a picture that paints on and on is hidden after 10 paints, so that the loop below ends
+            AddHandler picture.Paint, Sub()
+                                          paints += 1
+                                          If paints >= 10 Then picture.Hide()
+                                      End Sub
+            form.Show()
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+            Assert.InRange(paints, 1, 9)
+        End Using
+    End Sub
 End Class
