@@ -5,7 +5,7 @@ Imports System.Text
 ' Mono's forms share one X11 driver: no two tests show forms at the same time (the message-box test's timer answers any box).
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes.</summary>
+''' <summary>The rules the jobs rest on: version checks, compression, settings file, byte padding, message boxes, debug log.</summary>
 Public Class RulesTest
 
     Private Shared Function Invoke(name As String, ParamArray args() As Object) As Object
@@ -36,10 +36,10 @@ Public Class RulesTest
         Assert.True(CBool(Invoke("CheckVR", 0, 1, 0, 62)))
         Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 60)))
         Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 76)))
-        ' each part of new is compared on its own, so 0.2.0.10 is below step 0.1.0.44
+        ' new is compared part by part from the first, as pre is, so 0.2.0.10 is above step 0.1.0.44
         SetVersion("pre", 0, 0, 0, 0)
         SetVersion("new", 0, 2, 0, 10)
-        Assert.False(CBool(Invoke("CheckVR", 0, 1, 0, 44)))
+        Assert.True(CBool(Invoke("CheckVR", 0, 1, 0, 44)))
     End Sub
 
     <Fact>
@@ -82,6 +82,12 @@ Public Class RulesTest
     End Sub
 
     <Fact>
+    Public Sub MyRoundRoundsACaseCostBeyondTheIntegerRange()
+        ' a case of 24 at a unit cost of 100,000 yen, rounded to thousandths as the price masters do
+        Assert.Equal(2400000.0, MyRound.Round(100000.0 * 24, 5, -3))
+    End Sub
+
+    <Fact>
     Public Sub MessageBoxesKeepTheirButtonHeightBoxAfterBox()
         ' one-, two- and three-button boxes in turn, with texts of other lengths, each answered with its first button as it shows;
         ' the button heights are read then, and each row is checked: 6 pixels between buttons, the last one inside the box
@@ -114,5 +120,18 @@ Public Class RulesTest
         Assert.Equal(60, heights.Count)
         Assert.All(heights, Sub(h) Assert.Equal(heights(0), h))
         Assert.Empty(layoutFaults)
+    End Sub
+
+    <Fact>
+    Public Sub DebugLogKeepsItsLengthOnceFull()
+        ' 3000 lines of 10 characters and a line break: the newest stays on top, and the box does not grow past 30000
+        DebugForm.ClearText()
+        For i As Integer = 1 To 3000
+            DebugForm.AddTextLine("line " & i.ToString("00000"))
+        Next
+        Dim form = DirectCast(GetType(DebugForm).GetField("_instance", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Form)
+        Dim text As String = form.Controls.Find("TextBox1", True)(0).Text
+        Assert.StartsWith("line 03000" & vbCrLf & "line 02999" & vbCrLf, text)
+        Assert.InRange(text.Length, 29990, 30000)
     End Sub
 End Class

@@ -96,6 +96,23 @@ Public Class UtilityJobsTest
     End Sub
 
     <Fact>
+    Public Sub U4_LinesLoggedFromSeveralThreadsAtOnceAllReachTheFile()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "u4_" & Guid.NewGuid().ToString("N"), "com.log")
+        Dim log As New MyLogForm(file)
+
+        ' as the server's connection threads log each their own line
+        Dim threads As Threading.Thread() = Enumerable.Range(0, 8).Select(Function(t) New Threading.Thread(
+            Sub()
+                For i As Integer = 1 To 100
+                    log.WriteLog("received " & t & "-" & i)
+                Next
+            End Sub)).ToArray()
+        Array.ForEach(threads, Sub(thread) thread.Start())
+        Array.ForEach(threads, Sub(thread) thread.Join())
+        Assert.Equal(800, IO.File.ReadAllLines(file).Length)
+    End Sub
+
+    <Fact>
     Public Sub U5_Menu6ReturnsAndMenu8OpensTmp1Form()
         Dim menu As New UtilityMenuForm()
         menu.Show()
@@ -106,5 +123,24 @@ Public Class UtilityJobsTest
         Assert.True(menu.Visible)
         DirectCast(menu.Controls("Button8"), Button).PerformClick()
         Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is Tmp1Form)
+    End Sub
+
+    <Fact>
+    Public Sub U5_Tmp1FormPaintsItsPictureAndThenRests()
+        Using form As New Tmp1Form()
+            Dim picture As Control = form.Controls("PictureBox1")
+            Dim paints As Integer = 0
+            ' a picture that paints on and on is hidden after 10 paints, so that the loop below ends
+            AddHandler picture.Paint, Sub()
+                                          paints += 1
+                                          If paints >= 10 Then picture.Hide()
+                                      End Sub
+            form.Show()
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Next
+            Assert.InRange(paints, 1, 9)
+        End Using
     End Sub
 End Class
