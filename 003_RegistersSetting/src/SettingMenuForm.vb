@@ -606,14 +606,7 @@ Public Class SettingMenuForm
             MsgBoxForm.ShowBox(Me, "登録", "登録完了", "了解", 0, 0)
             touchDR = Nothing
             If DB.GetTouchPanel(touchPanelDR) = 0 Then
-                If Not touchPanelDR Is Nothing Then
-                    For Each rd As DataRow In touchPanelDR
-                        If CInt(rd("Page")) = page AndAlso _
-                                CInt(rd("Num")) = btnNo Then
-                            touchDR = rd
-                        End If
-                    Next
-                End If
+                FindTouchDR()
                 '登録画面更新
                 TouchForm.UpdateForm()
 
@@ -804,6 +797,22 @@ Public Class SettingMenuForm
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Points touchDR at the row of the current page and btnNo, or at Nothing if there is none.
+    ''' </summary>
+    Private Sub FindTouchDR()
+        touchDR = Nothing
+        ' There is no Exit For, so the last row matching the page and button wins.
+        If Not touchPanelDR Is Nothing Then
+            For Each rd As DataRow In touchPanelDR
+                If CInt(rd("Page")) = page AndAlso _
+                        CInt(rd("Num")) = btnNo Then
+                    touchDR = rd
+                End If
+            Next
+        End If
     End Sub
 
     Private Sub UpdateButtonSetting()
@@ -1036,16 +1045,7 @@ Public Class SettingMenuForm
             btnNo = rad
             buttonLabels(btnNo - 1).ButtonBorderStyle = BorderStyle.FixedSingle
 
-            touchDR = Nothing
-            ' There is no Exit For, so the last row matching the page and button wins.
-            If Not touchPanelDR Is Nothing Then
-                For Each rd As DataRow In touchPanelDR
-                    If CInt(rd("Page")) = page AndAlso _
-                            CInt(rd("Num")) = btnNo Then
-                        touchDR = rd
-                    End If
-                Next
-            End If
+            FindTouchDR()
 
             'ボタン番号ボックスの更新
             UpdateButtonSetting()

@@ -676,14 +676,7 @@ Public Partial Class SettingTouchForm
             ' kept. The register screens are refreshed only when the reload succeeds.
             touchDR = Nothing
             If DB.GetTouchPanel(touchPanelDR) = 0 Then
-                If touchPanelDR IsNot Nothing Then
-                    For Each dr As DataRow In touchPanelDR
-                        If CInt(dr("Page")) = page _
-                            AndAlso CInt(dr("Num")) = btnNo Then
-                            touchDR = dr
-                        End If
-                    Next
-                End If
+                FindTouchDR()
                 ' レジ画面設定画面(タッチパネル)
                 TouchForm.UpdateForm()
                 ' レジ画面登録画面(タッチパネル)
@@ -950,6 +943,21 @@ Public Partial Class SettingTouchForm
         Next
     End Sub
 
+    ''' <summary>
+    ''' Points touchDR at the row of the current page and btnNo, or at Nothing if there is none.
+    ''' </summary>
+    Private Sub FindTouchDR()
+        touchDR = Nothing
+        If touchPanelDR IsNot Nothing Then
+            For Each dr As DataRow In touchPanelDR
+                If CInt(dr("Page")) = page _
+                    AndAlso CInt(dr("Num")) = btnNo Then
+                    touchDR = dr
+                End If
+            Next
+        End If
+    End Sub
+
     Private Sub UpdateButtonSetting()
 
         ButtonNumLabel.Text = "ボタン番号：" & btnNo.ToString()
@@ -1207,15 +1215,7 @@ Public Partial Class SettingTouchForm
 
             buttonLabels(btnNo - 1).ButtonBorderStyle = ButtonLabel.BORDER_STYLE.SOLID
 
-            touchDR = Nothing
-            If touchPanelDR IsNot Nothing Then
-                For Each dr As DataRow In touchPanelDR
-                    If CInt(dr("Page")) = page _
-                        AndAlso CInt(dr("Num")) = btnNo Then
-                        touchDR = dr
-                    End If
-                Next
-            End If
+            FindTouchDR()
 
             UpdateButtonSetting()
             Dim xCode As Double = 0
