@@ -5,15 +5,7 @@ Public Class MyRound
     ''' <param name="value">計算対象の値</param>
     ''' <param name="flag">丸め方(9:切り上げ、5:四捨五入、0:切り捨て)</param>
     Public Shared Function Round(ByVal value As Double, ByVal flag As Integer) As Integer
-        Dim r As Integer = 0
-        If flag = 9 Then
-            r = CInt(Int(Math.Abs(value) * -1) * (Math.Sign(value) * -1))
-        ElseIf flag = 5 Then
-            r = CInt(Fix(value + 0.5 * Math.Sign(value)))
-        ElseIf flag = 0 Then
-            r = CInt(Fix(value))
-        End If
-        Return r
+        Return CInt(RoundDouble(value, flag))
     End Function
     Public Shared Function Round(ByVal value As Double, ByVal flag As Integer, ByVal figures As Integer) As Double
         Dim r As Double = 0.0
