@@ -852,15 +852,7 @@ Public NotInheritable Class SubDisplayForm
                     .Image = Nothing
                 End If
 
-                Dim fs = New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim img As Image = Nothing
-                Try
-                    Using src As Image = Bitmap.FromStream(fs)
-                        img = New Bitmap(src)
-                    End Using
-                Finally
-                    fs.Close()
-                End Try
+                Dim img As Image = LoadImage(filePath)
 
                 Dim sw As Integer = img.Width()
                 Dim sh As Integer = img.Height()
@@ -921,16 +913,22 @@ Public NotInheritable Class SubDisplayForm
             _instance.Invoke(New PlayPictureInvoker(AddressOf ShowStillImage), filePath)
         Else
             _instance.PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
-            Dim fs = New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-            Try
-                Using src As Image = Bitmap.FromStream(fs)
-                    _instance.PictureBox1.Image = New Bitmap(src)
-                End Using
-            Finally
-                fs.Close()
-            End Try
+            _instance.PictureBox1.Image = LoadImage(filePath)
         End If
     End Sub
+    ''' <summary>
+    ''' Copies the picture into memory and closes its file, also when it cannot be decoded.
+    ''' </summary>
+    Private Shared Function LoadImage(ByVal filePath As String) As Image
+        Dim fs = New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
+        Try
+            Using src As Image = Bitmap.FromStream(fs)
+                Return New Bitmap(src)
+            End Using
+        Finally
+            fs.Close()
+        End Try
+    End Function
     Private Delegate Sub SetLocationInvoker(ByVal location As Point, ByVal sz As Size)
     Private Delegate Sub PlayVideoInvoker(ByVal filePath As String)
     Private Delegate Sub PlayPictureInvoker(ByVal filePath As String)
