@@ -2,7 +2,7 @@ Imports System.Text
 Imports System.Threading
 
 ''' <summary>The ESC/POS printer, through the code that uses it.</summary>
-Public Class ScreensTest
+Public Class EscPosPrinterTest
 
     <Fact>
     Public Sub EscPosPrinterWritesReceiptAndDrawerBytesToItsDevice()
