@@ -222,7 +222,7 @@ Namespace Global.System.Data.OleDb
 
         ''' <summary>Jet's Yes/No is never Null.</summary>
         Private Shared Function ToJet(value As Object, type As Type) As Object
-            If value Is DBNull.Value Then Return If(type Is GetType(Boolean), CObj(False), value)
+            If value Is DBNull.Value Then Return If(type Is GetType(Boolean), False, value)
             If value.GetType() Is type Then Return value
             If type Is GetType(DateTime) AndAlso TypeOf value Is String Then Return DateTime.Parse(CStr(value), CultureInfo.InvariantCulture)
             Return Convert.ChangeType(value, type, CultureInfo.InvariantCulture)
