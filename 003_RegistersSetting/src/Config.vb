@@ -10,7 +10,7 @@ Public Class Config
     ''' string field is Nothing and every numeric field is zero, and the getters return those
     ''' values. Many yes/no settings are kept as the text "True" or "False" rather than as Boolean.
     ''' </summary>
-    Private Structure d
+    Private Structure ConfigData
 
         Dim trial As Integer
 
@@ -388,7 +388,7 @@ Public Class Config
     ''' This single Shared instance is the only copy of the settings in memory. It is filled by
     ''' GetConfig and changed by the setters.
     ''' </summary>
-    Private Shared _config As d
+    Private Shared _config As ConfigData
 
     Private Shared _basePath As String = ""
     ''' <summary>
