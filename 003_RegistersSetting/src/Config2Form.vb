@@ -11,7 +11,7 @@ Public NotInheritable Class Config2Form
     ''' </summary>
     ''' <param name="parent">親フォーム</param>
     ''' <returns>0:成功 1:失敗</returns>
-    Public Shared Function ShowF2orm(ByVal parent As Form) As Integer
+    Public Shared Function ShowForm(ByVal parent As Form) As Integer
         ' Returns 1 unless the OK path has set okFlag to 1.
         Dim rtn As Integer = 1
         ' Reset before showing so an OK from an earlier showing does not count for this one.
