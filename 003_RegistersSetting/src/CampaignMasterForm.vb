@@ -625,7 +625,7 @@ Public Class CampaignMasterForm
                             ' 64 is Saturday. A cleared bit means the campaign runs on that day.
                             ' If any of the seven bits is cleared, the days count as specified.
                             ' Both -1 (also used for NULL) and 127 load with 指定 unticked.
-                            If (dayOfWeek And 1) = 0 OrElse (dayOfWeek And 2) = 0 OrElse (dayOfWeek And 4) = 0 OrElse (dayOfWeek And 8) = 0 OrElse (dayOfWeek And 16) = 0 OrElse (dayOfWeek And 32) = 0 OrElse (dayOfWeek And 64) = 0 Then
+                            If (dayOfWeek And CircleCalendar.WeekOfDay.Sun) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Mon) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Tue) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Wed) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Thi) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Fri) = 0 OrElse (dayOfWeek And CircleCalendar.WeekOfDay.Sat) = 0 Then
                                 CheckBoxC5.Checked = True
                                 CheckBoxC6.Enabled = True
                                 CheckBoxC7.Enabled = True
@@ -635,37 +635,37 @@ Public Class CampaignMasterForm
                                 CheckBoxC11.Enabled = True
                                 CheckBoxC12.Enabled = True
 
-                                If (dayOfWeek And 1) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Sun) = 0 Then
                                     CheckBoxC6.Checked = True
                                 Else
                                     CheckBoxC6.Checked = False
                                 End If
-                                If (dayOfWeek And 2) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Mon) = 0 Then
                                     CheckBoxC7.Checked = True
                                 Else
                                     CheckBoxC7.Checked = False
                                 End If
-                                If (dayOfWeek And 4) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Tue) = 0 Then
                                     CheckBoxC8.Checked = True
                                 Else
                                     CheckBoxC8.Checked = False
                                 End If
-                                If (dayOfWeek And 8) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Wed) = 0 Then
                                     CheckBoxC9.Checked = True
                                 Else
                                     CheckBoxC9.Checked = False
                                 End If
-                                If (dayOfWeek And 16) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Thi) = 0 Then
                                     CheckBoxC10.Checked = True
                                 Else
                                     CheckBoxC10.Checked = False
                                 End If
-                                If (dayOfWeek And 32) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Fri) = 0 Then
                                     CheckBoxC11.Checked = True
                                 Else
                                     CheckBoxC11.Checked = False
                                 End If
-                                If (dayOfWeek And 64) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Sat) = 0 Then
                                     CheckBoxC12.Checked = True
                                 Else
                                     CheckBoxC12.Checked = False
@@ -767,27 +767,27 @@ Public Class CampaignMasterForm
             ' Start with all seven bits set, then clear one bit per ticked day, so a ticked day
             ' becomes a 0 bit. Example: ticking Sunday and Saturday gives 127 Xor 1 Xor 64 = 62.
             ' With 指定 unticked the value stays -1. With 指定 ticked but no day ticked it is 127.
-            weekDay = 127
+            weekDay = CircleCalendar.WeekOfDay.All
             If CheckBoxC6.Checked Then
-                weekDay = weekDay Xor 1
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Sun
             End If
             If CheckBoxC7.Checked Then
-                weekDay = weekDay Xor 2
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Mon
             End If
             If CheckBoxC8.Checked Then
-                weekDay = weekDay Xor 4
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Tue
             End If
             If CheckBoxC9.Checked Then
-                weekDay = weekDay Xor 8
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Wed
             End If
             If CheckBoxC10.Checked Then
-                weekDay = weekDay Xor 16
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Thi
             End If
             If CheckBoxC11.Checked Then
-                weekDay = weekDay Xor 32
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Fri
             End If
             If CheckBoxC12.Checked Then
-                weekDay = weekDay Xor 64
+                weekDay = weekDay Xor CircleCalendar.WeekOfDay.Sat
 
             End If
         End If

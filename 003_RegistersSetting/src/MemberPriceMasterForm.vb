@@ -579,13 +579,13 @@ Partial Public Class MemberPriceMasterForm
                             Dim dayOfWeek As Integer = IIf(memberPriceDR("DayOfWeek") Is DBNull.Value, -1, memberPriceDR("DayOfWeek"))
                             ' Any of the seven bits cleared turns the day filter on. For example,
                             ' 62 (bits 1 and 64 cleared) checks only 日 and 土.
-                            If (dayOfWeek And 1) = 0 OrElse _
-                                (dayOfWeek And 2) = 0 OrElse _
-                                (dayOfWeek And 4) = 0 OrElse _
-                                (dayOfWeek And 8) = 0 OrElse _
-                                (dayOfWeek And 16) = 0 OrElse _
-                                (dayOfWeek And 32) = 0 OrElse _
-                                (dayOfWeek And 64) = 0 Then
+                            If (dayOfWeek And CircleCalendar.WeekOfDay.Sun) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Mon) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Tue) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Wed) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Thi) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Fri) = 0 OrElse _
+                                (dayOfWeek And CircleCalendar.WeekOfDay.Sat) = 0 Then
                                 ' When this changes the state, its CheckedChanged handler enables
                                 ' the day boxes; they are then set from the mask.
                                 CheckBoxC5.Checked = True
@@ -597,37 +597,37 @@ Partial Public Class MemberPriceMasterForm
                                 CheckBoxC11.Enabled = True
                                 CheckBoxC12.Enabled = True
 
-                                If (dayOfWeek And 1) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Sun) = 0 Then
                                     CheckBoxC6.Checked = True
                                 Else
                                     CheckBoxC6.Checked = False
                                 End If
-                                If (dayOfWeek And 2) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Mon) = 0 Then
                                     CheckBoxC7.Checked = True
                                 Else
                                     CheckBoxC7.Checked = False
                                 End If
-                                If (dayOfWeek And 4) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Tue) = 0 Then
                                     CheckBoxC8.Checked = True
                                 Else
                                     CheckBoxC8.Checked = False
                                 End If
-                                If (dayOfWeek And 8) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Wed) = 0 Then
                                     CheckBoxC9.Checked = True
                                 Else
                                     CheckBoxC9.Checked = False
                                 End If
-                                If (dayOfWeek And 16) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Thi) = 0 Then
                                     CheckBoxC10.Checked = True
                                 Else
                                     CheckBoxC10.Checked = False
                                 End If
-                                If (dayOfWeek And 32) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Fri) = 0 Then
                                     CheckBoxC11.Checked = True
                                 Else
                                     CheckBoxC11.Checked = False
                                 End If
-                                If (dayOfWeek And 64) = 0 Then
+                                If (dayOfWeek And CircleCalendar.WeekOfDay.Sat) = 0 Then
                                     CheckBoxC12.Checked = True
                                 Else
                                     CheckBoxC12.Checked = False
@@ -718,27 +718,27 @@ Partial Public Class MemberPriceMasterForm
         ' example, with 日 and 土 checked, 127 Xor 1 Xor 64 = 62. With 指定 checked but no day
         ' checked, the result is 127, which loads back as no filter.
         If CheckBoxC5.Checked = True Then
-            dayOfWeek = 127
+            dayOfWeek = CircleCalendar.WeekOfDay.All
             If CheckBoxC6.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 1
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Sun
             End If
             If CheckBoxC7.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 2
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Mon
             End If
             If CheckBoxC8.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 4
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Tue
             End If
             If CheckBoxC9.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 8
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Wed
             End If
             If CheckBoxC10.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 16
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Thi
             End If
             If CheckBoxC11.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 32
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Fri
             End If
             If CheckBoxC12.Checked = True Then
-                dayOfWeek = dayOfWeek Xor 64
+                dayOfWeek = dayOfWeek Xor CircleCalendar.WeekOfDay.Sat
             End If
 
         End If
