@@ -228,7 +228,7 @@ Public Class CampaignMasterForm
     ''' <remarks></remarks>
     Protected Overrides Sub F6Button_Click()
 
-        Dim operator1 As Integer = 1
+        Dim operator1 As Integer = JudgeFactorForm.FACTOR_ADD
         Dim operand1 As Double = 0
         Dim round1 As Integer = -1
         Dim figures1 As Integer = 0
@@ -323,25 +323,25 @@ Public Class CampaignMasterForm
         ' and 4 divide. Example: 1,000 with operator 3 and operand 0.9 gives 900 before rounding.
         If operand1 <> 0 AndAlso price <> 0 Then
             Select Case operator1
-                Case 1
+                Case JudgeFactorForm.FACTOR_ADD
                     If round2 = -1 Then
                         price = price + operand1
                     Else
                         price = MyRound.Round(price + operand1, round2, figures)
                     End If
-                Case 2
+                Case JudgeFactorForm.FACTOR_SUBTRACT
                     If round2 = -1 Then
                         price = price - operand1
                     Else
                         price = MyRound.Round(price - operand1, round2, figures)
                     End If
-                Case 3
+                Case JudgeFactorForm.FACTOR_MULTIPLICATION
                     If round2 = -1 Then
                         price = price * operand1
                     Else
                         price = MyRound.Round(price * operand1, round2, figures)
                     End If
-                Case 4
+                Case JudgeFactorForm.FACTOR_DIVIDE
                     If round2 = -1 Then
                         price = price / operand1
                     Else

@@ -216,7 +216,7 @@ Partial Public Class MemberPriceMasterForm
 
         ' Starting values handed to the dialog, which overwrites them in place. A return of 0
         ' means the user confirmed.
-        Dim Operator1 As Integer = 1 '演算子
+        Dim Operator1 As Integer = JudgeFactorForm.FACTOR_ADD '演算子
         Dim Operand1 As Double = 0 '被演算子
         Dim Round1 As Integer = -1 '端数処理
         Dim Figures1 As Integer = 0 '桁数
@@ -313,25 +313,25 @@ Partial Public Class MemberPriceMasterForm
     Private Sub ChangeVal(ByRef value As Double, ByVal operator1 As Integer, ByVal operand1 As Double, ByVal round2 As Integer, ByVal figures1 As Integer)
         If operand1 <> 0 AndAlso value <> 0 Then
             Select Case operator1
-                Case 1 '加算
+                Case JudgeFactorForm.FACTOR_ADD '加算
                     If round2 = -1 Then
                         value += operand1
                     Else
                         value = MyRound.Round((value + operand1), round2, figures1)
                     End If
-                Case 2 '減算
+                Case JudgeFactorForm.FACTOR_SUBTRACT '減算
                     If round2 = -1 Then
                         value -= operand1
                     Else
                         value = MyRound.Round((value - operand1), round2, figures1)
                     End If
-                Case 3 '乗算
+                Case JudgeFactorForm.FACTOR_MULTIPLICATION '乗算
                     If round2 = -1 Then
                         value *= operand1
                     Else
                         value = MyRound.Round((value * operand1), round2, figures1)
                     End If
-                Case 4 '除算
+                Case JudgeFactorForm.FACTOR_DIVIDE '除算
                     If round2 = -1 Then
                         value /= operand1
                     Else
