@@ -164,7 +164,7 @@ Public Class EJournalForm
         ''レシート番号
         receiptNoFrom = 1
         ' The default upper bound is the largest Int32, the type of the receipt number column.
-        receiptNoTo = 2147483647
+        receiptNoTo = Int32.MaxValue
         If Me.DigitTextBox1.Value <> "" Then
             ' If TryParse fails it sets the bound to 0, not to the default.
             Double.TryParse(Me.DigitTextBox1.Value, receiptNoFrom)
