@@ -287,7 +287,7 @@ Public Class ESCPOS
         Dim plain As New StringBuilder
         Dim i As Integer = 0
         While i < text.Length
-            If text(i) = ChrW(27) AndAlso i + 1 < text.Length AndAlso text(i + 1) = "|"c Then
+            If text(i) = CMD_ESC AndAlso i + 1 < text.Length AndAlso text(i + 1) = "|"c Then
                 Dim j As Integer = i + 2
                 Dim num As Integer = -1
                 While j < text.Length AndAlso Char.IsDigit(text(j))
