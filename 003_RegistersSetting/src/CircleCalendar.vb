@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Holds the weekday bits of the DayOfWeek columns (campaign, mix-match, member price): Sunday 1,
-''' Monday 2 up to Saturday 64, the same bits DB.5.vb tests against Date.DayOfWeek.
+''' Monday 2 up to Saturday 64, the same bits DB_PriceRow.vb tests against Date.DayOfWeek.
 ''' </summary>
 Public Class CircleCalendar
 
