@@ -12,7 +12,7 @@ Public Module NewInstall
     End Sub
 
     ''' <summary>
-    ''' Through Config's own setters, as the settings screen (J60) calls them: the store, point and own
+    ''' Through Config's own setters, as the settings screen calls them: the store, point and own
     ''' servers on this machine, so that no start reaches for the 192.168.1.1 defaults of the code, and
     ''' store number 1 and terminal number 1 in place of the text defaults, which the register's
     ''' threads read as numbers from their first pass on.

@@ -66,7 +66,7 @@ CREATE TABLE GoodsSetMaster (
   PRIMARY KEY (StoreCode, GoodsCode, Idx)
 );
 
--- the payment kinds (GoodsType 8) that the customer receipt and supplier payment list (J26),
+-- the payment kinds (GoodsType 8) that the customer receipt and supplier payment list offers,
 -- with the codes, names and columns that DB.a20120202 writes
 INSERT INTO GoodsMaster (GoodsCode, GoodsName, GoodsType) VALUES
   (999999990, '現金', 8), (900000001, 'ビール為替手形', 8), (900000002, '約束手形', 8),
