@@ -9,7 +9,7 @@ Partial Public Class DB
     ''' and 539, and then renumbers slips above 10000 to follow 998. Returns 0 when done, 1 when the
     ''' dataset is not loaded, and 12290 after an exception.
     ''' </summary>
-    Public Shared Function aaa1() As Integer
+    Public Shared Function ClearAndRenumberStore1SupplySlips() As Integer
         Dim errorcode As Integer = 1
 
 
@@ -197,9 +197,9 @@ Partial Public Class DB
 
     ''' <summary>
     ''' Moves store 1 supply slips from 2718 up, with their item lines, to store 2 and adds 18 to
-    ''' each code. The return codes are as in aaa1.
+    ''' each code. The return codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
-    Public Shared Function aaa11() As Integer
+    Public Shared Function MoveStore1SupplySlipsToStore2() As Integer
         Dim errorcode As Integer = 1
 
         Dim foundrows() As DataRow '該当データ配列
@@ -212,7 +212,7 @@ Partial Public Class DB
         Dim StoreCode As Integer
         Dim RegiCode As Integer
         Dim StartSlipCode As Integer
-        Dim EndSlipCode As Integer
+        Dim SlipCodeOffset As Integer
         Dim NewStoreCode As Integer
 
         Try
@@ -224,7 +224,7 @@ Partial Public Class DB
                     StoreCode = 1
                     StartSlipCode = 2718
                     NewStoreCode = 2
-                    EndSlipCode = 18
+                    SlipCodeOffset = 18
                     foundrows = _supplySlipDataSet.Tables("SupplySlipMaster").Select("StoreCode='" & _
                                                 StoreCode & "' AND SupplySlipCode>='" & _
                                                  StartSlipCode & "'", "SupplySlipCode DESC")
@@ -253,7 +253,7 @@ Partial Public Class DB
                                 ' A slip from 2718 up moves to store 2 with 18 added to its code,
                                 ' so 2718 becomes 2736. Its item lines get the same store and code
                                 ' pair.
-                                foundrows(RecordCount).Item("SupplySlipCode") = SupplySlipCode + EndSlipCode
+                                foundrows(RecordCount).Item("SupplySlipCode") = SupplySlipCode + SlipCodeOffset
 
                                 myCommandBuilder.DataAdapter = _supplySlipDataAdapter
                                 myCommandBuilder.DataAdapter.Update(_supplySlipDataSet, "SupplySlipMaster")
@@ -262,7 +262,7 @@ Partial Public Class DB
 
                                 For RecordCount2 = 0 To foundrows2.Length - 1
                                     foundrows2(RecordCount2).Item("StoreCode") = NewStoreCode
-                                    foundrows2(RecordCount2).Item("SupplySlipCode") = SupplySlipCode + EndSlipCode
+                                    foundrows2(RecordCount2).Item("SupplySlipCode") = SupplySlipCode + SlipCodeOffset
 
                                 Next
 
@@ -293,17 +293,17 @@ Partial Public Class DB
     ''' <summary>
     ''' Works on store 1 outgoing slips in two passes. Slips below 50 keep their header with a zero
     ''' total and lose all item lines. Slips above 10000 are renumbered to follow 2435. The return
-    ''' codes are as in aaa1.
+    ''' codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
-    Public Shared Function aaa2() As Integer
+    Public Shared Function ClearAndRenumberStore1OutStoreSlips() As Integer
         Dim errorcode As Integer = 1
 
 
         Dim foundrows() As DataRow '該当データ配列
-        Dim SupplySlipCode As Integer
+        Dim OutStoreSlipCode As Integer
         Dim StoreCode As Integer
         Dim RegiCode As Integer
-        Dim OriginSupplySlipCode As Integer
+        Dim OriginOutStoreSlipCode As Integer
         Dim foundrows2() As DataRow '該当データ配列
 
 
@@ -314,14 +314,14 @@ Partial Public Class DB
 
 
                     StoreCode = 1
-                    OriginSupplySlipCode = 2435
+                    OriginOutStoreSlipCode = 2435
                     foundrows = _outstoreSlipDataSet.Tables("OutStoreSlipMaster").Select("StoreCode='" & _
                                         StoreCode & "' AND OutStoreSlipCode<'50'")
                     If foundrows Is Nothing = False Then
 
                         If foundrows.Length > 0 Then
 
-                            SupplySlipCode = 0
+                            OutStoreSlipCode = 0
                             RegiCode = 0
                             foundrows2 = Nothing
 
@@ -331,13 +331,13 @@ Partial Public Class DB
 
                             For RecordCount = 0 To foundrows.Length - 1
 
-                                SupplySlipCode = foundrows(RecordCount).Item("OutStoreSlipCode")
+                                OutStoreSlipCode = foundrows(RecordCount).Item("OutStoreSlipCode")
                                 StoreCode = foundrows(RecordCount).Item("StoreCode")
                                 RegiCode = foundrows(RecordCount).Item("RegiCode")
 
                                 foundrows2 = _outstoreSlipDataSet.Tables("OutStoreSlipItemMaster").Select("StoreCode='" & _
                                                     StoreCode & "' AND OutStoreSlipCode='" & _
-                                                    SupplySlipCode & "'")
+                                                    OutStoreSlipCode & "'")
 
                                 foundrows(RecordCount).Item("SalesTotal") = 0
 
@@ -363,12 +363,12 @@ Partial Public Class DB
                     ' store 1.
                     foundrows = _outstoreSlipDataSet.Tables("OutStoreSlipMaster").Select("StoreCode='" & _
                                                                      StoreCode & "' AND OutStoreSlipCode>'10000'")
-                    Dim NewSupplySlipCode As Integer = 0
+                    Dim NewOutStoreSlipCode As Integer = 0
                     If foundrows Is Nothing = False Then
 
                         If foundrows.Length > 0 Then
 
-                            NewSupplySlipCode = 0
+                            NewOutStoreSlipCode = 0
                             RegiCode = 0
                             foundrows2 = Nothing
 
@@ -378,24 +378,24 @@ Partial Public Class DB
 
                             For RecordCount = 0 To foundrows.Length - 1
 
-                                NewSupplySlipCode = foundrows(RecordCount).Item("OutStoreSlipCode")
+                                NewOutStoreSlipCode = foundrows(RecordCount).Item("OutStoreSlipCode")
                                 StoreCode = foundrows(RecordCount).Item("StoreCode")
                                 RegiCode = foundrows(RecordCount).Item("RegiCode")
 
                                 foundrows2 = _outstoreSlipDataSet.Tables("OutStoreSlipItemMaster").Select("StoreCode='" & _
                                                     StoreCode & "' AND OutStoreSlipCode='" & _
-                                                   NewSupplySlipCode & "'")
+                                                   NewOutStoreSlipCode & "'")
 
-                                ' This is the same shift as in aaa1 but after 2435. The offset is
-                                ' 10000 - 2435 = 7565, so 10001 becomes 2436.
-                                foundrows(RecordCount).Item("OutStoreSlipCode") = NewSupplySlipCode - (10000 - OriginSupplySlipCode)
+                                ' This is the same shift as in ClearAndRenumberStore1SupplySlips but after
+                                ' 2435. The offset is 10000 - 2435 = 7565, so 10001 becomes 2436.
+                                foundrows(RecordCount).Item("OutStoreSlipCode") = NewOutStoreSlipCode - (10000 - OriginOutStoreSlipCode)
 
                                 myCommandBuilder.DataAdapter = _outstoreSlipDataAdapter
                                 myCommandBuilder.DataAdapter.Update(_outstoreSlipDataSet, "OutStoreSlipMaster")
                                 Dim RecordCount2 As Integer = 0
 
                                 For RecordCount2 = 0 To foundrows2.Length - 1
-                                    foundrows2(RecordCount2).Item("OutStoreSlipCode") = NewSupplySlipCode - (10000 - OriginSupplySlipCode)
+                                    foundrows2(RecordCount2).Item("OutStoreSlipCode") = NewOutStoreSlipCode - (10000 - OriginOutStoreSlipCode)
 
                                 Next
 
@@ -423,9 +423,9 @@ Partial Public Class DB
     End Function
     ''' <summary>
     ''' Moves every supply slip with a store code of 1 or above, with its item lines, to store 2.
-    ''' The return codes are as in aaa1.
+    ''' The return codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
-    Public Shared Function EditSupplySlipQuantity() As Integer
+    Public Shared Function MoveSupplySlipsToStore2() As Integer
 
         Dim errorcode As Integer = 1
 
@@ -503,7 +503,7 @@ Partial Public Class DB
     End Function
     ''' <summary>
     ''' Shifts supply slip codes from 10802 up, across all stores, so they follow 13927. The return
-    ''' codes are as in aaa1.
+    ''' codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
     Public Shared Function aho() As Integer
 
@@ -590,11 +590,12 @@ Partial Public Class DB
 
     End Function
     ''' <summary>
-    ''' Subtracts y from the code of every supply slip whose code is at least x, in all stores,
-    ''' along with its item lines. With x 500 and y 100, slip 520 becomes 420. Rows are taken in
-    ''' code order, lowest first when y is positive and highest first otherwise.
+    ''' Subtracts codeShift from the code of every supply slip whose code is at least minSlipCode,
+    ''' in all stores, along with its item lines. With minSlipCode 500 and codeShift 100, slip 520
+    ''' becomes 420. Rows are taken in code order, lowest first when codeShift is positive and
+    ''' highest first otherwise.
     ''' </summary>
-    Public Shared Function EditSupplySlipQuantity2(ByVal x As Double, ByVal y As Double) As Integer
+    Public Shared Function ShiftSupplySlipCodes(ByVal minSlipCode As Double, ByVal codeShift As Double) As Integer
 
         Dim errorcode As Integer = 1
 
@@ -610,9 +611,9 @@ Partial Public Class DB
             SyncLock syncObject
                 If _supplySlipDataSet Is Nothing = False Then
 
-                    ' x is written into the filter as text, so it has to format as a plain number.
+                    ' minSlipCode is written into the filter as text, so it has to format as a plain number.
                     foundrows = _supplySlipDataSet.Tables("SupplySlipMaster").Select("SupplySlipCode>='" & _
-                                                         x & "'", If(y > 0, "SupplySlipCode ASC", "SupplySlipCode DESC"))
+                                                         minSlipCode & "'", If(codeShift > 0, "SupplySlipCode ASC", "SupplySlipCode DESC"))
                     If foundrows Is Nothing = False Then
 
                         If foundrows.Length > 0 Then
@@ -636,7 +637,7 @@ Partial Public Class DB
                                                     StoreCode & "' AND SupplySlipCode='" & _
                                                     SupplySlipCode & "'")
 
-                                foundrows(RecordCount).Item("SupplySlipCode") = SupplySlipCode - y
+                                foundrows(RecordCount).Item("SupplySlipCode") = SupplySlipCode - codeShift
 
 
                                 myCommandBuilder.DataAdapter = _supplySlipDataAdapter
@@ -645,7 +646,7 @@ Partial Public Class DB
                                 Dim RecordCount2 As Integer = 0
 
                                 For RecordCount2 = 0 To foundrows2.Length - 1
-                                    foundrows2(RecordCount2).Item("SupplySlipCode") = SupplySlipCode - y
+                                    foundrows2(RecordCount2).Item("SupplySlipCode") = SupplySlipCode - codeShift
 
                                 Next
 
@@ -673,7 +674,7 @@ Partial Public Class DB
     End Function
     ''' <summary>
     ''' Fills GoodsQuantity on supply slip item lines with GoodsAmount / GoodsPrice wherever both
-    ''' quantities are zero. The return codes are as in aaa1.
+    ''' quantities are zero. The return codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
     Public Shared Function EditSupplySlipQuantity1() As Integer
 
@@ -788,7 +789,7 @@ Partial Public Class DB
     ''' Returns 0 after merging, 1 when the dataset is not loaded or nothing matches, and 12290
     ''' after an exception.
     ''' </summary>
-    Public Shared Function TestCustomerPrice(ByVal storeCode As Integer, ByVal customerCode As Double, ByVal goodsCode As Double) As Integer
+    Public Shared Function MergeDuplicateCustomerPrice(ByVal storeCode As Integer, ByVal customerCode As Double, ByVal goodsCode As Double) As Integer
         Dim errorcode As Integer = 1
 
         Dim foundrows() As DataRow '該当データ配列
