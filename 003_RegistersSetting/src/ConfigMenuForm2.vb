@@ -131,7 +131,7 @@ Public Class ConfigMenuForm2
                                "確認", _
                                Windows.Forms.MessageBoxButtons.YesNoCancel, _
                                Windows.Forms.MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
-                DB.aho()
+                DB.ShiftSupplySlipCodesFrom10802()
             End If
         End If
     End Sub

@@ -505,7 +505,7 @@ Partial Public Class DB
     ''' Shifts supply slip codes from 10802 up, across all stores, so they follow 13927. The return
     ''' codes are as in ClearAndRenumberStore1SupplySlips.
     ''' </summary>
-    Public Shared Function aho() As Integer
+    Public Shared Function ShiftSupplySlipCodesFrom10802() As Integer
 
         Dim errorcode As Integer = 1
 
