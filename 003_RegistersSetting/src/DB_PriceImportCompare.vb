@@ -375,7 +375,7 @@ Partial Public Class DB
     ''' 特別単価と出荷伝票の単価を比較する
     ''' </summary>
     ''' <param name="text">(IN/OUT)比較結果</param>
-    Public Shared Function a(ByRef text() As String) As Integer
+    Public Shared Function CompareSpecialPriceWithOutStoreSlip(ByRef text() As String) As Integer
         Dim ret As Integer = -1
         SyncLock syncObject
 
@@ -445,15 +445,15 @@ Partial Public Class DB
                             '単価を求める
                             Dim commonSpecial As Double = 0
                             Dim commonCaseSpecial As Double = 0
-                            ' Stays at Date.MinValue when b finds no matching slip line, and it is
-                            ' printed as is.
+                            ' Stays at Date.MinValue when GetLastOutStoreSlipPrice finds no matching
+                            ' slip line, and it is printed as is.
                             Dim commonSpecialDate As Date = Nothing
                             Dim commonCaseSpecialDate As Date = Nothing
                             Dim commonSpecialCD As Double = 0
                             Dim commonCaseSpecialCD As Double = 0
-                            ' A price that b leaves at 0 means no slip line was found for that
-                            ' kind, and the checks below treat it that way.
-                            Dim searchRet As Integer = b(storecode, customerCode, goodsCode, specialFlag, caseSpecialFlag, commonSpecial, commonCaseSpecial, commonSpecialDate, commonCaseSpecialDate, commonSpecialCD, commonCaseSpecialCD)
+                            ' A price that GetLastOutStoreSlipPrice leaves at 0 means no slip line was
+                            ' found for that kind, and the checks below treat it that way.
+                            Dim searchRet As Integer = GetLastOutStoreSlipPrice(storecode, customerCode, goodsCode, specialFlag, caseSpecialFlag, commonSpecial, commonCaseSpecial, commonSpecialDate, commonCaseSpecialDate, commonSpecialCD, commonCaseSpecialCD)
                             If searchRet <> 0 Then
                                 Return searchRet
                             End If
@@ -552,17 +552,17 @@ Partial Public Class DB
     ''' <param name="price">(OUT)販売単価(バラ)</param>
     ''' <param name="casePrice">(OUT)販売単価(ケース)</param>
     ''' <returns>0:正常、それ以外:エラー</returns>
-    Public Shared Function b(ByVal storeCode As Int32 _
+    Public Shared Function GetLastOutStoreSlipPrice(ByVal storeCode As Int32 _
                              , ByVal customerCode As Int32 _
                              , ByVal goodsCode As Double _
                              , ByVal searchPrice As Boolean _
                              , ByVal searchCasePrice As Boolean _
                              , ByRef price As Double _
                              , ByRef casePrice As Double _
-                             , ByRef dt1 As Date _
-                             , ByRef dt2 As Date _
-                             , ByRef cd1 As Double _
-                             , ByRef cd2 As Double _
+                             , ByRef priceSlipDay As Date _
+                             , ByRef casePriceSlipDay As Date _
+                             , ByRef priceSlipCode As Double _
+                             , ByRef casePriceSlipCode As Double _
                              ) As Integer
         ' Returns -1 when objFlg is nonzero or no slip data set is loaded. It returns 0 after a
         ' search even if nothing matched, and 14356 on an exception, which is logged.
@@ -575,9 +575,9 @@ Partial Public Class DB
                 Return ret
             End If
             Try
-                ' Only price and casePrice are reset; dt1, dt2, cd1 and cd2 keep the caller's
-                ' values when no slip line matches. When -1 is returned earlier, price and
-                ' casePrice are untouched as well.
+                ' Only price and casePrice are reset; priceSlipDay, casePriceSlipDay, priceSlipCode
+                ' and casePriceSlipCode keep the caller's values when no slip line matches. When -1
+                ' is returned earlier, price and casePrice are untouched as well.
                 price = 0
                 casePrice = 0
 
@@ -605,10 +605,10 @@ Partial Public Class DB
                                     price = outputPrice
                                 End If
                                 If outstoreSlipRows(i)("SlipDateTime") IsNot System.DBNull.Value Then
-                                    dt1 = outstoreSlipRows(i)("SlipDateTime")
+                                    priceSlipDay = outstoreSlipRows(i)("SlipDateTime")
                                 End If
                                 If outstoreSlipRows(i)("OutStoreSlipCode") IsNot System.DBNull.Value Then
-                                    Double.TryParse(outstoreSlipRows(i)("OutStoreSlipCode").ToString, cd1)
+                                    Double.TryParse(outstoreSlipRows(i)("OutStoreSlipCode").ToString, priceSlipCode)
                                 End If
                             End If
                             If searchCasePrice AndAlso casePrice = 0 AndAlso outstoreSlipItemRows(j)("GoodsCaseQuantity") IsNot System.DBNull.Value AndAlso _
@@ -618,10 +618,10 @@ Partial Public Class DB
                                     casePrice = outputPrice
                                 End If
                                 If outstoreSlipRows(i)("SlipDateTime") IsNot System.DBNull.Value Then
-                                    dt2 = outstoreSlipRows(i)("SlipDateTime")
+                                    casePriceSlipDay = outstoreSlipRows(i)("SlipDateTime")
                                 End If
                                 If outstoreSlipRows(i)("OutStoreSlipCode") IsNot System.DBNull.Value Then
-                                    Double.TryParse(outstoreSlipRows(i)("OutStoreSlipCode").ToString, cd2)
+                                    Double.TryParse(outstoreSlipRows(i)("OutStoreSlipCode").ToString, casePriceSlipCode)
                                 End If
                             End If
                         End If
