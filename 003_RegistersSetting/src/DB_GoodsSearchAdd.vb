@@ -175,7 +175,7 @@ drsC.Length > 0 Then
                     Catch exp As Exception
                         ' 12555 is both the return value and the number written to the log.
                         SearchGoodsInfoByGoodsName = 12555
-                        MyLog.WriteLog(CStr(SearchGoodsInfoByGoodsName) & ":" & exp.Message, MyLog.LogType.WairningStatus)
+                        MyLog.WriteLog(SearchGoodsInfoByGoodsName & ":" & exp.Message, MyLog.LogType.WairningStatus)
                     End Try
                 Else
                     ' When the data set is missing, the database is reopened and this call returns
@@ -717,7 +717,7 @@ drsC.Length > 0 Then
                                 goodsCode = EASYREGISTERD_CODE - 1
 
                                 Dim regGoodsRows() As DataRow = _easyRegGoodsCodeDataSet.Tables("EasyRegGoodsCodeMaster").Select( _
-                                     "GoodsCode<'" & CStr(EASYREGISTERD_CODE) & "'", "GoodsCode DESC")
+                                     "GoodsCode<'" & EASYREGISTERD_CODE & "'", "GoodsCode DESC")
                                 If Not regGoodsRows Is Nothing AndAlso _
                                 regGoodsRows.Length > 0 Then
                                     Dim i As Integer

@@ -176,11 +176,11 @@ Partial Public Class DB
                         ' OLE DB failures and other failures share code 12855. The "1:" and "2:"
                         ' log prefixes tell them apart.
                         ret = 12855
-                        msg = CType(ret, String) & "1:" & oleex.Message
+                        msg = ret & "1:" & oleex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Catch ex As Exception
                         ret = 12855
-                        msg = CType(ret, String) & "2:" & ex.Message
+                        msg = ret & "2:" & ex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Finally
 
@@ -719,11 +719,11 @@ Partial Public Class DB
                         ' Both failure kinds return 12858, and the "1:" and "2:" prefixes in the
                         ' log tell them apart.
                         ret = 12858
-                        msg = CType(ret, String) & "1:" & oleex.Message
+                        msg = ret & "1:" & oleex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Catch ex As Exception
                         ret = 12858
-                        msg = CType(ret, String) & "2:" & ex.Message
+                        msg = ret & "2:" & ex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Finally
 
@@ -926,11 +926,11 @@ Partial Public Class DB
                     Catch oleex As OleDbException
                         ' OLE DB failures return 12302 here, while other failures return 12873.
                         ret = 12302
-                        msg = CType(ret, String) & ":" & oleex.Message
+                        msg = ret & ":" & oleex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Catch ex As Exception
                         ret = 12873
-                        msg = CType(ret, String) & ":" & ex.Message
+                        msg = ret & ":" & ex.Message
                         MyLog.WriteLog(msg, MyLog.LogType.Error)
                     Finally
 
