@@ -220,11 +220,11 @@ Partial Public Class Register
         Dim i, j As Integer
         item = Nothing
         For i = 0 To Me.tableItem.Length - 1
-            If Me.tableItem(i).type = 1 Then
+            If Me.tableItem(i).type = DataType.goods Then
                 If Me.goodsItem(Me.tableItem(i).index).goodsQuantity <> 0 AndAlso Me.goodsItem(Me.tableItem(i).index).goodsName IsNot Nothing Then
                     addItem(item, Me.goodsItem(Me.tableItem(i).index), sign)
                 End If
-            ElseIf Me.tableItem(i).type = 2 Then
+            ElseIf Me.tableItem(i).type = DataType.mmt Then
                 addItem(item, Me.mmtItem(Me.tableItem(i).index), sign)
             End If
         Next
@@ -683,7 +683,7 @@ Partial Public Class Register
                 ' Compacts tableItem by dropping rows that point at the last goods entry. The
                 ' shrink by one below assumes exactly one such row exists.
                 For j2 = 0 To Me.tableItem.Length - 1
-                    If Me.tableItem(j2).type = 1 AndAlso Me.tableItem(j2).index = goodsItem.Length - 1 Then
+                    If Me.tableItem(j2).type = DataType.goods AndAlso Me.tableItem(j2).index = goodsItem.Length - 1 Then
                     Else
                         Me.tableItem(j1) = Me.tableItem(j2)
                         j1 = j1 + 1
@@ -715,7 +715,7 @@ Partial Public Class Register
         ' is printed.
         If deleteRow >= 0 AndAlso Me.tableItem IsNot Nothing AndAlso deleteRow < Me.tableItem.Length Then
             'レコードナンバー指定
-            If Me.tableItem(deleteRow).type = 1 Then
+            If Me.tableItem(deleteRow).type = DataType.goods Then
                 '商品
 
                 Me.goodsItem(Me.tableItem(deleteRow).index).goodsQuantity = 0
@@ -723,26 +723,26 @@ Partial Public Class Register
                 Me.goodsItem(Me.tableItem(deleteRow).index).goodsAmount = 0
                 CalcMmt(Me.goodsItem(Me.tableItem(deleteRow).index), Nothing, 0, False)
                 DisplayOrder(Nothing, 1, True, False)
-            ElseIf Me.tableItem(deleteRow).type = 2 Then
+            ElseIf Me.tableItem(deleteRow).type = DataType.mmt Then
                 '変更メディア
 
-            ElseIf Me.tableItem(deleteRow).type = 3 Then
+            ElseIf Me.tableItem(deleteRow).type = DataType.bottleReturn Then
                 'リターナブルボトル
 
                 Me.bottleReturnItem(Me.tableItem(deleteRow).index).goodsAmount = 0
                 DisplayOrder(Nothing, 1, True, False)
-            ElseIf Me.tableItem(deleteRow).type = 4 Then
+            ElseIf Me.tableItem(deleteRow).type = DataType.giftCard Then
                 'ギフト券
 
                 Me.giftCardItem(Me.tableItem(deleteRow).index).goodsQuantity = 0
                 Me.giftCardItem(Me.tableItem(deleteRow).index).goodsAmount = 0
                 DisplayOrder(Nothing, 1, True, False)
-            ElseIf Me.tableItem(deleteRow).type = 5 Then
+            ElseIf Me.tableItem(deleteRow).type = DataType.creditData Then
                 'クレジット決済
 
                 Me.creditItem(Me.tableItem(deleteRow).index).goodsAmount = 0
                 DisplayOrder(Nothing, 1, True, False)
-            ElseIf Me.tableItem(deleteRow).type = 6 Then
+            ElseIf Me.tableItem(deleteRow).type = DataType.couponPointChange Then
                 'ポイント含む商品券
 
                 Me.couponPointItem(Me.tableItem(deleteRow).index).goodsQuantity = 0

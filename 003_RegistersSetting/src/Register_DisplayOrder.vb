@@ -3,9 +3,8 @@ Partial Public Class Register
     '売上データ
 
     ''' <summary>
-    ''' Adds one stored entry into the totals for its kind and writes its row. itemType is compared
-    ''' with the literals 1 to 6, while DisplayOrder passes DataType values, so those enum values
-    ''' must equal these literals.
+    ''' Adds one stored entry into the totals for its kind and writes its row. itemType is the
+    ''' DataType of the entry's row.
     ''' </summary>
     Private Sub DisplayOrderGoodsItemOne(ByVal itemType As Integer, ByVal item As goodsItemStructure)
 
@@ -19,7 +18,7 @@ Partial Public Class Register
         Dim goodsTaxType As RegisterGoodsRow.TaxType = RegisterGoodsRow.TaxType.none
 
         '値段の計算
-        If itemType = 1 OrElse itemType = 2 Then
+        If itemType = DataType.goods OrElse itemType = DataType.mmt Then
 
             ' goodsType 8 adds nothing to the goods, bottle, point or sales totals. It still
             ' reaches the discountable totals below and still gets a row.
@@ -72,7 +71,7 @@ Partial Public Class Register
                     End If
 
                     'ビン返却以外の場合に個数を足し込み
-                    If itemType = 1 AndAlso item.goodsName IsNot Nothing AndAlso item.goodsQuantity <> 0 Then
+                    If itemType = DataType.goods AndAlso item.goodsName IsNot Nothing AndAlso item.goodsQuantity <> 0 Then
                         ' The local goodsQuantity declared at 85 hides this field, so Me is
                         ' required here; without it the count would go into the local and the
                         ' shown item count would stay 0.
@@ -101,7 +100,7 @@ Partial Public Class Register
                 End If
             End If
 
-        ElseIf itemType = 3 Then
+        ElseIf itemType = DataType.bottleReturn Then
             'ビン返却の場合
             If item.taxConfig = 0 Then
                 ' 非課税
@@ -114,11 +113,11 @@ Partial Public Class Register
                 bottleReturnTotalInTaxSum += item.goodsAmount
             End If
 
-        ElseIf itemType = 4 Then
+        ElseIf itemType = DataType.giftCard Then
             'ギフトの場合
             giftcardTotal += item.goodsAmount
 
-        ElseIf itemType = 5 Then
+        ElseIf itemType = DataType.creditData Then
             'クレジット・売掛の場合
             If (item.goodsCode = DB.CREDIT_CODE1) Then
                 credit1Total += item.goodsAmount
@@ -128,7 +127,7 @@ Partial Public Class Register
                 credit2Total += item.goodsAmount
             End If
 
-        ElseIf itemType = 6 Then
+        ElseIf itemType = DataType.couponPointChange Then
             'クーポン・ポイントの場合
             If (item.goodsCode = DB.COUPON_CODE) Then
                 couponTotal += item.goodsAmount
@@ -148,7 +147,7 @@ Partial Public Class Register
             goodsAttribute = RegisterGoodsRow.AttributeType.returned
         Else
 
-            If itemType = 1 Then
+            If itemType = DataType.goods Then
                 '商品データの場合のみ、属性を表示
                 If item.mmtCode > 0 Then
                     If item.campaignFlag = 0 Then
@@ -163,7 +162,7 @@ Partial Public Class Register
         End If
 
         goodsName = item.goodsName
-        If itemType = 4 OrElse itemType = 6 Then
+        If itemType = DataType.giftCard OrElse itemType = DataType.couponPointChange Then
             ' The price is shown negated, so a stored price of -1000 shows as (1000円).
             goodsName += "(" & CStr(-item.goodsPrice) & "円)"
         End If
@@ -172,7 +171,7 @@ Partial Public Class Register
         goodsUnitPrice = 0
         ' Only the unit price of goods and mix-match rows is shown. Quantity and discount are
         ' shown only for types 1, 4 and 6, and the tax mark only for types 1 to 3.
-        If itemType = 1 OrElse itemType = 2 Then
+        If itemType = DataType.goods OrElse itemType = DataType.mmt Then
             goodsUnitPrice = item.goodsPrice
         End If
         goodsQuantity = 0
@@ -189,7 +188,7 @@ Partial Public Class Register
             Case 1, 4, 6
                 goodsDiscount = item.discountAmount
         End Select
-        If itemType = 1 OrElse itemType = 2 OrElse itemType = 3 Then
+        If itemType = DataType.goods OrElse itemType = DataType.mmt OrElse itemType = DataType.bottleReturn Then
             Select Case item.taxConfig
                 Case 0
                     goodsTaxType = RegisterGoodsRow.TaxType.exemption

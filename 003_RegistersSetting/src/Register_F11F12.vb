@@ -156,7 +156,7 @@ Partial Public Class Register
                                         ' goodsItem, 2 mmtItem, 3 bottleReturnItem, 4
                                         ' giftCardItem, 5 creditItem, 6 couponPointItem) and index
                                         ' is the position in that array.
-                                        tableItem(tableItem.Length - 1).type = 1
+                                        tableItem(tableItem.Length - 1).type = DataType.goods
                                         tableItem(tableItem.Length - 1).index = goodsItem.Length - 1
                                     ElseIf CInt(dispDetail(i)(0)) = MMT_CODE Then
                                         If mmtItem Is Nothing OrElse mmtItem.Length = 0 Then
@@ -171,7 +171,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 2
+                                        tableItem(tableItem.Length - 1).type = DataType.mmt
                                         tableItem(tableItem.Length - 1).index = mmtItem.Length - 1
                                     ElseIf CInt(dispDetail(i)(0)) = BOTTLE_RETURN_CODE Then
                                         If bottleReturnItem Is Nothing OrElse bottleReturnItem.Length = 0 Then
@@ -189,7 +189,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 3
+                                        tableItem(tableItem.Length - 1).type = DataType.bottleReturn
                                         tableItem(tableItem.Length - 1).index = bottleReturnItem.Length - 1
                                     ElseIf CInt(dispDetail(i)(0)) = GIFTCARD_CODE Then
                                         If giftCardItem Is Nothing OrElse giftCardItem.Length = 0 Then
@@ -204,7 +204,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 4
+                                        tableItem(tableItem.Length - 1).type = DataType.giftCard
                                         tableItem(tableItem.Length - 1).index = giftCardItem.Length - 1
                                     ElseIf CInt(dispDetail(i)(0)) = COUPON_CODE OrElse CInt(dispDetail(i)(0)) = POINTCHANGE_CODE Then
                                         If couponPointItem Is Nothing OrElse couponPointItem.Length = 0 Then
@@ -219,7 +219,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 6
+                                        tableItem(tableItem.Length - 1).type = DataType.couponPointChange
                                         tableItem(tableItem.Length - 1).index = couponPointItem.Length - 1
                                     ElseIf CInt(dispDetail(i)(0)) = CREDIT_CODE1 Then
                                         ' Credit rows overwrite fixed slots 0 and 1, so creditItem
@@ -233,7 +233,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 5
+                                        tableItem(tableItem.Length - 1).type = DataType.creditData
                                         tableItem(tableItem.Length - 1).index = 0
                                     ElseIf CInt(dispDetail(i)(0)) = CREDIT_CODE2 Then
                                         addItem(creditItem(1), dispDetail(i))
@@ -243,7 +243,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 5
+                                        tableItem(tableItem.Length - 1).type = DataType.creditData
                                         tableItem(tableItem.Length - 1).index = 1
                                     ElseIf CInt(dispDetail(i)(0)) = SUBTOTAL_DISCOUNT_CODE Then
                                         ' The subtotal discount gets no table entry. When more
@@ -265,7 +265,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 1
+                                        tableItem(tableItem.Length - 1).type = DataType.goods
                                         tableItem(tableItem.Length - 1).index = goodsItem.Length - 1
 
                                         ' The first input row fixes the mode at 4. Output rows
@@ -286,7 +286,7 @@ Partial Public Class Register
                                         Else
                                             ReDim Preserve tableItem(tableItem.Length)
                                         End If
-                                        tableItem(tableItem.Length - 1).type = 1
+                                        tableItem(tableItem.Length - 1).type = DataType.goods
                                         tableItem(tableItem.Length - 1).index = goodsItem.Length - 1
 
                                         ' The first output row fixes the mode at 5, so later input
@@ -415,7 +415,7 @@ Partial Public Class Register
                                 ' sliding the rest down. Example: entries goods0, mmtItem0, goods1
                                 ' with two goods lines become goods0, mmtItem0, and the final slot
                                 ' is left holding a stale copy.
-                                If tableItem(j).type <> 1 OrElse tableItem(j).index <> goodsItem.Length - 1 Then
+                                If tableItem(j).type <> DataType.goods OrElse tableItem(j).index <> goodsItem.Length - 1 Then
                                     tableItem(inputCount) = tableItem(j)
                                     inputCount = inputCount + 1
                                 End If
@@ -509,7 +509,7 @@ Partial Public Class Register
                             AndAlso goodsItem(goodsItem.Length - 1).goodsQuantity <> 0 Then
                 Dim inputCount As Integer = 0
                 For j As Integer = 0 To tableItem.Length - 1
-                    If tableItem(j).type <> 1 OrElse tableItem(j).index <> goodsItem.Length - 1 Then
+                    If tableItem(j).type <> DataType.goods OrElse tableItem(j).index <> goodsItem.Length - 1 Then
                         tableItem(inputCount) = tableItem(j)
                         inputCount = inputCount + 1
                     End If

@@ -93,7 +93,7 @@ Partial Public Class Register
 					' assumes exactly one type 1 row points at the last goods index.
 					copy_I = 0
 					For i = 0 To tableItem.Length - 1
-						If Not (tableItem(i).type = 1 AndAlso tableItem(i).index = goodsItem.Length - 1) Then
+						If Not (tableItem(i).type = DataType.goods AndAlso tableItem(i).index = goodsItem.Length - 1) Then
 							tableItem(copy_I) = tableItem(i)
 							copy_I += 1
 						End If
@@ -116,7 +116,7 @@ Partial Public Class Register
 
 				If rowNo >= 0 AndAlso tableItem IsNot Nothing AndAlso rowNo < tableItem.Length Then
 
-					If tableItem(rowNo).type = 1 Then
+					If tableItem(rowNo).type = DataType.goods Then
 						goodsInfo = goodsItem(tableItem(rowNo).index)
 
 						If GoodsManualInputForm.ShowForm(goodsInfo, touchKey) = 0 Then
@@ -138,9 +138,9 @@ Partial Public Class Register
 
 						End If
 
-					ElseIf tableItem(rowNo).type = 2 Then
+					ElseIf tableItem(rowNo).type = DataType.mmt Then
 
-					ElseIf tableItem(rowNo).type = 3 Then
+					ElseIf tableItem(rowNo).type = DataType.bottleReturn Then
 
 						bottleReturnQuantity = -bottleReturnItem(tableItem(rowNo).index).goodsAmount
 
@@ -152,7 +152,7 @@ Partial Public Class Register
 
 						End If
 
-					ElseIf tableItem(rowNo).type = 4 Then
+					ElseIf tableItem(rowNo).type = DataType.giftCard Then
 						giftCardInfo = giftCardItem(tableItem(rowNo).index)
 						' Stored values are negative, but the form works on positive ones, so the
 						' sign is flipped going in and coming back.
@@ -168,7 +168,7 @@ Partial Public Class Register
 
 						End If
 
-					ElseIf tableItem(rowNo).type = 5 Then
+					ElseIf tableItem(rowNo).type = DataType.creditData Then
 						creditInfo = creditItem(tableItem(rowNo).index)
 						creditPayment = -creditInfo.goodsAmount
 						creditQuantity = creditInfo.goodsQuantity
@@ -181,7 +181,7 @@ Partial Public Class Register
 							DisplayOrder(creditItem(selectedIndex), 5, True, False)
 						End If
 
-					ElseIf tableItem(rowNo).type = 6 Then
+					ElseIf tableItem(rowNo).type = DataType.couponPointChange Then
 						couponPointInfo = couponPointItem(tableItem(rowNo).index)
 						couponPriceChange = -couponPointInfo.goodsPrice
 						couponPointQuantity = couponPointInfo.goodsQuantity
@@ -288,7 +288,7 @@ Partial Public Class Register
 				rowNo = RegisterGoodsTable1.SelectedRow - 1
 				If rowNo >= 0 AndAlso rowNo < tableItem.Length Then
 
-					If tableItem(rowNo).type = 1 Then
+					If tableItem(rowNo).type = DataType.goods Then
 						Dim goodsInfo As goodsItemStructure
 						goodsInfo = goodsItem(tableItem(rowNo).index)
 						Dim goodsIndex As Integer = tableItem(rowNo).index
@@ -310,7 +310,7 @@ Partial Public Class Register
 									copy_I = 0
 									Dim i As Integer
 									For i = 0 To tableItem.Length - 1
-										If Not (tableItem(i).type = 1 AndAlso tableItem(i).index = goodsItem.Length - 1) Then
+										If Not (tableItem(i).type = DataType.goods AndAlso tableItem(i).index = goodsItem.Length - 1) Then
 											tableItem(copy_I) = tableItem(i)
 											copy_I += 1
 										End If
@@ -389,7 +389,7 @@ Partial Public Class Register
 				copy_I = 0
 				Dim i As Integer
 				For i = 0 To tableItem.Length - 1
-					If Not (tableItem(i).type = 1 AndAlso tableItem(i).index = goodsItem.Length - 1) Then
+					If Not (tableItem(i).type = DataType.goods AndAlso tableItem(i).index = goodsItem.Length - 1) Then
 						tableItem(copy_I) = tableItem(i)
 						copy_I += 1
 					Else
@@ -451,7 +451,7 @@ Partial Public Class Register
 							ReDim Preserve tableItem(tableItem.Length)
 
 						End If
-						tableItem(tableItem.Length - 1).type = 4
+						tableItem(tableItem.Length - 1).type = DataType.giftCard
 						tableItem(tableItem.Length - 1).index = giftCardItem.Length - 1
 						DisplayOrder(giftCardItem(giftCardItem.Length - 1), 4, True, False)
 
@@ -475,7 +475,7 @@ Partial Public Class Register
 						If tableItem IsNot Nothing Then
 							Dim creditRow As Integer
 							For creditRow = 0 To tableItem.Length - 1
-								If tableItem(creditRow).type = 5 AndAlso tableItem(creditRow).index = selectedIndex Then
+								If tableItem(creditRow).type = DataType.creditData AndAlso tableItem(creditRow).index = selectedIndex Then
 									creditRowFound = True
 								End If
 							Next
@@ -489,7 +489,7 @@ Partial Public Class Register
 							Else
 								ReDim Preserve tableItem(tableItem.Length)
 							End If
-							tableItem(tableItem.Length - 1).type = 5
+							tableItem(tableItem.Length - 1).type = DataType.creditData
 							tableItem(tableItem.Length - 1).index = selectedIndex
 						End If
 						DisplayOrder(creditItem(selectedIndex), 5, True, False)
@@ -518,7 +518,7 @@ Partial Public Class Register
 						Else
 							ReDim Preserve tableItem(tableItem.Length)
 						End If
-						tableItem(tableItem.Length - 1).type = 6
+						tableItem(tableItem.Length - 1).type = DataType.couponPointChange
 						tableItem(tableItem.Length - 1).index = couponPointItem.Length - 1
 						DisplayOrder(couponPointItem(couponPointItem.Length - 1), 6, True, False)
 					Else
@@ -613,7 +613,7 @@ Partial Public Class Register
 						copy_I = 0
 						Dim i As Integer
 						For i = 0 To tableItem.Length - 1
-							If Not (tableItem(i).type = 1 AndAlso tableItem(i).index = goodsItem.Length - 1) Then
+							If Not (tableItem(i).type = DataType.goods AndAlso tableItem(i).index = goodsItem.Length - 1) Then
 								tableItem(copy_I) = tableItem(i)
 								copy_I += 1
 							Else
@@ -680,7 +680,7 @@ Partial Public Class Register
 							ReDim Preserve tableItem(tableItem.Length)
 
 						End If
-						tableItem(tableItem.Length - 1).type = 3
+						tableItem(tableItem.Length - 1).type = DataType.bottleReturn
 						tableItem(tableItem.Length - 1).index = bottleReturnItem.Length - 1
 
 						' レジスタへ登録

@@ -397,7 +397,7 @@ Partial Public Class Register
                                             ' is dropped. Other rows keep their indexes, which
                                             ' stay valid because only the last goods line is
                                             ' removed.
-                                            If Me.tableItem(i).type <> 1 OrElse Me.tableItem(i).index <> (Me.goodsItem.Length - 1) Then
+                                            If Me.tableItem(i).type <> DataType.goods OrElse Me.tableItem(i).index <> (Me.goodsItem.Length - 1) Then
                                                 Me.tableItem(tableCount) = Me.tableItem(i)
                                                 tableCount += 1
                                             Else
@@ -611,7 +611,7 @@ Partial Public Class Register
                     Dim tableCount As Integer = 0
                     If Not Me.tableItem Is Nothing AndAlso Me.tableItem.Length > 1 Then
                         For i = 0 To Me.tableItem.Length - 1
-                            If Me.tableItem(i).type <> 1 OrElse Me.tableItem(i).index <> (Me.goodsItem.Length - 1) Then
+                            If Me.tableItem(i).type <> DataType.goods OrElse Me.tableItem(i).index <> (Me.goodsItem.Length - 1) Then
                                 Me.tableItem(tableCount) = Me.tableItem(i)
                                 tableCount += 1
                             End If
@@ -675,7 +675,7 @@ Partial Public Class Register
                     Else
                         ReDim Preserve Me.tableItem(Me.tableItem.Length)
                     End If
-                    Me.tableItem(Me.tableItem.Length - 1).type = 1
+                    Me.tableItem(Me.tableItem.Length - 1).type = DataType.goods
                     Me.tableItem(Me.tableItem.Length - 1).index = Me.goodsItem.Length - 1
 
                     Call DisplayOrder(Nothing, 1, True, False)
@@ -714,7 +714,7 @@ Partial Public Class Register
         Else
             ReDim Preserve tableItem(tableItem.Length)
         End If
-        tableItem(tableItem.Length - 1).type = 1
+        tableItem(tableItem.Length - 1).type = DataType.goods
         tableItem(tableItem.Length - 1).index = goodsItem.Length - 1
 
         Return index

@@ -265,25 +265,25 @@ Partial Public Class Register
                         If idx2 = mmtItem.Length Then
                             ReDim Preserve mmtItem(mmtItem.Length)
                             ReDim Preserve tableItem(tableItem.Length)
-                            tableItem(tableItem.Length - 1).type = 2
+                            tableItem(tableItem.Length - 1).type = DataType.mmt
                             tableItem(tableItem.Length - 1).index = idx2
                         Else
                             Dim cont As Boolean = False
                             For i = 0 To tableItem.Length - 1
-                                If tableItem(i).type = 2 AndAlso tableItem(i).index = idx2 Then
+                                If tableItem(i).type = DataType.mmt AndAlso tableItem(i).index = idx2 Then
                                     cont = True
                                 End If
                             Next
                             If cont = False Then
                                 ReDim Preserve tableItem(tableItem.Length)
-                                tableItem(tableItem.Length - 1).type = 2
+                                tableItem(tableItem.Length - 1).type = DataType.mmt
                                 tableItem(tableItem.Length - 1).index = idx2
                             End If
                         End If
                     Else
                         ReDim mmtItem(0)
                         ReDim Preserve tableItem(tableItem.Length)
-                        tableItem(tableItem.Length - 1).type = 2
+                        tableItem(tableItem.Length - 1).type = DataType.mmt
                         tableItem(tableItem.Length - 1).index = idx2
                     End If
 
@@ -313,10 +313,10 @@ Partial Public Class Register
 
                     For i = 0 To tableItem.Length - 1
                         ' Type 1 rows index goodsItem and type 2 rows index mmtItem.
-                        If tableItem(i).type = 1 AndAlso goodsItem(tableItem(i).index).mmtCode = target.mmtCode Then
+                        If tableItem(i).type = DataType.goods AndAlso goodsItem(tableItem(i).index).mmtCode = target.mmtCode Then
                             newTableItem(l) = tableItem(i)
                             l += 1
-                        ElseIf tableItem(i).type = 2 AndAlso mmtItem(tableItem(i).index).mmtCode = target.mmtCode Then
+                        ElseIf tableItem(i).type = DataType.mmt AndAlso mmtItem(tableItem(i).index).mmtCode = target.mmtCode Then
                             newTableItem(m) = tableItem(i)
                             m += 1
                         Else
@@ -346,7 +346,7 @@ Partial Public Class Register
                     If mmtItem(i).mmtCode = target.mmtCode Then
                         If tableItem IsNot Nothing AndAlso tableItem.Length > 0 Then
                             For j = 0 To tableItem.Length - 1
-                                If tableItem(j).type = 2 AndAlso i = tableItem(j).index Then
+                                If tableItem(j).type = DataType.mmt AndAlso i = tableItem(j).index Then
                                     ' Reached when the units fall short of mmtAmount or bundling
                                     ' saves nothing. Only the table row is removed. The mmtItem
                                     ' entry stays, with mmtAmount 0, so the indexes held by other
@@ -454,7 +454,7 @@ Partial Public Class Register
                     ' Compacts the table over that row, which assumes exactly one row points at
                     ' it.
                     For i As Integer = 0 To tableItem.Length - 1
-                        If Not (tableItem(i).type = 1 AndAlso tableItem(i).index = goodsItem.Length - 1) Then
+                        If Not (tableItem(i).type = DataType.goods AndAlso tableItem(i).index = goodsItem.Length - 1) Then
                             tableItem(q) = tableItem(i)
                             q += 1
                         End If

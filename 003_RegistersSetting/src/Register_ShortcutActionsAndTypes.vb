@@ -518,7 +518,7 @@ Partial Public Class Register
                 End If
                 'テーブル上の単品を置き換える
                 upLoop = RegisterGoodsTable1.SelectedRow - 1
-                If upLoop >= 0 AndAlso upLoop < tableItem.Length AndAlso tableItem(upLoop).type = 1 Then
+                If upLoop >= 0 AndAlso upLoop < tableItem.Length AndAlso tableItem(upLoop).type = DataType.goods Then
                     tmpGoodsItem = goodsItem(tableItem(upLoop).index)
                     ' Items priced at zero are not discounted.
                     If tmpGoodsItem.goodsPrice = 0 Then
@@ -533,7 +533,7 @@ Partial Public Class Register
                         ' together with the table rows that point at it. Shrinking both arrays by
                         ' one assumes exactly one table row refers to it.
                         For i = 0 To tableItem.Length - 1
-                            If tableItem(i).type <> 1 OrElse tableItem(i).index <> goodsItem.Length - 1 Then
+                            If tableItem(i).type <> DataType.goods OrElse tableItem(i).index <> goodsItem.Length - 1 Then
                                 tableItem(newIndex) = tableItem(i)
                                 newIndex += 1
                             End If
@@ -606,7 +606,7 @@ Partial Public Class Register
                 ' If the last goods item is a pending quantity-only entry, it is removed, and its
                 ' quantity becomes the return quantity in val4.
                 For i = 0 To tableItem.Length - 1
-                    If tableItem(i).type <> 1 OrElse tableItem(i).index <> goodsItem.Length - 1 Then
+                    If tableItem(i).type <> DataType.goods OrElse tableItem(i).index <> goodsItem.Length - 1 Then
                         tableItem(upLoop) = tableItem(i)
                         upLoop += 1
                     Else
@@ -657,7 +657,7 @@ Partial Public Class Register
                         ReDim Preserve tableItem(tableItem.Length)
                     End If
                     ' Table type 4 rows index into giftCardItem.
-                    tableItem(tableItem.Length - 1).type = 4
+                    tableItem(tableItem.Length - 1).type = DataType.giftCard
                     tableItem(tableItem.Length - 1).index = giftCardItem.Length - 1
                     '全行表示
                     DisplayOrder(giftCardItem(giftCardItem.Length - 1), 4, True, False)
