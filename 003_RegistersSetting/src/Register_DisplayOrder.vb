@@ -72,7 +72,7 @@ Partial Public Class Register
 
                     'ビン返却以外の場合に個数を足し込み
                     If itemType = DataType.goods AndAlso item.goodsName IsNot Nothing AndAlso item.goodsQuantity <> 0 Then
-                        ' The local goodsQuantity declared at 85 hides this field, so Me is
+                        ' The local goodsQuantity declared at the top of this method hides this field, so Me is
                         ' required here; without it the count would go into the local and the
                         ' shown item count would stay 0.
                         Me.goodsQuantity += item.goodsQuantity
@@ -240,7 +240,7 @@ Partial Public Class Register
                 ElseIf subtotalDiscount.taxConfig = 1 Then
                     ' An outside-tax percentage discount uses a tax-excluded base instead. With
                     ' the same numbers, (1000 + 1100 / 1.1) × 0.1 = 200, stored as -200, and the
-                    ' outside tax at 485 is then taken after this reduction.
+                    ' outside tax in goodsTotalOutTax is then taken after this reduction.
                     subtotalDiscount.goodsAmount = -MyRound.Round(((discountableTotalNonTax + discountableTotalOutTax + discountableTotalInTax / (1 + taxRate)) * (subtotalDiscount.goodsPrice / 100)), round)
                     ' Only an outside-tax discount gets a tax mark on its row.
                     taxRegType = RegisterGoodsRow.TaxType.outside
@@ -274,7 +274,7 @@ Partial Public Class Register
                     subtotalDiscountOutTaxSum += subtotalDiscount.goodsAmount
                 Else
                     ' Any taxConfig other than 1, including non-tax, puts the fixed discount in
-                    ' the tax-included bucket, so it lowers the inside tax at 486.
+                    ' the tax-included bucket, so it lowers the inside tax in goodsTotalInTax.
                     subtotalDiscount.goodsAmount = -CInt(subtotalDiscount.goodsPrice * subtotalDiscount.goodsQuantity)
                     subtotalDiscountInTaxSum += subtotalDiscount.goodsAmount
                 End If
@@ -318,7 +318,7 @@ Partial Public Class Register
 
             If allDisplay = True Then
 
-                ' The scroll bar is hidden while rows are rebuilt and shown again at 648 only when
+                ' The scroll bar is hidden while rows are rebuilt and shown again at the end only when
                 ' no exception occurs.
                 Me.RegisterGoodsTable1.VScrollVisible = False
 
@@ -430,7 +430,7 @@ Partial Public Class Register
                 Else
 
                     ' In incremental mode the row at FilledRow is cleared before the new item is
-                    ' written, and the subtotal discount row is written again at 470.
+                    ' written, and the subtotal discount row is written again by DisplaySubTotalDiscount below.
                     subtotalDiscountNonTaxSum = 0
                     subtotalDiscountOutTaxSum = 0
                     subtotalDiscountInTaxSum = 0

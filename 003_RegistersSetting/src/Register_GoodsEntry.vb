@@ -162,7 +162,7 @@ Partial Public Class Register
 
         Dim inputCode As Double = 0.0 '//仮の値を入れる,商品番号
         ' Non-numeric text leaves inputCode at 0, and zero or negative codes return here, so the
-        ' test at 212 always holds below. 13-digit codes are exact in a Double, which holds
+        ' test inputCode > 0 below always holds. 13-digit codes are exact in a Double, which holds
         ' integers up to 2^53.
         Double.TryParse(inputText, inputCode)
         If inputCode <= 0 Then

@@ -653,7 +653,7 @@ Public Class Report4InputForm
                 ' The three per-section arrays must all exist and match in length before any are
                 ' read. Otherwise every section on the page prints 0 in all three columns. The
                 ' first array fills the 非課税 column, the second 外税 and the third 内税, in the order
-                ' the headers at 610 list them.
+                ' the headers above list them.
                 If sectionID IsNot Nothing AndAlso sectionID.Length > 0 AndAlso _
                     guestTotals IsNot Nothing AndAlso guestSections IsNot Nothing AndAlso _
                     guestTotals.Length = sectionID.Length AndAlso _
