@@ -241,13 +241,13 @@ Public Class Report2InputForm
                     listKey1 = e.KeyChar
                 End If
 
-                Dim hoge As Integer = -1
+                Dim typedCode As Integer = -1
                 ' A buffer that does not parse to a positive number is cleared. A code with no
                 ' match leaves both the buffer and the selection unchanged.
-                If Integer.TryParse(listKey1, hoge) AndAlso hoge > 0 AndAlso listIndex1 IsNot Nothing AndAlso listIndex1.Length > 0 Then
+                If Integer.TryParse(listKey1, typedCode) AndAlso typedCode > 0 AndAlso listIndex1 IsNot Nothing AndAlso listIndex1.Length > 0 Then
                     For i As Integer = 0 To listIndex1.Length - 1
 
-                        If listIndex1(i) = hoge Then
+                        If listIndex1(i) = typedCode Then
                             ComboBox1.SelectedIndex = i
                             Exit For
                         End If
@@ -300,11 +300,11 @@ Public Class Report2InputForm
                     listKey2 = e.KeyChar
                 End If
 
-                Dim hoge As Integer = -1
-                If Integer.TryParse(listKey2, hoge) AndAlso hoge > 0 AndAlso listIndex2 IsNot Nothing AndAlso listIndex2.Length > 0 Then
+                Dim typedCode As Integer = -1
+                If Integer.TryParse(listKey2, typedCode) AndAlso typedCode > 0 AndAlso listIndex2 IsNot Nothing AndAlso listIndex2.Length > 0 Then
                     For i As Integer = 0 To listIndex2.Length - 1
 
-                        If listIndex2(i) = hoge Then
+                        If listIndex2(i) = typedCode Then
                             ComboBox3.SelectedIndex = i
                             Exit For
                         End If
