@@ -756,7 +756,7 @@ Partial Public Class RegisterForm2
         End SyncLock
     End Sub
 
-    Private Sub ButtonLabelBtnXXX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLabelBtn10000.Click _
+    Private Sub ButtonLabelBtnFixedCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonLabelBtn10000.Click _
                                                                                                           , ButtonLabelBtnCoupon.Click _
                                                                                                           , ButtonLabelBtnMail.Click
         Dim tagname As String
