@@ -36,7 +36,7 @@ Public Class ConfigFileIO
         ' between lines.
         fs = inb.Replace(vbCrLf, vbLf).Split(vbLf)
         For i = 0 To UBound(fs)
-            Dim s As String = CStr(fs(i))
+            Dim s As String = fs(i)
             s = s.Trim(vbCr).Trim(vbLf)
             ' Once the key has been placed, every remaining line is copied as it is.
             If (found = 0) Then
@@ -123,7 +123,7 @@ Public Class ConfigFileIO
         GetFromBinIniFileToString(inb, fileName)
         fs = inb.Replace(vbCrLf, vbLf).Split(vbLf)
         For i = 0 To UBound(fs)
-            Dim s As String = CStr(fs(i))
+            Dim s As String = fs(i)
             s = s.Trim(vbCr).Trim(vbLf)
             If Not (String.IsNullOrEmpty(s)) Then
                 If Not (s.Replace(" ", "") = "" _
