@@ -189,14 +189,14 @@ Public Class ConfigFileIO
     ''' <summary>
     ''' ファイルからの読み込み
     ''' </summary>
-    Public Shared Function ReadFile(ByVal filePatn As String, Optional ByVal compress As Boolean = False) As Byte()
+    Public Shared Function ReadFile(ByVal filePath As String, Optional ByVal compress As Boolean = False) As Byte()
         ' Loads the whole file into memory, and an empty file gives an empty array. With compress
         ' set, the bytes returned are the gunzipped content.
         Dim data As Byte()
         Dim fsr As IO.FileStream
         Dim readsize As Integer, cns As Integer, rcns As Integer
         If Not compress Then
-            fsr = New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.Read)
+            fsr = New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
             ReDim data(fsr.Length - 1)
             readsize = 0
             cns = data.Length
@@ -210,7 +210,7 @@ Public Class ConfigFileIO
             fsr.Close()
         Else
             Dim gzs As GZipStream
-            Dim fs As New IO.FileStream(filePatn, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim fs As New IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
             Try
                 gzs = New GZipStream(fs, CompressionMode.Decompress)
                 Dim ms As New IO.MemoryStream()

@@ -25,10 +25,10 @@ Public Class FileIO
         End Try
         Return strContent
     End Function
-    Public Shared Function ReadFile(ByVal filePatn As String, Optional ByVal compress As Boolean = False) As Byte()
+    Public Shared Function ReadFile(ByVal filePath As String, Optional ByVal compress As Boolean = False) As Byte()
         Dim byData As Byte()
         If Not (compress) Then
-            Dim fsSource As FileStream = New FileStream(filePatn, FileMode.Open, FileAccess.Read)
+            Dim fsSource As FileStream = New FileStream(filePath, FileMode.Open, FileAccess.Read)
             'バイト型配列を作成
             byData = New Byte(CInt(fsSource.Length - 1)) {}
             Dim iStart As Integer = 0
@@ -44,7 +44,7 @@ Public Class FileIO
             fsSource.Close()
             Return byData
         Else
-            Dim fsSource As FileStream = New FileStream(filePatn, FileMode.Open, FileAccess.Read)
+            Dim fsSource As FileStream = New FileStream(filePath, FileMode.Open, FileAccess.Read)
             Dim zstmDec As GZipStream = New GZipStream(fsSource, CompressionMode.Decompress)
             Try
                 '展開したデータを読み込む
