@@ -82,7 +82,7 @@ Public Class Form1
         Config.GetConfig("", ".\..\data\mailSend.ini")
 
         ''登録会員の読込
-        open1()
+        LoadMembers()
 
         '本文入力制定
         TextBox2.Text = vbCrLf & "メール配信解除は店頭にてお申し付けください" & vbCrLf & "--------------" & vbCrLf & "株式会社サンプル商店"
@@ -158,7 +158,7 @@ Public Class Form1
                 DispatchMessage(m)
             End If
 
-            open2()
+            LoadSelectedMembers()
             SetButton(True)
         End If
     End Sub
@@ -348,12 +348,12 @@ Public Class Form1
         Finally
             ' Runs even when the copy fails or the network is down, so the list is rebuilt from
             ' whatever local files exist.
-            open1()
+            LoadMembers()
         End Try
     End Function
 
     '登録会員の読込
-    Private Function open1() As Integer
+    Private Function LoadMembers() As Integer
         Dim errstate As Integer = -1
         Dim con1 As System.Data.OleDb.OleDbConnection = Nothing
         ' Rebuilt from nothing on every load. An empty result leaves user as Nothing, and send()
@@ -525,7 +525,7 @@ Public Class Form1
     End Function
 
     '選択会員の読込
-    Private Function open2() As Integer
+    Private Function LoadSelectedMembers() As Integer
         Dim errstate As Integer = -1
         Dim con1 As System.Data.OleDb.OleDbConnection = Nothing
         user = Nothing
@@ -548,7 +548,7 @@ Public Class Form1
                     Dim name As String = ""
                     Dim day As DateTime = Nothing
 
-                    ' Each code in select.mdb is looked up in MemberMaster, so open1 must have
+                    ' Each code in select.mdb is looked up in MemberMaster, so LoadMembers must have
                     ' filled _memberDataSet first. Form_Load runs it before anything else.
                     data1 = _selectedMemberDataSet.Tables("MemberCode").Select()
 
