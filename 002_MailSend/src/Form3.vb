@@ -26,11 +26,11 @@ Public Class Form3
         Dim code As String
         Dim memberName As String
         Dim mailAddress As String
-        Dim sHONO As String
+        Dim errorMail As String
         Dim rows() As DataRow
         If Not (_mailSendDataSet Is Nothing) Then
 
-            sHONO = ""
+            errorMail = ""
             cs = ""
             code = ""
             memberName = ""
@@ -63,15 +63,15 @@ Public Class Form3
                         cs = "　"
                     End If
                     If Not (rows(i)("ErrorMail") Is DBNull.Value) Then
-                        sHONO = rows(i)("ErrorMail")
+                        errorMail = rows(i)("ErrorMail")
                     Else
                         ' A null ErrorMail becomes two half-width spaces, the same value the
                         ' double-click handler treats as not marked.
-                        sHONO = "  "
+                        errorMail = "  "
                     End If
                     ' Columns are ErrorMail, CheckState, then code, name and address padded to 13,
                     ' 20 and 38 Shift_JIS bytes so they line up in the fixed-width font.
-                    ListBox1.Items.Add(sHONO + "|" + cs + "|" + PadRight(code, 13) + "|" + PadRight(memberName, 20) + "|" + PadRight(mailAddress, 38))
+                    ListBox1.Items.Add(errorMail + "|" + cs + "|" + PadRight(code, 13) + "|" + PadRight(memberName, 20) + "|" + PadRight(mailAddress, 38))
                 Next
             End If
         End If
@@ -122,36 +122,36 @@ Public Class Form3
         Dim index As Integer
         index = ListBox1.SelectedIndex
         If index > -1 Then
-            Dim mailNO As String
+            Dim errorMail As String
             Dim memberCode As Double
             Dim changeFlg As Boolean = False
-            mailNO = Nothing
+            errorMail = Nothing
             memberCode = Nothing
 
             ' Offset 5 assumes a two-character mark and a one-character check state ahead of the
             ' 13-byte code column.
             If ListBox1.Items(index).ToString.Length >= 18 AndAlso Double.TryParse(ListBox1.Items(index).ToString.Substring(5, 13), memberCode) AndAlso memberCode > 0 Then
                 'コードが数字であればチェックが可能
-                mailNO = ListBox1.Items(index).ToString.Substring(0, 2)
+                errorMail = ListBox1.Items(index).ToString.Substring(0, 2)
                 ' Two spaces mean not marked; any other two characters are treated as marked.
-                If mailNO = "  " Then
+                If errorMail = "  " Then
                     If MsgBox("エラーメール（リターンメール）設定しますか？", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
-                        mailNO = "EM"
+                        errorMail = "EM"
                         changeFlg = True
                     End If
                 Else
                     If MsgBox("エラーメール（リターンメール）設定を解除しますか？", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes Then
-                        mailNO = "  "
+                        errorMail = "  "
                         changeFlg = True
                     End If
                 End If
 
                 If changeFlg Then
-                    ListBox1.Items(index) = mailNO + ListBox1.Items(index).ToString.Substring(2)
+                    ListBox1.Items(index) = errorMail + ListBox1.Items(index).ToString.Substring(2)
                     Dim toAddressTable As DataTable = _mailSendDataSet.Tables("ToAddress")
                     Dim rows() As DataRow = toAddressTable.Select("MailNumber='" & _mailNumber & "' AND MemberCode='" & memberCode & "'")
                     If Not (rows Is Nothing) AndAlso rows.Length > 0 Then
-                        rows(0)("ErrorMail") = mailNO
+                        rows(0)("ErrorMail") = errorMail
                         Try
                             Dim mailCmdBuilder As New OleDbCommandBuilder()
                             mailCmdBuilder.DataAdapter = _mailAddressAdapter
