@@ -14,7 +14,7 @@ Public Class CreateTable
     ''' <param name="path">database path</param>
     ''' <param name="commandText">command text</param>
     ''' <remarks></remarks>
-    Public Sub c(ByVal path As String, ByVal commandText As String)
+    Public Sub ExecuteCommand(ByVal path As String, ByVal commandText As String)
         Dim connection As OleDbConnection = Nothing
         Dim command As OleDbCommand = Nothing
 
@@ -47,7 +47,7 @@ Public Class CreateTable
     ''' alter table (the upgrade steps of UtilityMenuForm)
     ''' </summary>
     Public Sub AlterTable(ByVal path As String, ByVal commandText As String)
-        c(path, commandText)
+        ExecuteCommand(path, commandText)
     End Sub
 
     ''' <summary>
