@@ -21,49 +21,49 @@ Public Class LiqPos
                 Dim ini As String = EXE_PATH & ini_nam
                 Dim newpath As String = EXE_PATH & "..\download\Release\"
                 Dim newini As String = newpath & ini_nam
-                Dim a1 As Integer = 0
-                Dim a2 As Integer = 0
-                Dim a3 As Integer = 0
-                Dim a4 As Integer = 0
+                Dim preMajorVersion As Integer = 0
+                Dim preMinorVersion As Integer = 0
+                Dim preMajorRevision As Integer = 0
+                Dim preMinorRevision As Integer = 0
                 Try
                     Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
                     Dim str() As String = IO.File.ReadAllLines(ini, enc)
                     If str.Length > 3 Then
-                        Int32.TryParse(str(0), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, a1)
-                        Int32.TryParse(str(1), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, a2)
-                        Int32.TryParse(str(2), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, a3)
-                        Int32.TryParse(str(3), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, a4)
+                        Int32.TryParse(str(0), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, preMajorVersion)
+                        Int32.TryParse(str(1), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, preMinorVersion)
+                        Int32.TryParse(str(2), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, preMajorRevision)
+                        Int32.TryParse(str(3), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, preMinorRevision)
                     End If
                 Catch ex As Exception
                 End Try
-                Dim b1 As Integer = 0
-                Dim b2 As Integer = 0
-                Dim b3 As Integer = 0
-                Dim b4 As Integer = 0
+                Dim newMajorVersion As Integer = 0
+                Dim newMinorVersion As Integer = 0
+                Dim newMajorRevision As Integer = 0
+                Dim newMinorRevision As Integer = 0
                 Try
                     Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift_jis")
                     Dim str() As String = IO.File.ReadAllLines(newini, enc)
                     If str.Length > 3 Then
-                        Int32.TryParse(str(0), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, b1)
-                        Int32.TryParse(str(1), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, b2)
-                        Int32.TryParse(str(2), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, b3)
-                        Int32.TryParse(str(3), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, b4)
+                        Int32.TryParse(str(0), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, newMajorVersion)
+                        Int32.TryParse(str(1), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, newMinorVersion)
+                        Int32.TryParse(str(2), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, newMajorRevision)
+                        Int32.TryParse(str(3), Globalization.NumberStyles.Integer Or Globalization.NumberStyles.AllowThousands, Globalization.NumberFormatInfo.CurrentInfo, newMinorRevision)
                     End If
                 Catch ex As Exception
                 End Try
                 Dim CopyFlag As Boolean = False
-                If a1 <> 0 OrElse a2 <> 0 OrElse a3 <> 0 OrElse a4 <> 0 Then
-                    If b1 <> 0 OrElse b2 <> 0 OrElse b3 <> 0 OrElse b4 <> 0 Then
-                        If a1 < b1 Then
+                If preMajorVersion <> 0 OrElse preMinorVersion <> 0 OrElse preMajorRevision <> 0 OrElse preMinorRevision <> 0 Then
+                    If newMajorVersion <> 0 OrElse newMinorVersion <> 0 OrElse newMajorRevision <> 0 OrElse newMinorRevision <> 0 Then
+                        If preMajorVersion < newMajorVersion Then
                             CopyFlag = True
-                        ElseIf a1 = b1 Then
-                            If a2 < b2 Then
+                        ElseIf preMajorVersion = newMajorVersion Then
+                            If preMinorVersion < newMinorVersion Then
                                 CopyFlag = True
-                            ElseIf a2 = b2 Then
-                                If a3 < b3 Then
+                            ElseIf preMinorVersion = newMinorVersion Then
+                                If preMajorRevision < newMajorRevision Then
                                     CopyFlag = True
-                                ElseIf a3 = b3 Then
-                                    If a4 < b4 Then
+                                ElseIf preMajorRevision = newMajorRevision Then
+                                    If preMinorRevision < newMinorRevision Then
                                         CopyFlag = True
                                     End If
                                 End If
@@ -126,7 +126,7 @@ Public Class LiqPos
                             If Utilitytext <> "0" AndAlso Utilitytext.Length <> 0 Then
                                 If Utilitytext <> "-" Then
                                     If Utilitytext = "99" Then
-                                        p = System.Diagnostics.Process.Start(Utility_exe, Utilitytext & " -preVR " & a1 & " " & a2 & " " & a3 & " " & a4 & " -newVR " & b1 & " " & b2 & " " & b3 & " " & b4)
+                                        p = System.Diagnostics.Process.Start(Utility_exe, Utilitytext & " -preVR " & preMajorVersion & " " & preMinorVersion & " " & preMajorRevision & " " & preMinorRevision & " -newVR " & newMajorVersion & " " & newMinorVersion & " " & newMajorRevision & " " & newMinorRevision)
                                     Else
                                         p = System.Diagnostics.Process.Start(Utility_exe, Utilitytext)
                                     End If
