@@ -34,7 +34,7 @@ Public Class Compress
             list.AddRange(New ArraySegment(Of Byte)(buffer, 0, readLen))
         Loop While (readLen > 0)
 
-        empty = list.GetRange(0, list.Count).ToArray()
+        empty = list.ToArray()
         defs.Close()
         ios.Close()
         Return empty
