@@ -367,17 +367,17 @@ Public NotInheritable Class MsgBoxForm
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        _buttonFlag = 1
+        _buttonFlag = ButtonType.button1
         Me.Close()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        _buttonFlag = 2
+        _buttonFlag = ButtonType.button2
         Me.Close()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        _buttonFlag = 3
+        _buttonFlag = ButtonType.button3
         Me.Close()
     End Sub
 

@@ -426,7 +426,7 @@ Public NotInheritable Class MsgBoxTimerForm
     ''' <remarks></remarks>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles Button1.Click
-        _buttonFlag = 1
+        _buttonFlag = ButtonType.button1
         Me.Close()
     End Sub
 
@@ -438,7 +438,7 @@ Public NotInheritable Class MsgBoxTimerForm
     ''' <remarks></remarks>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles Button2.Click
-        _buttonFlag = 2
+        _buttonFlag = ButtonType.button2
         Me.Close()
     End Sub
 
@@ -450,7 +450,7 @@ Public NotInheritable Class MsgBoxTimerForm
     ''' <remarks></remarks>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles Button3.Click
-        _buttonFlag = 3
+        _buttonFlag = ButtonType.button3
         Me.Close()
     End Sub
 

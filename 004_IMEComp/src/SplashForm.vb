@@ -294,12 +294,12 @@ Public Class SplashForm
                         "ソフトの終了", "起動画面の消去", "取り消し", 0, 0)
             ' Result 1 ends the application and result 2 closes the splash. Any other value leaves
             ' the splash open.
-            Case 1
+            Case MsgBoxForm.ButtonType.button1
                 RemoveHandler MsgBoxForm.UserEvent, AddressOf OnUserEvent
 
                 Application.Exit()
                 Return
-            Case 2
+            Case MsgBoxForm.ButtonType.button2
                 RemoveHandler MsgBoxForm.UserEvent, AddressOf OnUserEvent
 
                 CloseSplash()
