@@ -21,7 +21,7 @@ Public NotInheritable Class MsgBoxForm
     End Enum
 
     ''' <summary>
-    ''' This one instance is reused for every call and is only replaced at 275 once disposed. Text,
+    ''' This one instance is reused for every call and is only replaced by ShowBox once disposed. Text,
     ''' sizes and visibility left over from the previous call stay on it until ShowBox sets them
     ''' again.
     ''' </summary>
@@ -112,7 +112,7 @@ Public NotInheritable Class MsgBoxForm
     ''' <param name="sec">自動で閉じるまでの秒数</param>
     ''' <returns>押されたボタンのインデックスを返す場合が１．２．３</returns>
     Public Shared Function ShowBox(ByVal owner As System.Windows.Forms.Form, ByVal title As String, ByVal message As String, ByVal button1 As String, Optional ByVal picType As Integer = 0, Optional ByVal sec As Integer = 0) As Integer
-        ' Button2 and Button3 are Nothing here, but the buttonLength guards at 307 to 309 keep
+        ' Button2 and Button3 are Nothing here, but the buttonLength guards of the button texts keep
         ' them from being read.
         Return ShowBox(1, owner, title, message, button1, Nothing, Nothing, picType, sec)
     End Function
@@ -182,7 +182,7 @@ Public NotInheritable Class MsgBoxForm
         f.Title = Title
         f.Message = Message
         ' Label1 holds the countdown and sits directly under the message, so its height pushes the
-        ' buttons down at 357.
+        ' buttons down where their Top is set.
         f.Label1.Top = f.MessageLabel.Top + f.MessageLabel.Height
 
         If sec > 0 Then
@@ -197,7 +197,7 @@ Public NotInheritable Class MsgBoxForm
             f.Label1.Text = ""
         End If
 
-        ' AutoSize is switched off at 387, so it must be switched back on for each call. Otherwise
+        ' AutoSize is switched off after the buttons are sized, so it must be switched back on for each call. Otherwise
         ' widths from the previous message would be kept.
         f.Button1.AutoSize = True
         f.Button2.AutoSize = True
