@@ -166,7 +166,7 @@ Partial Public Class DB
                             Next
                         End If
 
-                        ' This reuses the builder from 124 on the same adapter to save the
+                        ' This reuses the builder made above on the same adapter to save the
                         ' Capacity and CaseAmount changes.
                         objOleDbCommandBuilder.DataAdapter = _goodsDataAdapter
                         objOleDbCommandBuilder.DataAdapter.Update(_goodsDataSet, "GoodsMaster")

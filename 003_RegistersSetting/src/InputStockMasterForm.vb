@@ -498,7 +498,7 @@ Public Class InputStockMasterForm
                 item((page - 1) * pageItemSize + i).setGoodsCode = Nothing
                 item((page - 1) * pageItemSize + i).setGoodsStock = Nothing
                 ' In grouped mode, the stock of each part of a set is multiplied by the set count
-                ' and added to the set's own figures at 713. For example, a part stock of 4 with
+                ' and added to the set's own figures further down. For example, a part stock of 4 with
                 ' count 2 adds 8.
                 If matome Then
                     Dim partsGoodsCode() As Double = Nothing
