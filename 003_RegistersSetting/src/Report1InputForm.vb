@@ -223,17 +223,17 @@ Public Class Report1InputForm
             End If
             GetBill(storeNo, partnerCode1, partnerCode2, payDayType, terminalDay, printDay, printType, fixFlag, bill)
         End If
-        Dim bbb As VP880.billStructure()
-        ' Rows are compacted in place: bbb is the same array, and the write index l never passes
+        Dim sourceBill As VP880.billStructure()
+        ' Rows are compacted in place: sourceBill is the same array, and the write index l never passes
         ' the read index j. A row is kept when any of bits 1, 2 or 4 of treat is set. The summary
         ' invoice also drops rows whose total is 0.
         If bill IsNot Nothing AndAlso bill.Length > 0 Then
-            bbb = bill
+            sourceBill = bill
             Dim l As Integer = 0
             For j As Integer = 0 To bill.Length - 1
-                If (bbb(j).treat And 1) <> 0 OrElse (bbb(j).treat And 2) <> 0 OrElse (bbb(j).treat And 4) <> 0 Then
-                    If printType <> 2 OrElse bbb(j).total <> 0 Then
-                        bill(l) = bbb(j)
+                If (sourceBill(j).treat And 1) <> 0 OrElse (sourceBill(j).treat And 2) <> 0 OrElse (sourceBill(j).treat And 4) <> 0 Then
+                    If printType <> 2 OrElse sourceBill(j).total <> 0 Then
+                        bill(l) = sourceBill(j)
                         l += 1
                     End If
                 End If
