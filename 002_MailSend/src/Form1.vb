@@ -813,7 +813,9 @@ Public Class Form1
                             ' Config.Password holds Base64 of Shift_JIS bytes. A value that is not
                             ' valid Base64 throws, and the row is marked E1.
                             user(p).sc.Credentials = New NetworkCredential(Config.UserName, System.Text.Encoding.GetEncoding("Shift_jis").GetString(System.Convert.FromBase64String(Config.Password)))
-                            user(p).sc.EnableSsl = False
+                            ' With a user name set, the login goes only over STARTTLS: a server that
+                            ' offers none fails the send instead of getting it in clear.
+                            user(p).sc.EnableSsl = (Config.UserName <> "")
                             user(p).sc.Timeout = 100000 '//Timeoutは約100秒
                         Else
                             user(p).check = "E0"

@@ -208,6 +208,22 @@ Public Class MailSendTests
     End Sub
 
     <Fact>
+    Sub LoginIsNotSentToAServerWithoutStartTls()
+        File.AppendAllText(DataDir & "/mailSend.ini", vbCrLf & "UserName=shop" & vbCrLf & "Password=YWJj")
+        Dim smtp As New Receiver(True)
+        Try
+            Open()
+            List.SetSelected(0, True)
+            Click(main, "Button5", DialogResult.Yes)
+            Pump(Function() CStr(List.Items(0)).StartsWith("失"))
+            Assert.StartsWith("失|", CStr(List.Items(0)))
+            Assert.DoesNotContain(smtp.Lines, Function(l) l.StartsWith("AUTH"))
+        Finally
+            smtp.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Sub LongTextIsAskedAboutAndTheBodyIsKeptIn250BytePieces()
         Dim smtp As New Receiver
         Try
@@ -302,12 +318,16 @@ Public Class MailSendTests
         Assert.Equal("次回は月末", File.ReadAllText(DataDir & "/mailSend/memo.txt", Encoding.GetEncoding("shift_jis")))
     End Sub
 
-    ''' <summary>A minimal SMTP receiver on 127.0.0.1:2525 that keeps the decoded body of each mail.</summary>
+    ''' <summary>A minimal SMTP receiver on 127.0.0.1:2525 that keeps the decoded body of each mail and
+    ''' every command line; it offers AUTH LOGIN if asked to, and never STARTTLS.</summary>
     Private Class Receiver
         Public ReadOnly Bodies As New List(Of String)
+        Public ReadOnly Lines As New List(Of String)
         Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 2525)
+        Private ReadOnly auth As Boolean
 
-        Public Sub New()
+        Public Sub New(Optional auth As Boolean = False)
+            Me.auth = auth
             listener.Start()
             Dim t As New Thread(AddressOf Serve) With {.IsBackground = True}
             t.Start()
@@ -326,7 +346,17 @@ Public Class MailSendTests
                         Dim line = r.ReadLine()
                         Do Until line Is Nothing OrElse line.StartsWith("QUIT")
                             If data Is Nothing Then
-                                If line.StartsWith("DATA") Then data = New StringBuilder : w.WriteLine("354 go") Else w.WriteLine("250 ok")
+                                SyncLock Lines
+                                    Lines.Add(line)
+                                End SyncLock
+                                If auth AndAlso line.StartsWith("EHLO") Then w.WriteLine("250-AUTH LOGIN")
+                                If line.StartsWith("STARTTLS") Then
+                                    w.WriteLine("454 no TLS")
+                                ElseIf line.StartsWith("DATA") Then
+                                    data = New StringBuilder : w.WriteLine("354 go")
+                                Else
+                                    w.WriteLine("250 ok")
+                                End If
                             ElseIf line = "." Then
                                 SyncLock Bodies
                                     Bodies.Add(Decode(data.ToString()))
