@@ -655,7 +655,7 @@ Public Class OposIF
                         DirectCast(posPrinter1, POSPrinter).Quit()
                         posPrinter1 = Nothing
                     End If
-                    posPrinter1 = New POSPrinter(posPrinter1Name, journalUseFlag, imgPath)
+                    posPrinter1 = New POSPrinter(posPrinter1Name, journalUseFlag, OposIF.imgPath)
                     Return 2
 
                 End If
