@@ -228,6 +228,7 @@ Public Class OposIF
 
             If (posPrinter1 IsNot Nothing) Then
                 DirectCast(posPrinter1, POSPrinter).Quit()
+                posPrinter1 = Nothing
             End If
 
 
@@ -252,6 +253,7 @@ Public Class OposIF
         Finally
             If (posPrinter1 IsNot Nothing) Then
                 DirectCast(posPrinter1, POSPrinter).Quit()
+                posPrinter1 = Nothing
             End If
         End Try
 
