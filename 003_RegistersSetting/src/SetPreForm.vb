@@ -98,10 +98,8 @@ Partial Public Class SetPreForm
         ' An empty or unparsable box leaves preTotal at 0, so a zero balance is registered.
         Double.TryParse(DigitTextBox1.Value, preTotal)
 
-        ' Only the balance box is saved; the in and discount amounts are always stored as zero
-        ' from this dialog.
-        preIn = 0
-        preDiscount = 0
+        Double.TryParse(DigitTextBox2.Value, preIn)
+        Double.TryParse(DigitTextBox3.Value, preDiscount)
 
 
         '確認メッセージ 

@@ -89,4 +89,21 @@ Partial Public Class MasterReportJobsTest
         owner.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub SupplierInAndDiscountAmountsAreSavedWithTheBalance()
+        answers.Steps.Enqueue(Sub(f)
+                                  SetBox(f, "DigitTextBox1", "50000")
+                                  SetBox(f, "DigitTextBox2", "20000")
+                                  SetBox(f, "DigitTextBox3", "500")
+                                  f.BeginInvoke(Sub()
+                                                    Invoke(f, "AddButton")
+                                                    f.Close()
+                                                End Sub)
+                              End Sub)
+        SetPreForm.ShowForm(Nothing, 1, 2, 7)
+        Dim pre As Data.DataRow() = Nothing
+        Assert.Equal(0, DB.GetSupplierPreReport(1, 7, pre))
+        Assert.Equal({20000.0, 500.0}, {CDbl(pre.Single()("PreIn")), CDbl(pre.Single()("PreDiscount"))})
+    End Sub
+
 End Class
