@@ -41,7 +41,7 @@ Public Class SubtotalDiscountInputForm
                 .ClientSize = New Size(623, 394)
                 .TenKeyButtonLabel1.Visible = True
             Else
-                .ClientSize = New Size(291, 79)
+                .ClientSize = New Size(339, 133)
                 .TenKeyButtonLabel1.Visible = False
             End If
             ' Closing a modal form only hides it, so the same instance and its control state

@@ -66,4 +66,18 @@ Public Class TouchScreensTest
         Assert.Equal(16, Config.GetButtonType(16))
     End Sub
 
+    <Fact>
+    Public Sub SubtotalDiscountWithoutTheKeypadShowsItsTaxExcludedModes()
+        Dim discount As New Register.goodsItemStructure()
+        Dim shown As Boolean = False
+        answers.Steps.Enqueue(Sub(d)
+                                  ' The code sizes the form at the design scale (6 x 12); the controls are scaled to this machine's font.
+                                  Dim scale As Drawing.SizeF = d.CurrentAutoScaleDimensions, mode As Drawing.Rectangle = d.Controls("RadioButton4").Bounds
+                                  shown = d.ClientSize.Width * scale.Width / 6 >= mode.Right AndAlso d.ClientSize.Height * scale.Height / 12 >= mode.Bottom
+                                  d.Close()
+                              End Sub)
+        SubtotalDiscountInputForm.ShowForm(discount, 0)
+        Assert.True(shown)
+    End Sub
+
 End Class
