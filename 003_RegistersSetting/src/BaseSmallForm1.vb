@@ -203,7 +203,7 @@ Partial Public Class BaseSmallForm1
             '/*----- 符号入力不可 -----
         ElseIf e.KeyCode = Keys.Escape Then
             EscapeKeyPress()
-        ElseIf e.Shift Then
+        ElseIf e.KeyCode = Keys.ShiftKey Then
             shiftFlag = True
         ElseIf e.Alt Then
             altFlag = True

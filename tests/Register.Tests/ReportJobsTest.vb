@@ -145,4 +145,14 @@ Public Class ReportJobsTest
         Assert.Matches("-----\s+300", text)
     End Sub
 
+    <Fact>
+    Public Sub ShiftedLetterIsDroppedOnTheTotalsDialog()
+        Dim dialog As New CheckSalesForm()
+        Dim press As New KeyPressEventArgs("A"c)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialog, {New KeyEventArgs(Keys.A Or Keys.Shift)})
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialog, {press})
+        Assert.True(press.Handled)
+        dialog.Dispose()
+    End Sub
+
 End Class
