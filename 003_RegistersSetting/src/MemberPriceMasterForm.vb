@@ -531,7 +531,7 @@ Partial Public Class MemberPriceMasterForm
                                 ' 1,234".
                                 ListBox1.Items.Add(memberPriceItemDR(a)("GoodsCode").ToString.PadLeft(10) & "|" & MyString.PadRight(goodsName, 30) & "|" & CStr(IIf(plu > 0, plu.ToString(), "")).PadLeft(13) & "|" & memberPrice & "|" & memberPointType & "|" & MemberCasePrice & "|" & casePointType & "|" & mailMemberPrice & "|" & mailMemberPointType & "|" & mailMemberCasePrice & "|" & mailCasePointType & "|" & ProMemberPrice & "|" & ProPointType & "|" & ProMemberCasePrice & "|" & ProCasePointType & "|")
 
-                                printLine(a + 5) = ListBox1.Items(a).ToString
+                                printLine(a + 5) = ListBox1.Items(ListBox1.Items.Count - 1).ToString
                             End If
                             Call CalcForm.SetText(CStr(a + 1) & "/" & CStr(memberPriceItemDR.Length))
                             Application.DoEvents()
