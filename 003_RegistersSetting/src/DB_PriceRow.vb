@@ -437,7 +437,7 @@ Partial Public Class DB
                             ' The campaign price replaces the current price only when it is
                             ' strictly lower. In that case campaignFlag and point follow it. When
                             ' Price is Null, campaignGoodsPrice keeps whatever value it already
-                            ' had.
+                            ' had, and the current price stays.
                             If caseFlag = 0 Then
                                 If campaignItemRow(i)("Price") IsNot DBNull.Value Then
                                     campaignGoodsPrice = CLng(campaignItemRow(i)("Price"))
@@ -445,7 +445,7 @@ Partial Public Class DB
                                         Integer.TryParse(campaignItemRow(i)("Point").ToString(), campaignPoint)
                                     End If
                                 End If
-                                If campaignGoodsPrice < goodsPriceW Then
+                                If campaignItemRow(i)("Price") IsNot DBNull.Value AndAlso campaignGoodsPrice < goodsPriceW Then
                                     goodsPriceW = campaignGoodsPrice
                                     campaignFlag = True
                                     point = campaignPoint
@@ -457,7 +457,7 @@ Partial Public Class DB
                                         Integer.TryParse(campaignItemRow(i)("CasePoint").ToString(), campaignPoint)
                                     End If
                                 End If
-                                If campaignGoodsPrice < goodsPriceW Then
+                                If campaignItemRow(i)("CasePrice") IsNot DBNull.Value AndAlso campaignGoodsPrice < goodsPriceW Then
                                     goodsPriceW = campaignGoodsPrice
                                     campaignFlag = True
                                     point = campaignPoint

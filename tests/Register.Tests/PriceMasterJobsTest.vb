@@ -106,4 +106,18 @@ Partial Public Class MasterReportJobsTest
         Assert.Equal({20000.0, 500.0}, {CDbl(pre.Single()("PreIn")), CDbl(pre.Single()("PreDiscount"))})
     End Sub
 
+    <Fact>
+    Public Sub CampaignWithOnlyACasePriceLeavesTheSinglePrice()
+        AddBeerSection()
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1, "BEER", "", 1234, 12000, 0, 0, 0, 0, 4901234567894.0, 0, 0, 3, 1, 1, 0, 0, 350, 24, 0, 200, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Sqlite(Path.Combine(run, "data", "db", "campaign.mdb"), "insert into CampaignMaster (CampaignCode, DayOfWeek) values (1, 0); insert into CampaignGoods (CampaignCode, GoodsCode, CasePrice) values (1, 1, 11000);")
+        Assert.Equal(0, DB.reopenDB())
+        Dim row As Data.DataRow = Nothing, price As Long, point As Integer, campaign As Boolean, section As String = "", sectionPoint As Double, mmt As Data.DataRow() = Nothing
+        Dim prices(4) As Long, points(4) As Integer, cost1 As Double, cost2 As Double, tax1 As Integer, tax2 As Integer
+        Assert.Equal(0, DB.GetPriceRow("4901234567894", 1, 0, False, row, price, point, campaign, section, sectionPoint, mmt, prices(0), points(0), prices(1), points(1), prices(2), points(2), prices(3), points(3), prices(4), points(4), cost1, cost2, tax1, tax2))
+        Assert.Equal(1234L, price)
+        Assert.False(campaign)
+    End Sub
+
 End Class
