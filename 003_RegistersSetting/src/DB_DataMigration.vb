@@ -333,7 +333,7 @@ Partial Public Class DB
             If _goodsDataSet IsNot Nothing AndAlso _goodsPriceOldDataSet IsNot Nothing Then
 
                 ' CSV columns: 1 goods code, 2 section, 4 capacity, 6 cost price, 9–13 names, 14
-                ' case amount, 17 JAN, 31 registered day, 32 modified day.
+                ' case amount, 16 maker, 17 JAN, 31 registered day, 32 modified day.
                 Dim al As ArrayList = CsvFile.CsvToArrayList2(FileIO.ReadFileS(filePath))
                 Dim alCount As Integer = al.Count()
                 Dim goodsModifiedDay As DateTime = Now()
@@ -385,7 +385,7 @@ Partial Public Class DB
                         rowGoods.Item("Capacity") = CType(CType(al.Item(i), ArrayList).Item(4), Integer)
                         rowGoods.Item("CaseAmount") = CType(CType(al.Item(i), ArrayList).Item(14), Integer)
                         rowGoods.Item("CostPrice") = CType(CType(al.Item(i), ArrayList).Item(6), Double)
-                        rowGoods.Item("MakerCode") = CType(CType(al.Item(i), ArrayList).Item(4), Double)
+                        rowGoods.Item("MakerCode") = CType(CType(al.Item(i), ArrayList).Item(16), Double)
 
                         ' The general price is the newest old price row with campaign 0 and
                         ' supplier 0.
