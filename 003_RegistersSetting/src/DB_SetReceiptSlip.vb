@@ -602,6 +602,7 @@ Partial Public Class DB
                                     '返品金額
                                     If tmp = DB.BOTTLE_RETURN_CODE Then  '自販機返金ﾎﾞﾄﾙﾘﾀｰﾝｺｰﾄﾞの場合
                                         bottleReturnAmount = bottleReturnAmount + (0 - CInt(rowsI(j)("GoodsAmount")))
+                                        bottleReturnCount = bottleReturnCount + 1
                                     End If
                                 Next
                             End If
@@ -631,15 +632,19 @@ Partial Public Class DB
 
                         'ギフトカード金額
                         giftcardAmount = giftcardAmount + CInt(rows(i)("Giftcard"))
+                        If CInt(rows(i)("Giftcard")) <> 0 Then giftcardCount = giftcardCount + 1
 
                         'クレジット金額1
                         credit1Amount = credit1Amount + CInt(rows(i)("Credit1"))
+                        If CInt(rows(i)("Credit1")) <> 0 Then credit1Count = credit1Count + 1
 
                         'クレジット金額2
                         credit2Amount = credit2Amount + CInt(rows(i)("Credit2"))
+                        If CInt(rows(i)("Credit2")) <> 0 Then credit2Count = credit2Count + 1
 
                         'クーポン金額
                         couponAmount = couponAmount + CInt(rows(i)("Coupon"))
+                        If CInt(rows(i)("Coupon")) <> 0 Then couponCount = couponCount + 1
 
                         'ポイント交換金額
                         If CInt(rows(i)("PointChange")) <> 0 Then

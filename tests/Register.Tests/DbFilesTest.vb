@@ -67,7 +67,7 @@ Public Class DbFilesTest
         section("SectionName") = "ビール"
         Assert.Equal(0, DB.PutSectionInfo({section}))
         Dim code As Double = 1
-        Dim header As String() = {"0", "0", "0", "店員", "436", "1000", "564", "0", "0", "0", "0", "0", "32"}
+        Dim header As String() = {"0", "0", "0", "店員", "436", "1000", "564", "0", "0", "100", "0", "0", "32"}
         Dim item As String() = {"4901234567894", "生ビール", "218", "2", "0", "0", "0", "436", "3", "ビール", "", "0", "0", "218", "150", "", "1", "218", "0", "0", "0", "0", "2", "", "", "32", "350", "24", ""}
         Assert.Equal(0, DB.PutReceiptSlip(False, 1, 2, code, Now, header, {item}, Nothing, False))
         Assert.Equal(1.0, code)
@@ -81,6 +81,8 @@ Public Class DbFilesTest
         Assert.Equal(0, DB.SetReceiptSlip("", 1, Now, 1, n(0), n(1), n(2), n(3), n(4), n(5), n(6), n(7), n(8), n(9), n(10), n(11), n(12), n(13), n(14), n(15), n(16), n(17), n(18), n(19), n(20), nonTax, s1, s2, s3))
         Assert.Equal(872, n(0))
         Assert.Equal(4, n(2))
+        ' Both receipts took 100 yen in gift cards.
+        Assert.Equal({200, 2}, {n(11), n(12)})
         ' Tax setting 2 (tax included) is totalled under its section.
         Assert.Equal(872.0, s3(0))
 
