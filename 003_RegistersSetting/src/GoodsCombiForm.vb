@@ -270,11 +270,14 @@ Public NotInheritable Class GoodsCombiForm
                 If DB.GetGoodsInfo(goodsCode.ToString, True, goodsRow) = 0 Then
                     Dim iSetType As Integer = 0
                     Dim strSetType As String = ""
-                    ' Anything other than RadioButton1 checked is stored as a case (3), including
-                    ' when neither button is checked.
+                    ' RadioButton1 stores a pack (2), RadioButton2 a case (3). With neither checked, a
+                    ' base or combination row whose amount is edited keeps its own type and label.
                     If RadioButton1.Checked = True Then
                         iSetType = 2
                         strSetType = "パック"
+                    ElseIf RadioButton2.Checked = False AndAlso goodsCode = oldGoodsCode Then
+                        Integer.TryParse(MyString.SubString(ListBox1.SelectedItem.ToString, 88, 1), iSetType)
+                        strSetType = MyString.SubString(ListBox1.SelectedItem.ToString, 63, 6)
                     Else
                         iSetType = 3
                         strSetType = "ケース"

@@ -98,4 +98,24 @@ Public Class MasterReportJobsTest
         form.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub CombinationRowOfAPartKeepsItsTypeWhenItsAmountIsChanged()
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1001, "beer a", "", 200, 0, 0, 0, 0, 0, 1001, 0, 0, 3, 1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 1, 0, 0, "", "", 0, 0, 0, clash))
+        Assert.Equal(0, DB.AddGoodsInfo(2001, "beer set", "", 500, 0, 0, 0, 0, 0, 2001, 0, 0, 3, 1, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 1, 0, 0, "", "", 1, 0, 0, clash))
+        Assert.Equal(0, DB.PutGoodsSet(0, 2001, {1001.0}, {2}))
+        ' The set's row picked, its amount changed to 3 and Enter pressed, no radio button checked.
+        Dim row As String = Nothing
+        answers.Steps.Enqueue(Sub(f)
+                                  Dim list = DirectCast(f.Controls.Find("ListBox1", True)(0), ListBox)
+                                  list.SelectedIndex = 0
+                                  SetBox(f, "DigitTextBox3", "3")
+                                  Invoke(f, "DigitTextBox3_PressEnter")
+                                  row = list.Items(0).ToString()
+                                  f.Close()
+                              End Sub)
+        GoodsCombiForm.ShowForm(Nothing, 0, 1001, "beer a", 0)
+        Assert.EndsWith("3  |1", row)
+    End Sub
+
 End Class
