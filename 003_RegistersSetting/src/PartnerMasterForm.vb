@@ -623,11 +623,11 @@ Public Class PartnerMasterForm
             Dim res As Integer = 0
             If partnerCodeType = 1 Then
                 res = DB.PutCustomerInfo(GetStoreCodeFromComboBox(), code, partnerName, nameKana, post, address1, address2, address3, _
-                                              phoneNumber, fax, email, payDay, postName, printPost, "", "", "", 1, _
+                                              phoneNumber, fax, email, payDay, postName, printPost, "", "", "", taxConfigType, _
                                               roundingType, taxCalcType)
             Else
                 res = DB.PutSupplierInfo(code, partnerName, nameKana, post, address1, address2, address3, _
-                                              phoneNumber, fax, email, payDay, postName, printPost, "", "", "", 1, _
+                                              phoneNumber, fax, email, payDay, postName, printPost, "", "", "", taxConfigType, _
                                               roundingType, taxCalcType)
             End If
             If res = 0 Then

@@ -118,4 +118,17 @@ Public Class MasterReportJobsTest
         Assert.EndsWith("3  |1", row)
     End Sub
 
+    <Fact>
+    Public Sub SupplierTaxConfigurationIsSaved()
+        Dim form As New PartnerMasterForm()
+        SetBox(form, "CodeBox", "7")
+        form.Controls.Find("NameBox", True)(0).Text = "酒問屋"
+        DirectCast(form.Controls.Find("TaxConfigBox", True)(0), ComboBox).SelectedIndex = 2
+        Invoke(form, "F10Button_Click")
+        form.Dispose()
+        Dim supplier As Data.DataRow = Nothing
+        Assert.Equal(0, DB.GetSupplierInfo(7, supplier))
+        Assert.Equal(2, CInt(supplier("TaxConfig")))
+    End Sub
+
 End Class
