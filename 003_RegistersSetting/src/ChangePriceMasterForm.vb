@@ -294,7 +294,7 @@ Public Class ChangePriceMasterForm
                 ListBox1.Items(lptr) = MyString.SubString(ListBox1.Items(lptr).ToString(), 0, 56) & _
                                      price.ToString("#,0").PadLeft(10) & backupPoint & "|" & _
                                      casePrice.ToString("#,0").PadLeft(10) & backupCasePoint & "|" & _
-                                     rowTaxConfig
+                                     rowTaxConfig & MyString.SubString(ListBox1.Items(lptr).ToString(), 84, 4)
 
             Next
 

@@ -105,4 +105,24 @@ Public Class OrderMenuAndChangePriceTest
         If DB.GetChangePriceInfo(7, plan, items) = 0 Then AppDomain.CurrentDomain.SetData("price", items(0)("Price"))
     End Sub
 
+    <Fact>
+    Public Sub BulkChangeKeepsAStorePriceDeleteMark()
+        Sqlite(Path.Combine(run, "data", "db", "config.mdb"), "INSERT INTO RegiConfig VALUES (1, 1, 'honten', 0); INSERT INTO RegiConfig VALUES (2, 1, 'shiten', 0);")
+        Assert.Equal(0, DB.reopenDB())
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1001, "beer a", "", 200, 0, 0, 0, 0, 0, 1001, 0, 0, 3, 1, 1, 0, 0, 350, 24, 5.5, 150, 0, 3600, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
+        Assert.Equal(0, DB.PutGoodsStorePrice(1, 1001, 180, 0, 0, 0, 0, 0))
+        ' Store 1's price of 1001 marked for deletion, then every price raised by 10.
+        Dim form As New ChangePriceMasterForm()
+        Invoke(form, "SetStore")
+        DirectCast(form.Controls.Find("StoreCodeBox", True)(0), ComboBox).SelectedIndex = 1
+        answers.Steps.Enqueue(PickGoods("1001"))
+        Invoke(form, "F3Button_Click")
+        Click(form.Controls.Find("ButtonLabel7", True)(0))
+        Invoke(form, "ChangeAll", JudgeFactorForm.FACTOR_ADD, 10.0, -1, 0, -1)
+        Dim row As String = DirectCast(form.Controls.Find("ListBox1", True)(0), ListBox).Items(0).ToString()
+        form.Dispose()
+        Assert.EndsWith("削除", row)
+    End Sub
+
 End Class
