@@ -637,7 +637,7 @@ Public Class ChangePriceMasterForm
                                              "|" & PluCode.PadLeft(13) & _
                                              "|" & Price & Point & _
                                              "|" & CasePrice & CasePoint & _
-                                             "|" & TaxConfig)
+                                             "|" & TaxConfig & IIf(changePriceItemDR(lp2)("Del") IsNot DBNull.Value AndAlso CBool(changePriceItemDR(lp2)("Del")), "削除", ""))
 
                                 ' A print row is a list row preceded by its 1-based position
                                 ' padded to 10 characters.
@@ -839,8 +839,8 @@ Public Class ChangePriceMasterForm
                                     TaxConfig(lp) = 2
                             End Select
                             Dim delFlag1 As String = MyString.SubString(ListBox1.Items(lp).ToString(), 84, 4)
-                            ' A row gets "削除" only through the store price delete button, and that
-                            ' mark becomes the delete flag for that goods code.
+                            ' A row gets "削除" through the store price delete button or from the Del
+                            ' of a loaded item, and that mark becomes the delete flag for that goods code.
                             If delFlag1 = "削除" Then
                                 DelFlag(lp) = True
                             Else

@@ -125,4 +125,17 @@ Public Class OrderMenuAndChangePriceTest
         Assert.EndsWith("削除", row)
     End Sub
 
+    <Fact>
+    Public Sub ReopenedChangePriceListShowsItsStorePriceDeleteMark()
+        Dim clash As Double
+        Assert.Equal(0, DB.AddGoodsInfo(1001, "beer a", "", 200, 0, 0, 0, 0, 0, 1001, 0, 0, 3, 1, 1, 0, 0, 350, 24, 5.5, 150, 0, 3600, 0, 1, 10, 20, "", "", 0, 0, 0, clash))
+        Assert.Equal(0, DB.AddChangePriceInfo(7, 1, Now.AddDays(1), "spring", {1001.0}, {180.0}, {0.0}, {0}, {0}, {2}, {True}))
+        Dim form As New ChangePriceMasterForm()
+        SetBox(form, "DigitTextBoxC1", "7")
+        Invoke(form, "DigitTextBoxC1_PressTab")
+        Dim row As String = DirectCast(form.Controls.Find("ListBox1", True)(0), ListBox).Items(0).ToString()
+        form.Dispose()
+        Assert.EndsWith("削除", row)
+    End Sub
+
 End Class
