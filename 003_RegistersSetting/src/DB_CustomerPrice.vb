@@ -45,7 +45,7 @@ Partial Public Class DB
     ''' <param name="note1">設定備考1</param>
     ''' <param name="note2">設定備考2</param>
     ''' <param name="note3">設定備考3</param>
-    ''' <param name="taxConfig">設定課否区分(0=外税、1=内税、2=非課税)</param>
+    ''' <param name="taxConfig">設定課否区分(0=非課税、1=外税、2=内税)</param>
     ''' <param name="rounding">設定端数処理(0=四捨五入、1=切捨、2=切上)</param>
     ''' <param name="taxCalc">設定課税計算(0=請求書単位、1=伝票単位)</param>
     ''' <returns>0=成功、0以外=失敗</returns>
