@@ -444,11 +444,11 @@ Partial Public Class DB
                                     If campaignItemRow(i)("Point") IsNot DBNull.Value Then
                                         Integer.TryParse(campaignItemRow(i)("Point").ToString(), campaignPoint)
                                     End If
-                                End If
-                                If campaignItemRow(i)("Price") IsNot DBNull.Value AndAlso campaignGoodsPrice < goodsPriceW Then
-                                    goodsPriceW = campaignGoodsPrice
-                                    campaignFlag = True
-                                    point = campaignPoint
+                                    If campaignGoodsPrice < goodsPriceW Then
+                                        goodsPriceW = campaignGoodsPrice
+                                        campaignFlag = True
+                                        point = campaignPoint
+                                    End If
                                 End If
                             Else
                                 If campaignItemRow(i)("CasePrice") IsNot DBNull.Value Then
@@ -456,11 +456,11 @@ Partial Public Class DB
                                     If campaignItemRow(i)("CasePoint") IsNot DBNull.Value Then
                                         Integer.TryParse(campaignItemRow(i)("CasePoint").ToString(), campaignPoint)
                                     End If
-                                End If
-                                If campaignItemRow(i)("CasePrice") IsNot DBNull.Value AndAlso campaignGoodsPrice < goodsPriceW Then
-                                    goodsPriceW = campaignGoodsPrice
-                                    campaignFlag = True
-                                    point = campaignPoint
+                                    If campaignGoodsPrice < goodsPriceW Then
+                                        goodsPriceW = campaignGoodsPrice
+                                        campaignFlag = True
+                                        point = campaignPoint
+                                    End If
                                 End If
                             End If
                             Exit For
